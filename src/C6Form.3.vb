@@ -57,7 +57,7 @@ Partial Public Class C6Form
     Private Sub WifiConnectAgain()
         ' Connect to a remote device.
         Dim ipep As New System.Net.IPEndPoint( _
-          Net.IPAddress.Parse("192.168.1.120"), 25000)
+          Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
 
         ' Create a TCP/IP socket.
         s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)

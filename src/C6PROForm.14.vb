@@ -66,13 +66,13 @@ Partial Public Class C6PROForm
         Dim strData As String
         Dim d As New SetTextCallback(AddressOf setText)
         Dim d2 As New InitData(AddressOf InitControlData)
-        Dim endPoint As New System.Net.IPEndPoint(System.Net.IPAddress.Parse("192.168.1.120"), 25000)
+        Dim endPoint As New System.Net.IPEndPoint(System.Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
         Dim Result As Boolean
         EnReceive = False
         strData = "WIFI try online..."
         Me.Invoke(d, New Object() {strData})
         ' Pinging first makes an unreachable unit fail here instead of waiting on Connect.
-        If My.Computer.Network.IsAvailable Then Result = My.Computer.Network.Ping("192.168.1.120")
+        If My.Computer.Network.IsAvailable Then Result = My.Computer.Network.Ping(My.Settings.UnitAddress)
         If Result Then
             Try
                 s = New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)

@@ -61,7 +61,7 @@ Partial Public Class C6PROForm
     Private Sub WifiConnectAgain()
         ' A failed connect is swallowed and leaves s unconnected, so the next send shows the Wi-Fi
         ' error and tries again.
-        Dim serverPoint As New IPEndPoint(IPAddress.Parse("192.168.1.120"), 25000)
+        Dim serverPoint As New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
 
         s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
 

@@ -453,7 +453,7 @@ Partial Public Class C8Form
     End Sub
 
     Public Sub WifiConnectFun()
-        Dim IpEP As New System.Net.IPEndPoint(Net.IPAddress.Parse("192.168.1.120"), 25000)
+        Dim IpEP As New System.Net.IPEndPoint(Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
         Dim TextCallback As New SetTextCallback(AddressOf setText)
         Dim InitDataCallback As InitData
         Static Dim Wifi_Cnt As Object
@@ -467,7 +467,7 @@ Partial Public Class C8Form
         Me.Invoke(TextCallback, New Object() {strText})
 
         If My.Computer.Network.IsAvailable Then
-            canReach = My.Computer.Network.Ping("192.168.1.120")
+            canReach = My.Computer.Network.Ping(My.Settings.UnitAddress)
         End If
         If (canReach) Then
             Try

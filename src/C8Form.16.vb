@@ -284,7 +284,6 @@ Partial Public Class C8Form
 
     End Sub
 
-    Dim withevents ButtonDownTimer As System.Timers.Timer
     Dim ButtonAddOrMus As Byte
     ''' <summary>
     ''' Each press steps the value once at once. A new 50 ms timer is then created on every press.

@@ -38,7 +38,7 @@ Partial Public Class C8Form
         SendBuf(7) = 255 '0xFF
     End Sub
     Private Sub WifiConnectAgain()          '重新连接WiFi
-        Dim ipe2 As IPEndPoint = New IPEndPoint(IPAddress.Parse("192.168.1.120"), 25000)
+        Dim ipe2 As IPEndPoint = New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
         s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
         Try
             s.Connect(ipe2)                                            '连接到服务器

@@ -76,7 +76,7 @@ Partial Public Class C8PROForm
         Dim updateData1 As New InitData(AddressOf InitControlData)
         Dim afterOrder As Boolean
         '连接设备的IP与端口建立一个EndPoint
-        Dim Conn As IPEndPoint = New IPEndPoint(IPAddress.Parse("192.168.1.120"), 25000) '与硬件通信的端口
+        Dim Conn As IPEndPoint = New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000) '与硬件通信的端口
         EnReceive = False
 
         Msg = "WIFI try online..."
@@ -84,7 +84,7 @@ Partial Public Class C8PROForm
         ' If no network is available, Success stays False and the device is treated as
         ' unreachable.
         If My.Computer.Network.IsAvailable Then
-            Success = My.Computer.Network.Ping("192.168.1.120")
+            Success = My.Computer.Network.Ping(My.Settings.UnitAddress)
         End If
         If Success Then
             Try ' 开始建立TCP连接

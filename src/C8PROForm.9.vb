@@ -46,7 +46,7 @@ Partial Public Class C8PROForm
     End Sub
 
     Private Sub WifiConnectAgain()
-        Dim ipep As New IPEndPoint(IPAddress.Parse("192.168.1.120"), 25000)
+        Dim ipep As New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
         s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
         Try
             s.Connect(ipep)

@@ -1,0 +1,16 @@
+Public Class MainForm
+
+    ''' <summary>
+    ''' Shows one model form as the MDI child; the form shown before is closed first, so its timers
+    ''' stop and its link is dropped.
+    ''' </summary>
+    Private Sub ShowModelForm(ByVal ModelForm As Form)
+        For Each child As Form In Me.MdiChildren
+            If child IsNot ModelForm Then child.Close()
+        Next
+        ModelForm.MdiParent = Me
+        ModelForm.WindowState = FormWindowState.Maximized
+        ModelForm.Show()
+    End Sub
+
+End Class
