@@ -13,4 +13,8 @@ Public Class MainForm
         ModelForm.Show()
     End Sub
 
+    Private Sub C6PRO效果器_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C6PRO效果器.Click
+        ShowModelForm(C6PROForm)
+    End Sub
+
 End Class
