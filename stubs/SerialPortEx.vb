@@ -19,19 +19,24 @@ Namespace Stubs
         ' Raises DataReceived once for each change in the count of waiting bytes, so a handler
         ' that leaves them unread is not called again until more arrive.
         Private Sub Poll()
-            Try
-                Dim count As Integer = If(IsOpen, BytesToRead, 0)
-                If count > 0 And count <> LastCount Then
-                    Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                    Dim args = Activator.CreateInstance(GetType(System.IO.Ports.SerialDataReceivedEventArgs), flags, Nothing, New Object() {System.IO.Ports.SerialData.Chars}, Nothing)
-                    GetType(System.IO.Ports.SerialPort).GetMethod("OnDataReceived", flags, Nothing, New Type() {args.GetType()}, Nothing).Invoke(Me, New Object() {args})
-                    count = If(IsOpen, BytesToRead, 0)
-                End If
-                LastCount = count
-            Catch ex As InvalidOperationException
-                ' The port was closed while looking at it.
-            End Try
+            Dim count = Waiting()
+            If count > 0 And count <> LastCount Then
+                Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Dim args = Activator.CreateInstance(GetType(System.IO.Ports.SerialDataReceivedEventArgs), flags, Nothing, New Object() {System.IO.Ports.SerialData.Chars}, Nothing)
+                GetType(System.IO.Ports.SerialPort).GetMethod("OnDataReceived", flags, Nothing, New Type() {args.GetType()}, Nothing).Invoke(Me, New Object() {args})
+                count = Waiting()
+            End If
+            LastCount = count
         End Sub
+
+        Private Function Waiting() As Integer
+            Try
+                Return If(IsOpen, BytesToRead, 0)
+            Catch
+                ' The port was closed meanwhile.
+                Return 0
+            End Try
+        End Function
 
         ' Holds the port weakly, so the timer stops once the port is gone (Close only closes it).
         Private Class PortPoller

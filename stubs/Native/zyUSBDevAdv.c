@@ -6,11 +6,13 @@
    answers to writes that nobody reads are dropped at the next write or read.
    With no stand-in to reach, both calls return 0, as with no device plugged in. */
 #include <arpa/inet.h>
+#include <errno.h>
 #include <netinet/in.h>
 #include <netinet/tcp.h>
 #include <poll.h>
 #include <stdlib.h>
 #include <sys/socket.h>
+#include <time.h>
 #include <unistd.h>
 
 static int sock = -1;
@@ -36,14 +38,27 @@ static void link_down(void)
     sock = -1;
 }
 
-/* Reads up to len bytes into buf within ms milliseconds; returns the count, -1 if the link died. */
+static long long now_ms(void)
+{
+    struct timespec t;
+    clock_gettime(CLOCK_MONOTONIC, &t);
+    return t.tv_sec * 1000LL + t.tv_nsec / 1000000;
+}
+
+/* Reads up to len bytes into buf within ms milliseconds; returns the count, -1 if the link died.
+   Mono's signals (garbage collection) interrupt the waits: they go on with the time left. */
 static int recv_for(unsigned char *buf, int len, int ms)
 {
     int got = 0;
+    long long end = now_ms() + ms;
     while (got < len) {
         struct pollfd p = { .fd = sock, .events = POLLIN };
-        if (poll(&p, 1, ms) <= 0) break;
+        long long left = end - now_ms();
+        int r = poll(&p, 1, left > 0 ? (int)left : 0);
+        if (r < 0 && errno == EINTR) continue;
+        if (r <= 0) break;
         int n = recv(sock, buf + got, len - got, 0);
+        if (n < 0 && errno == EINTR) continue;
         if (n <= 0) { link_down(); return -1; }
         got += n;
         owed -= n;
@@ -68,7 +83,9 @@ int zyUSBAdv_WriteData(int pipenum, unsigned char *sendbuffer, int len, int wait
         if (!link_up()) return 0;
         drop_stale(0, waittime);
         if (sock < 0) continue;
-        if (send(sock, sendbuffer, len, MSG_NOSIGNAL) == len) {
+        int n;
+        while ((n = send(sock, sendbuffer, len, MSG_NOSIGNAL)) < 0 && errno == EINTR) {}
+        if (n == len) {
             owed += len;
             return len;
         }
