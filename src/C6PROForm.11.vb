@@ -218,7 +218,7 @@ Partial Public Class C6PROForm
         Else  '混响低通
             Rect(4).X = ((RevLpf.Items.Count - 1) - RevLpf.SelectedIndex + 333 + 6) * 2 + 20
             Rect(4).Y = 125
-            FreqNow = FreqTable((RevLpf.Items.Count - 1) - RevLpf.SelectedIndex + 332)
+            FreqNow = FreqTable((RevLpf.Items.Count - 1) - RevLpf.SelectedIndex + 333)
             SetCrossOver(1, 1, FreqNow, 1, 1, H, 4)
             EQno = 4
             CommandSend(7, 188, (RevLpf.Items.Count - 1) - RevLpf.SelectedIndex)

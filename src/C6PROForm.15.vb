@@ -466,7 +466,7 @@ Partial Public Class C6PROForm
                 Dim str As String = ListView2.Items(k).SubItems(1).Text
                 If (Trim(str).Length <> 0) Then
                     dSetText = New SetTextCallback(AddressOf setText)               'setText Delegate 
-                    Dim ArrText() As String = {"Saving device present " & k + 1 & " To the machine, please wait..."}  '通过threadsafecall方法调用
+                    Dim ArrText As String = "Saving device present " & k + 1 & " To the machine, please wait..."  '通过threadsafecall方法调用
                     Invoke(dSetText, New Object() {ArrText})
                     ' The device recalls the slot, then after a 4 s wait UsbOpen reads its
                     ' parameters into RxBuf. This blocks the form for about 4 s for each named

@@ -770,7 +770,7 @@ Partial Public Class C6PROForm
         If RxBuf(241) <= RevDirectVolTrabar.Maximum Then RevDirectVolTrabar.Value = RxBuf(241)
         RevDirectVolPhase.Text = IIf(RxBuf(242) <> 0, "-", "+")
         HelpTool.SetToolTip(RevDirectVolPhase, IIf(RxBuf(242) <> 0, "现在是负相位，跟原信号有180°相位差", "现在是正相位，跟原信号没有相位差"))
-        CommandSend(&H8, RevOffset + 2, RxBuf(242))
+        CommandSend(&H8, N2, RxBuf(242))
         If (RxBuf(243) <= (RevHpf.Items.Count - 1)) Then RevHpf.SelectedIndex = RevHpf.Items.Count - 1 - RxBuf(243)
         If (RxBuf(244) <= (RevLpf.Items.Count - 1)) Then RevLpf.SelectedIndex = RevLpf.Items.Count - 1 - RxBuf(244)
         If (RxBuf(245) <= (RevPreDelay.Items.Count - 1)) Then RevPreDelay.SelectedIndex = RevPreDelay.Items.Count - 1 - RxBuf(245)
