@@ -7,6 +7,10 @@ Public Class C6PROFormTests
         WindowsApplication1.My.MySettings.Default.UnitAddress = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
+        ' A panel left open by a failed test goes first.
+        For Each child In main.MdiChildren
+            child.Close()
+        Next
         main.C6PRO效果器.PerformClick()
         Return WindowsApplication1.My.MyProject.Forms.C6PROForm
     End Function

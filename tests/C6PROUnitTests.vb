@@ -15,6 +15,15 @@ Public Class C6PROUnitTests
         Return f.SendBuf(2) & " " & f.SendBuf(3) & " " & (f.SendBuf(4) * 256 + f.SendBuf(5))
     End Function
 
+    ''' <summary>Raises a control's protected On... event, as the user's key or mouse does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {args.GetType()}, Nothing).Invoke(c, New Object() {args})
+    End Sub
+
+    Private Shared Function Mouse(ByVal p As Drawing.Point) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
+    End Function
+
     Private Shared Function Title() As String
         Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
     End Function
@@ -99,6 +108,134 @@ Public Class C6PROUnitTests
                    Assert.True(f.SubHpfQ.Enabled)
                    f.RecTrab.Value = 7
                    Assert.Equal("9 0 7", Sent(f))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EqIsTypedBypassedResetAndDraggedOnTheGraph()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.MainOut
+                   f.MainFreqEQ2.Text = "1k"
+                   Raise(f.MainFreqEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal("1kHz", f.MainFreqEQ2.SelectedItem)
+                   Assert.Equal("7 199 204", Sent(f))
+                   f.MainBypassEQ3.Checked = True
+                   Assert.Equal("7 221 1", Sent(f))
+                   Assert.False(f.MainGainEQ3.Enabled)
+                   f.MainBypassEQ.PerformClick()
+                   Assert.True(f.MainBypassEQ7.Checked)
+                   Assert.False(f.MainResetEQ.Enabled)
+                   f.MainBypassEQ.PerformClick()
+                   Assert.False(f.MainBypassEQ3.Checked)
+                   f.MainGainEQ1.SelectedIndex = 10
+                   f.MainResetEQ.PerformClick()
+                   Assert.Equal(60, f.MainGainEQ1.SelectedIndex)
+                   ' Band 1 dragged 40 pixels up: 20 gain steps higher, curve redrawn.
+                   Dim before = f.MainPic.Image
+                   Dim p = f.Rect(0).Location + New Drawing.Size(5, 5)
+                   Raise(f.MainPic, "OnMouseDown", Mouse(p))
+                   Raise(f.MainPic, "OnMouseMove", Mouse(p + New Drawing.Size(0, -40)))
+                   Raise(f.MainPic, "OnMouseUp", Mouse(p + New Drawing.Size(0, -40)))
+                   Assert.Equal(40, f.MainGainEQ1.SelectedIndex)
+                   Assert.NotSame(before, f.MainPic.Image)
+                   ' The limiter's threshold handle dragged up raises the threshold.
+                   Dim t = f.MainThrehold.SelectedIndex
+                   Dim q = f.LimRect(0).Location + New Drawing.Size(5, 5)
+                   Raise(f.MainLimiterPic, "OnMouseDown", Mouse(q))
+                   Raise(f.MainLimiterPic, "OnMouseMove", Mouse(q + New Drawing.Size(0, -22)))
+                   Raise(f.MainLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
+                   Assert.True(f.MainThrehold.SelectedIndex < t)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FineAdjustBarStepsTheFocusedValueAndRepeatsWhileHeld()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.CenOut
+                   f.CenGainEQ2.SelectedIndex = 60
+                   Raise(f.CenGainEQ2, "OnGotFocus", EventArgs.Empty)
+                   Dim g = f.CenGainEQ2.SelectedIndex
+                   Raise(f.ButtonAdd, "OnMouseDown", Mouse(New Drawing.Point(3, 3)))
+                   Raise(f.ButtonAdd, "OnMouseUp", Mouse(New Drawing.Point(3, 3)))
+                   Assert.Equal(g - 1, f.CenGainEQ2.SelectedIndex)
+                   Raise(f.ButtonMus, "OnMouseDown", Mouse(New Drawing.Point(3, 3)))
+                   Ui.WaitFor(Function() False, 1200)
+                   Raise(f.ButtonMus, "OnMouseUp", Mouse(New Drawing.Point(3, 3)))
+                   Assert.True(f.CenGainEQ2.SelectedIndex > g + 2)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WorkModeIsSentAndEveryPageFollows()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.MainOut
+                   f.MainWorkMode.SelectedIndex = 1
+                   Assert.Equal("8 214 1", Sent(f))
+                   Assert.Equal(1, f.SurWorkMode.SelectedIndex)
+                   Assert.Equal(1, f.RxBuf(667))
+                   f.MainWorkMode.SelectedIndex = 0
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AccessModesAskForThePasswordAndKeysChange()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.SysControl
+                   f.CustomerMode.PerformClick()
+                   Assert.Equal("8 219 1", Sent(f))
+                   Assert.False(f.MusicGrp.Enabled)
+                   Ui.Answer(Sub(d)
+                                 CType(d, KeySureDialog).PasswordTextBox.Text = "999999"
+                                 CType(d, KeySureDialog).OK.PerformClick()
+                             End Sub)
+                   f.AdminMode.PerformClick()
+                   Assert.False(f.MusicGrp.Enabled)
+                   Ui.Answer(Sub(d)
+                                 CType(d, KeySureDialog).PasswordTextBox.Text = Module1.UserKey
+                                 CType(d, KeySureDialog).OK.PerformClick()
+                             End Sub)
+                   f.UserMode.PerformClick()
+                   Assert.Equal("8 219 0", Sent(f))
+                   Assert.True(f.MusicGrp.Enabled)
+                   Assert.False(f.MainLimGrp.Enabled)
+                   f.OldKey.Text = Module1.UserKey : f.NewKey.Text = "1234" : f.NewKeySure.Text = "1234"
+                   f.ModifyKeySure.PerformClick()
+                   Assert.Equal("8 215 17185", Sent(f))
+                   Assert.Equal("1234", Module1.UserKey)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnitPresetsAreSavedRecalledBootedAndDeleted()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.SysControl
+                   f.ListView2.Items(2).Selected = True
+                   f.PresetNoTextBox.Text = "3" : f.PresetTextBox.Text = "Party"
+                   f.SavePreset.PerformClick()
+                   Assert.Equal("8 220 2", Sent(f))
+                   f.RecallPreset.PerformClick()
+                   ' Recall reloads the unit's image over USB: the name came back from the unit.
+                   Assert.Equal("Party", f.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("Boot call", f.ListView2.Items(2).SubItems(2).Text)
+                   f.ListView2.Items(2).Selected = True
+                   f.PresetNoTextBox.Text = "3"
+                   f.DeleteDevicePreset.PerformClick()
+                   Assert.Equal("", f.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("Boot call", f.ListView2.Items(14).SubItems(2).Text)
+                   Assert.Equal("8 233 14", Sent(f))
+                   f.PresetNoTextBox.Text = "14"
+                   f.DeleteDevicePreset.PerformClick()
+                   Assert.Contains("14 is the default factory data group cannot be deleted！", Ui.Messages)
                    f.Close()
                End Sub)
     End Sub
