@@ -133,7 +133,9 @@ Partial Public Class C6PROForm
         ' Closing the form (also when MainForm shows another model) stops its timers.
         AddHandler Me.FormClosing, AddressOf C8FormClose
 
-        ' The PC presets live in DefaultPath; nothing else makes the folder.
+        ' The PC presets live in DefaultPath; nothing else makes the folder. Its full form is the
+        ' same on Windows and turns the "\" into the "/" of a system that separates with it.
+        DefaultPath = IO.Path.GetFullPath(DefaultPath)
         IO.Directory.CreateDirectory(DefaultPath)
         ListViewShow()
 

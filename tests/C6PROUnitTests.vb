@@ -24,6 +24,15 @@ Public Class C6PROUnitTests
         Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
     End Function
 
+    ''' <summary>Answers the next file dialog with this path, as a user types it and presses Save/Open.</summary>
+    Private Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal path As String)
+        Ui.Answer(Sub(d)
+                      Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
+                      CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                  End Sub)
+    End Sub
+
     Private Shared Function Title() As String
         Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
     End Function
@@ -236,6 +245,86 @@ Public Class C6PROUnitTests
                    f.PresetNoTextBox.Text = "14"
                    f.DeleteDevicePreset.PerformClick()
                    Assert.Contains("14 is the default factory data group cannot be deleted！", Ui.Messages)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PcPresetsAreSavedRecalledAndDeletedInDefaultPath()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.SysControl
+                   Dim folder = f.DefaultPath
+                   ' The user goes to the preset folder in the dialog and types the name.
+                   f.SaveFileDialog1.InitialDirectory = folder
+                   AnswerFile(f.SaveFileDialog1, "one.lc")
+                   f.SaveParaToPC.PerformClick()
+                   Dim row = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text.EndsWith("one.lc"))
+                   row.Selected = True
+                   f.RxBuf(668) = 99
+                   f.RecallPresetFromPc.PerformClick()
+                   Assert.Equal(0, f.RxBuf(668))
+                   Assert.Equal("8 214 0", Sent(f))
+                   f.DeletePreset.PerformClick()
+                   Assert.False(IO.File.Exists(IO.Path.Combine(folder, "one.lc")))
+                   ' All presets: one named preset on the unit goes to the .lcAll file and back.
+                   f.ListView2.Items(4).Selected = True
+                   f.PresetNoTextBox.Text = "5" : f.PresetTextBox.Text = "Five"
+                   f.SavePreset.PerformClick()
+                   AnswerFile(f.SaveFileDialog1, "all.lcAll")
+                   f.SaveAllPresetToPc.PerformClick()
+                   Dim lines = IO.File.ReadAllLines(IO.Path.Combine(folder, "all.lcAll"))
+                   Assert.Equal("4", lines(0))
+                   f.ListView3.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text.EndsWith("all.lcAll")).Selected = True
+                   f.RecallAllPreset.PerformClick()
+                   Assert.Equal("8 220 4", Sent(f))
+                   f.DeleteAllPreset.PerformClick()
+                   Assert.Equal(0, f.ListView3.Items.Count)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutEqLabelAndEnglishCaptions()
+        Ui.Run(Sub()
+                   Dim f = C6PROFormTests.OpenC6PRO()
+                   f.开启帮助ToolStripMenuItem.PerformClick()
+                   Assert.True(f.HelpTool.Active)
+                   f.关闭帮助ToolStripMenuItem.PerformClick()
+                   Assert.False(f.HelpTool.Active)
+                   Dim shown = False
+                   Ui.Answer(Sub(d)
+                                 shown = TypeOf d Is AboutBox1
+                                 d.Close()
+                             End Sub)
+                   f.关于ToolStripMenuItem.PerformClick()
+                   Assert.True(shown)
+                   f.Table.SelectedTab = f.CenOut
+                   Raise(f.CenEQ, "OnClick", EventArgs.Empty)
+                   Assert.True(WindowsApplication1.My.MyProject.Forms.Form2.Visible)
+                   WindowsApplication1.My.MyProject.Forms.Form2.Close()
+                   f.LangeugeChange(1)
+                   Assert.Equal("Connect", f.联机ToolStripMenuItem.Text)
+                   Assert.Equal("Disco", f.MainWorkMode.Items(1))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HotKeysF1ToF5FocusTheirVolumes()
+        Ui.Run(Sub()
+                   Dim f = C6PROFormTests.OpenC6PRO()
+                   Dim wndProc = GetType(C6PROForm).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Dim hotKey = Sub(id As Integer)
+                                    Dim m = Message.Create(f.Handle, C6PROForm.WM_HOTKEY, New IntPtr(id), IntPtr.Zero)
+                                    wndProc.Invoke(f, New Object() {m})
+                                    Application.DoEvents()
+                                End Sub
+                   hotKey(1)
+                   Assert.True(f.MicVolTrack.Focused)
+                   f.Table.SelectedTab = f.Echo
+                   hotKey(4)
+                   Assert.True(f.EchoDirectVolTrabar.Focused)
                    f.Close()
                End Sub)
     End Sub
