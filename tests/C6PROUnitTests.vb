@@ -69,6 +69,7 @@ Public Class C6PROUnitTests
                    f.WIFI联机.PerformClick()
                    Assert.True(Ui.WaitFor(Function() Title().Contains("WIFI Connect"), 10000), Title())
                    Assert.True(f.WiFiHeartBeatTimer.Enabled)
+                   Assert.True(Ui.WaitFor(Function() Sent(f) = "0 0 0", 6000))
                    f.Close()
                    Assert.False(f.WiFiHeartBeatTimer.Enabled)
                End Sub)
@@ -100,8 +101,11 @@ Public Class C6PROUnitTests
                    f.Table.SelectedTab = f.Music
                    f.MusicInput2.PerformClick()
                    Assert.Equal("7 70 1", Sent(f))
+                   f.Table.SelectedTab = f.Mic1
                    f.MicHpfTrabar.Value = 10
                    Assert.Equal("7 156 10", Sent(f))
+                   f.MicRatio.SelectedIndex = 20
+                   Assert.Equal("7 154 20", Sent(f))
                    f.Mic2EffVol.Value = 40
                    Assert.Equal("8 223 40", Sent(f))
                    f.EchoVolTrabar.Value = 55
@@ -237,6 +241,8 @@ Public Class C6PROUnitTests
                    Assert.Equal("Party", f.ListView2.Items(2).SubItems(1).Text)
                    Assert.Equal("Boot call", f.ListView2.Items(2).SubItems(2).Text)
                    f.ListView2.Items(2).Selected = True
+                   f.StartAtPreset.PerformClick()
+                   Assert.Equal("8 233 2", Sent(f))
                    f.PresetNoTextBox.Text = "3"
                    f.DeleteDevicePreset.PerformClick()
                    Assert.Equal("", f.ListView2.Items(2).SubItems(1).Text)
