@@ -101,6 +101,9 @@ Public Class C6PROUnitTests
                    f.Table.SelectedTab = f.Music
                    f.MusicInput2.PerformClick()
                    Assert.Equal("7 70 1", Sent(f))
+                   f.MusicBassLable.Text = "30"
+                   Raise(f.MusicBassLable, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal("8 254 30", Sent(f))
                    f.Table.SelectedTab = f.Mic1
                    f.MicHpfTrabar.Value = 10
                    Assert.Equal("7 156 10", Sent(f))
