@@ -22,6 +22,9 @@ Public Class C6PROFormTests
                    Assert.True(f.Visible)
                    Assert.Same(WindowsApplication1.My.MyProject.Forms.MainForm, f.MdiParent)
                    Assert.Equal(12, f.Table.TabCount)
+                   ' A block of the flow page opens its tab.
+                   GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.EffectLb2, New Object() {EventArgs.Empty})
+                   Assert.Same(f.Echo, f.Table.SelectedTab)
                    ' Mic1's page: its EQ graph and the limiter graph are drawn when the tab is shown.
                    f.Table.SelectedTab = f.Mic1
                    Assert.NotNull(f.MicPic.Image)
