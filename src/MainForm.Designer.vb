@@ -23,12 +23,15 @@ Partial Class MainForm
         Me.C8效果器 = New System.Windows.Forms.ToolStripMenuItem()
         Me.C6PRO效果器 = New System.Windows.Forms.ToolStripMenuItem()
         Me.C8PRO效果器 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.语言ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.中文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.英文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.机型选择ToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.机型选择ToolStripMenuItem, Me.语言ToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1284, 24)
@@ -66,6 +69,27 @@ Partial Class MainForm
         Me.C8PRO效果器.Size = New System.Drawing.Size(152, 22)
         Me.C8PRO效果器.Text = "C8PRO效果器"
         '
+        '语言ToolStripMenuItem
+        '
+        Me.语言ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.中文ToolStripMenuItem, Me.英文ToolStripMenuItem})
+        Me.语言ToolStripMenuItem.Name = "语言ToolStripMenuItem"
+        Me.语言ToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
+        Me.语言ToolStripMenuItem.Text = "语言"
+        '
+        '中文ToolStripMenuItem
+        '
+        Me.中文ToolStripMenuItem.Name = "中文ToolStripMenuItem"
+        Me.中文ToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
+        Me.中文ToolStripMenuItem.Tag = "0"
+        Me.中文ToolStripMenuItem.Text = "中文"
+        '
+        '英文ToolStripMenuItem
+        '
+        Me.英文ToolStripMenuItem.Name = "英文ToolStripMenuItem"
+        Me.英文ToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
+        Me.英文ToolStripMenuItem.Tag = "1"
+        Me.英文ToolStripMenuItem.Text = "英文"
+        '
         'MainForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -88,5 +112,8 @@ Partial Class MainForm
     Friend WithEvents C8效果器 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents C6PRO效果器 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents C8PRO效果器 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 语言ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 中文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 英文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -13,6 +13,14 @@ Public Class MainForm
         ModelForm.Show()
     End Sub
 
+    ''' <summary>
+    ''' Captions of the model form shown: 中文 (tag 0) leaves them as they are, 英文 (tag 1) gives
+    ''' the English ones (each form's LangeugeChange).
+    ''' </summary>
+    Private Sub Language_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中文ToolStripMenuItem.Click, 英文ToolStripMenuItem.Click
+        If Me.ActiveMdiChild IsNot Nothing Then CallByName(Me.ActiveMdiChild, "LangeugeChange", CallType.Method, CByte(sender.Tag))
+    End Sub
+
     Private Sub C6PRO效果器_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C6PRO效果器.Click
         ShowModelForm(C6PROForm)
     End Sub

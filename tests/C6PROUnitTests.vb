@@ -312,7 +312,7 @@ Public Class C6PROUnitTests
                    Raise(f.CenEQ, "OnClick", EventArgs.Empty)
                    Assert.True(WindowsApplication1.My.MyProject.Forms.Form2.Visible)
                    WindowsApplication1.My.MyProject.Forms.Form2.Close()
-                   f.LangeugeChange(1)
+                   WindowsApplication1.My.MyProject.Forms.MainForm.英文ToolStripMenuItem.PerformClick()
                    Assert.Equal("Connect", f.联机ToolStripMenuItem.Text)
                    Assert.Equal("Disco", f.MainWorkMode.Items(1))
                    f.Close()
