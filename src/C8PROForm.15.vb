@@ -309,7 +309,7 @@ Partial Public Class C8PROForm
         If uu = vbYes Then
             ' Deletes the file at the full path stored by ListViewShow, then rebuilds both lists.
             PresetFile = ListView1.Items(ListView1.SelectedItems(0).Index).SubItems(2).Text
-            File.Delete(PresetFile)
+            IO.File.Delete(PresetFile)
             ListViewShow()
         End If
     End Sub

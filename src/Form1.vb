@@ -101,7 +101,7 @@ Public Structure complex
                 FilePath = ListView3.Items(ListView3.SelectedItems.Item(0).Index).SubItems(2).Text
                 ' File.Delete does not throw when the file is already gone. The list is reloaded
                 ' either way.
-                File.Delete(FilePath)
+                IO.File.Delete(FilePath)
                 ListViewShow()
             End If
         End If

@@ -13,4 +13,8 @@ Public Class MainForm
         ModelForm.Show()
     End Sub
 
+    Private Sub C8PRO效果器_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C8PRO效果器.Click
+        ShowModelForm(C8PROForm)
+    End Sub
+
 End Class
