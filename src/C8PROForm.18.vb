@@ -68,8 +68,20 @@ Partial Public Class C8PROForm
         Next
         For i As Integer = 0 To LimiterThredholdArray.Count - 1
             For Each tb As DomainUpDown In {LimiterThredholdArray(i), LimiterAttTimeArray(i), LimiterDecTimeArray(i), LimiterRatioTimeArray(i), LimiterKneeTimeArray(i)}
+                tb.SelectedIndex = 0
                 AddHandler tb.SelectedItemChanged, AddressOf Limiter_Changed
             Next
+        Next
+        ' The lists the designer fills start at their first item, the high-pass filters at their
+        ' last (bypass), until the unit's image is loaded.
+        For Each ud As DomainUpDown In {EchoRepeatL, EchoRepeatR, EchoDelayL, EchoDelayR, EchoPreDelayL, EchoPreDelayR, RevPreDelay, RevTime, EchoLpf, RevLpf, SubLpf}
+            ud.SelectedIndex = 0
+        Next
+        For Each ud As DomainUpDown In {EchoHpf, RevHpf, MusicHpf, MainHpf, CenHpf, SurHpf, SubHpf, RecHpf}
+            ud.SelectedIndex = ud.Items.Count - 1
+        Next
+        For Each cb As ComboBox In {FeedBack, FeedBack2, MusicInputGain, MusicHpfSlope, MainHpfSlope, CenHpfSlope, SurHpfSlope, RecHpfSlope, SubHpfSlope, SubLpfSlope, SubHpfQ, SubLpfQ, MusicWorkMode, MainWorkMode, CenWorkMode, SubWorkMode, SurWorkMode}
+            cb.SelectedIndex = 0
         Next
         For Each cb As ComboBox In WorkModeArray
             AddHandler cb.SelectedIndexChanged, AddressOf WorkMode_SelectedIndexChanged

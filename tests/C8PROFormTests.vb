@@ -1,7 +1,6 @@
 Imports WindowsApplication1
 
 ''' <summary>C8PROForm as MainForm's C8PRO menu item opens it.</summary>
-<Trait("Model", "C8PRO")>
 Public Class C8PROFormTests
 
     Friend Shared ReadOnly Property UnitAddress As String
@@ -31,6 +30,7 @@ Public Class C8PROFormTests
                        f.Table.SelectedTab = page
                        Application.DoEvents()
                    Next
+                   Assert.Equal(10, f.PicArray.Count)
                    For Each pic As PictureBox In f.PicArray
                        Assert.NotNull(pic.Image)
                    Next
