@@ -205,7 +205,7 @@ Partial Public Class C8PROForm
         Else
             Rect(4).X = (RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 333 + 6) * 2 + 20
             Rect(4).Y = 125
-            tmp1 = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 332)
+            tmp1 = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 333)
             SetCrossOver(1, 1, tmp1, 1, 1, H, 4)
             EQno = 4
             CommandSend(7, 188, RevLpf.Items.Count - 1 - RevLpf.SelectedIndex)

@@ -64,7 +64,7 @@ Partial Public Class C8PROForm
             PresetStr = System.Text.Encoding.ASCII.GetBytes(PresetTextBox.Text)
             '第二步:
             '取每个字符的ASCII码存储到另一个byte数组中
-            For OffsetPreset = 0 To PresetStr.Length - 1
+            For OffsetPreset = 0 To Math.Min(PresetStr.Length, bb.Length) - 1
                 bb(OffsetPreset) = PresetStr(OffsetPreset)
             Next
             ' Unused and zero bytes become spaces (32), so a shorter name fully overwrites a

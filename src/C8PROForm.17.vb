@@ -443,8 +443,8 @@ Partial Public Class C8PROForm
             ' Presets with a blank name are left out of the file.
             If Trim(TempStr).Length = 0 Then Continue For
             SetTextDelegate = New SetTextCallback(AddressOf setText)
-            Dim textstr(0) As String
-            textstr(0) = "Saving device present " & i + 1 & " To the machine, please wait..."
+            Dim textstr As String
+            textstr = "Saving device present " & i + 1 & " To the machine, please wait..."
             Me.Invoke(SetTextDelegate, New Object() {textstr})
             Call CommandSend(&H8, &HDD, i) '调用出场预设
             ' Each non-empty preset blocks the form for at least 4s while the device switches to

@@ -292,4 +292,144 @@ Partial Public Class C8PROForm
         End If
         sender.forecolor = Color.Red
     End Sub
+
+    Private Sub MusicBassLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MusicBassLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(MusicBassLable.Text) Then
+                If MusicBassLable.Text >= 50 Then MusicBassLable.Text = N4
+                MusicBassTrabar.Value = MusicBassLable.Text
+            Else
+                MsgBox("请输入数字!")
+                MusicBassLable.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub PitchShiftLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles PitchShiftLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(PitchShiftLable.Text) Then
+                If PitchShiftLable.Text >= 5 Then
+                    PitchShiftLable.Text = 5
+                ElseIf PitchShiftLable.Text <= -5 Then
+                    PitchShiftLable.Text = -5
+                End If
+                ' The slider runs from 0 to 10 while the text runs from -5 to 5, so the text is
+                ' offset by 5. For example, -3 moves the slider to 2.
+                PitchShift.Value = PitchShiftLable.Text + 5
+            Else
+                MsgBox("请输入数字!")
+                PitchShiftLable.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub MicEffVolLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MicEffVolLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(MicEffVolLable.Text) Then
+                If MicEffVolLable.Text >= 100 Then MicEffVolLable.Text = 100
+                MicEffVol.Value = MicEffVolLable.Text
+            Else
+                MsgBox("请输入数字!")
+                MicEffVolLable.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub Mic2EffVolLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Mic2EffVolLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(Mic2EffVolLable.Text) Then
+                If Mic2EffVolLable.Text >= 100 Then Mic2EffVolLable.Text = 100
+                Mic2EffVol.Value = Mic2EffVolLable.Text
+            Else
+                MsgBox("请输入数字!")
+                Mic2EffVolLable.Text = ""
+            End If
+        End If
+    End Sub
+
+    Private Sub MicHpfLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MicHpfLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+
+            Dim Lable_Value1 As String
+            Dim Freq As Single, diff As Double
+            Dim i, index As Integer
+            Lable_Value1 = LCase(MicHpfLable.Text)
+
+            If Strings.Right(Lable_Value1, 2) = "hz" Then
+                Lable_Value1 = Strings.Left(Lable_Value1, Lable_Value1.Length - 2)
+            End If
+            ' An input of 0 (or "0Hz") puts the slider at 0 and leaves the typed text as it is,
+            ' without a table lookup.
+            If Lable_Value1 = 0 Then
+                MicHpfTrabar.Value = 0
+                Exit Sub
+            End If
+
+            diff = 100000
+            index = 0
+
+
+            ' Slider position i stands for FreqTable(i + 34), so only entries 34 to 239 (206
+            ' values) can be matched. Position 0 is FreqTable(34).
+            For i = 0 To 205
+                Freq = FreqTable(i + 34)
+                Dim diff_tmp As Double = 0
+                diff_tmp = Math.Abs(Lable_Value1 - Freq)
+                ' Using <= means that on a tie the later, higher table entry wins.
+                If diff_tmp <= diff Then
+                    diff = diff_tmp
+                    index = i
+                End If
+            Next
+            MicHpfTrabar.Value = index
+
+
+            ' The text is rewritten to the matched table value so that the label and slider agree.
+            MicHpfLable.Text = FreqTable(index + 34) & "Hz"
+        End If
+    End Sub
+
+    Private Sub Mic2HpfLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Mic2HpfLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            Dim Freq As Single, diff As Double
+            Dim i, index As Integer
+            Dim Lable_Value1 As String
+
+            Lable_Value1 = LCase(Mic2HpfLable.Text)
+            If Strings.Right(Lable_Value1, 2) = "hz" Then
+                Lable_Value1 = Strings.Left(Lable_Value1, Lable_Value1.Length - 2)
+            End If
+            If Lable_Value1 = 0 Then
+                Mic2HpfTrabar.Value = 0
+                Exit Sub
+            End If
+            diff = 100000
+            index = 0
+            ' Same mapping as the first microphone: position i stands for FreqTable(i + 34).
+            For i = 0 To 205
+                Freq = FreqTable(i + 34)
+                Dim diff_tmp As Double = 0
+                diff_tmp = Math.Abs(Lable_Value1 - Freq)
+                If diff_tmp <= diff Then
+                    diff = diff_tmp
+                    index = i
+                End If
+            Next
+            Mic2HpfTrabar.Value = index
+
+            Mic2HpfLable.Text = FreqTable(index + 34) & "Hz"
+        End If
+    End Sub
+
+    Private Sub MicBassLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MicBassLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(MicBassLable.Text) Then
+                If MicBassLable.Text >= 50 Then MicBassLable.Text = N4
+                MicBassTrabar.Value = MicBassLable.Text
+            Else
+                MsgBox("请输入数字!")
+                MicBassLable.Text = ""
+            End If
+        End If
+    End Sub
 End Class

@@ -1077,7 +1077,7 @@ Partial Public Class C8PROForm
         Else
             HelpTool.SetToolTip(RevDirectVolPhase, "现在是正相位，跟原信号没有相位差")
         End If
-        CommandSend(8, &HE, RxBuf(242))
+        CommandSend(8, N2, RxBuf(242))
 
         If RxBuf(243) <= RevHpf.Items.Count - 1 Then
             RevHpf.SelectedIndex = RevHpf.Items.Count - 1 - RxBuf(243)

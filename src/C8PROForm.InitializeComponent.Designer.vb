@@ -1644,12 +1644,12 @@ Partial Class C8PROForm
         Me.Label21.Text = "Others"
         Me.MicHpfTrabar.Location = New Point(418, 20)
         Me.MicHpfTrabar.Name = "MicHpfTrabar"
-        Me.MicHpfTrabar.Maximum = 200
+        Me.MicHpfTrabar.Maximum = 205
         Me.MicHpfTrabar.Size = New Size(160, 45)
         Me.MicHpfTrabar.TabIndex = 5
         Me.MicBassTrabar.Location = New Point(584, 20)
         Me.MicBassTrabar.Name = "MicBassTrabar"
-        Me.MicBassTrabar.Maximum = 30
+        Me.MicBassTrabar.Maximum = 50
         Me.MicBassTrabar.Size = New Size(160, 45)
         Me.MicBassTrabar.TabIndex = 6
         Me.MicLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicLimiterPic, Me.Label18, Me.Label17, Me.Label16, Me.Label23, Me.Label15, Me.Label221, Me.MicKnee, Me.MicRatio, Me.MicDecTime, Me.MicAttTime, Me.MicThreshold})
@@ -2068,12 +2068,12 @@ Partial Class C8PROForm
         Me.FeedBack2.TabIndex = 3
         Me.Mic2HpfTrabar.Location = New Point(8, 392)
         Me.Mic2HpfTrabar.Name = "Mic2HpfTrabar"
-        Me.Mic2HpfTrabar.Maximum = 200
+        Me.Mic2HpfTrabar.Maximum = 205
         Me.Mic2HpfTrabar.Size = New Size(160, 45)
         Me.Mic2HpfTrabar.TabIndex = 4
         Me.Mic2BassTrabar.Location = New Point(174, 392)
         Me.Mic2BassTrabar.Name = "Mic2BassTrabar"
-        Me.Mic2BassTrabar.Maximum = 30
+        Me.Mic2BassTrabar.Maximum = 50
         Me.Mic2BassTrabar.Size = New Size(160, 45)
         Me.Mic2BassTrabar.TabIndex = 5
         Me.Mic2LimiterPic.Location = New Point(8, 20)
@@ -5112,7 +5112,7 @@ Partial Class C8PROForm
         Me.Label3.Text = "Bass incentive"
         Me.MusicBassTrabar.Location = New Point(728, 633)
         Me.MusicBassTrabar.Name = "MusicBassTrabar"
-        Me.MusicBassTrabar.Maximum = 30
+        Me.MusicBassTrabar.Maximum = 50
         Me.MusicBassTrabar.Size = New Size(160, 45)
         Me.MusicBassTrabar.TabIndex = 21
         Me.MusicWkMd.Location = New Point(894, 633)
