@@ -115,6 +115,13 @@ Partial Public Class C8PROForm
         IO.Directory.CreateDirectory(DefaultPath)
         ListViewShow()
 
+        ' The EQ and limiter handles are 10x10 boxes around the points the code moves.
+        For i As Integer = 0 To Rect.Length - 1
+            Rect(i).Size = New Size(10, 10)
+        Next
+        LimRect(0).Size = New Size(10, 10)
+        LimRect(1).Size = New Size(10, 10)
+
         ' F1-F5: ids 0-4 of WndProc.
         For i As Integer = 0 To 4
             RegisterHotKey(Me.Handle, i, 0, Keys.F1 + i)

@@ -32,6 +32,7 @@ Partial Public Class C8PROForm
         ' This must stay ahead of s.Close() because after that point there is no Wi-Fi link left
         ' to carry it.
         CommandSend(&H2, &HCC, &HDDEE)
+        C8FormClose()
 
         ' The socket is closed and the thread aborted only when the Wi-Fi link is up. The flag is
         ' cleared first, so a second pass through here skips the close.

@@ -1253,63 +1253,63 @@ Partial Class C8PROForm
         Me.FlowPic.Size = New Size(1262, 786)
         Me.FlowPic.TabIndex = 0
         Me.FlowPic.Text = "流程图"
-        Me.Music.Controls.AddRange(New System.Windows.Forms.Control() {Me.MusicPic, Me.MusicGrp, Me.GroupBox7, Me.GroupBox6, Me.MusicInput3, Me.FirEQReset, Me.FirGain, Me.FirEnd, Me.FirStart, Me.FirHigh, Me.FirMidHigh, Me.FirMidLow, Me.FirLow, Me.MusicEQ, Me.MusicType, Me.MusicQ, Me.MusicGain, Me.MusicFreq, Me.GroupBox14, Me.GroupBox31, Me.MusicBassLable, Me.MusicBassTrabar, Me.MusicWkMd, Me.MusicInGain, Me.MusicInSel, Me.MusicInput1, Me.MusicInput2, Me.MusicInputGain, Me.MusicWorkMode, Me.MusicHpf, Me.MusicHpfSlope, Me.PitchShiftLable, Me.PitchShift})
+        Me.Music.Controls.AddRange(New System.Windows.Forms.Control() {Me.MusicGrp})
         Me.Music.AutoScroll = True
         Me.Music.Location = New Point(4, 22)
         Me.Music.Name = "Music"
         Me.Music.Size = New Size(1262, 786)
         Me.Music.TabIndex = 1
         Me.Music.Text = "音乐"
-        Me.Mic1.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicGrp, Me.GroupBox36, Me.MicLimGrp, Me.GroupBox38, Me.MicEQ, Me.MicBassLable, Me.MicHpfLable, Me.GroupBox1, Me.MicEffVolLable, Me.MicEffVol})
+        Me.Mic1.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicGrp})
         Me.Mic1.AutoScroll = True
         Me.Mic1.Location = New Point(4, 22)
         Me.Mic1.Name = "Mic1"
         Me.Mic1.Size = New Size(1262, 786)
         Me.Mic1.TabIndex = 2
         Me.Mic1.Text = "话筒1"
-        Me.MIC22.Controls.AddRange(New System.Windows.Forms.Control() {Me.Mic2Pic, Me.Mic2BassLable, Me.Mic2HpfLable, Me.FeedBack2, Me.Mic2HpfTrabar, Me.Mic2BassTrabar, Me.Mic2ResetEQ, Me.Mic2BypassEQ, Me.Mic2Grp, Me.GroupBox18, Me.Mic2LimGrp, Me.GroupBox22, Me.Panel2, Me.Mic2EffVolLable, Me.Mic2EffVol})
+        Me.MIC22.Controls.AddRange(New System.Windows.Forms.Control() {Me.Mic2Grp})
         Me.MIC22.AutoScroll = True
         Me.MIC22.Location = New Point(4, 22)
         Me.MIC22.Name = "MIC22"
         Me.MIC22.Size = New Size(1262, 786)
         Me.MIC22.TabIndex = 3
         Me.MIC22.Text = "话筒2"
-        Me.Echo.Controls.AddRange(New System.Windows.Forms.Control() {Me.EffectGrp, Me.GroupBox3, Me.GroupBox5, Me.GroupBox4, Me.EchoVolLable, Me.GroupBox8, Me.EchoDirectVolLable, Me.EchoDirectVolTrabar, Me.EchoDirectVolPhase, Me.EchoPic, Me.ShapeContainer1})
+        Me.Echo.Controls.AddRange(New System.Windows.Forms.Control() {Me.EffectGrp, Me.ShapeContainer1})
         Me.Echo.AutoScroll = True
         Me.Echo.Location = New Point(4, 22)
         Me.Echo.Name = "Echo"
         Me.Echo.Size = New Size(1262, 786)
         Me.Echo.TabIndex = 4
         Me.Echo.Text = "回声"
-        Me.Rev.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox10, Me.RevGrp, Me.GroupBox27, Me.GroupBox29})
+        Me.Rev.Controls.AddRange(New System.Windows.Forms.Control() {Me.RevGrp})
         Me.Rev.AutoScroll = True
         Me.Rev.Location = New Point(4, 22)
         Me.Rev.Name = "Rev"
         Me.Rev.Size = New Size(1262, 786)
         Me.Rev.TabIndex = 5
         Me.Rev.Text = "混响"
-        Me.MainOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.MainGrp, Me.GroupBox9, Me.MainLimGrp, Me.GroupBox11, Me.MainEchoVolLable, Me.MainRevVolLable, Me.MainMicVolLable, Me.MainMusicVolLable, Me.GroupBox12})
+        Me.MainOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.MainGrp})
         Me.MainOut.AutoScroll = True
         Me.MainOut.Location = New Point(4, 22)
         Me.MainOut.Name = "MainOut"
         Me.MainOut.Size = New Size(1262, 786)
         Me.MainOut.TabIndex = 6
         Me.MainOut.Text = "主输出"
-        Me.CenOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.CenGrp, Me.GroupBox13, Me.CenLimGrp, Me.GroupBox15, Me.CenMusicVolLable, Me.CenMicVolLable, Me.CenEchoVolLable, Me.CenRevVolLable})
+        Me.CenOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.CenGrp})
         Me.CenOut.AutoScroll = True
         Me.CenOut.Location = New Point(4, 22)
         Me.CenOut.Name = "CenOut"
         Me.CenOut.Size = New Size(1262, 786)
         Me.CenOut.TabIndex = 7
         Me.CenOut.Text = "中置"
-        Me.SubOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubGrp, Me.GroupBox17, Me.SubLimGrp, Me.GroupBox19, Me.SubMusicVolLable, Me.SubMicVolLable})
+        Me.SubOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubGrp})
         Me.SubOut.AutoScroll = True
         Me.SubOut.Location = New Point(4, 22)
         Me.SubOut.Name = "SubOut"
         Me.SubOut.Size = New Size(1262, 786)
         Me.SubOut.TabIndex = 8
         Me.SubOut.Text = "低音"
-        Me.SurOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.SurGrp, Me.GroupBox21, Me.SurLimGrp, Me.GroupBox23})
+        Me.SurOut.Controls.AddRange(New System.Windows.Forms.Control() {Me.SurGrp})
         Me.SurOut.AutoScroll = True
         Me.SurOut.Location = New Point(4, 22)
         Me.SurOut.Name = "SurOut"
@@ -1330,7 +1330,7 @@ Partial Class C8PROForm
         Me.SysControl.Size = New Size(1262, 786)
         Me.SysControl.TabIndex = 11
         Me.SysControl.Text = "系统"
-        Me.MusicPic.Location = New Point(8, 6)
+        Me.MusicPic.Location = New Point(8, 20)
         Me.MusicPic.Name = "MusicPic"
         Me.MusicPic.Size = New Size(900, 380)
         Me.MusicPic.BackColor = System.Drawing.Color.Black
@@ -1339,27 +1339,27 @@ Partial Class C8PROForm
         Me.SubQEQ2.Name = "SubQEQ2"
         Me.SubQEQ2.Size = New Size(80, 21)
         Me.SubQEQ2.TabIndex = 0
-        Me.MusicGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MusicBypassEQ, Me.MusicResetEQ})
-        Me.MusicGrp.Location = New Point(914, 6)
+        Me.MusicGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MusicPic, Me.MusicBypassEQ, Me.MusicResetEQ, Me.GroupBox7, Me.GroupBox6, Me.MusicInput3, Me.FirEQReset, Me.FirGain, Me.FirEnd, Me.FirStart, Me.FirHigh, Me.FirMidHigh, Me.FirMidLow, Me.FirLow, Me.MusicEQ, Me.MusicType, Me.MusicQ, Me.MusicGain, Me.MusicFreq, Me.GroupBox14, Me.GroupBox31, Me.MusicBassLable, Me.MusicBassTrabar, Me.MusicWkMd, Me.MusicInGain, Me.MusicInSel, Me.MusicInput1, Me.MusicInput2, Me.MusicInputGain, Me.MusicWorkMode, Me.MusicHpf, Me.MusicHpfSlope, Me.PitchShiftLable, Me.PitchShift})
+        Me.MusicGrp.Location = New Point(8, 6)
         Me.MusicGrp.Name = "MusicGrp"
-        Me.MusicGrp.Size = New Size(288, 53)
-        Me.MusicGrp.TabIndex = 1
+        Me.MusicGrp.Size = New Size(1215, 756)
+        Me.MusicGrp.TabIndex = 0
         Me.MusicGrp.Text = "MusicGrp"
-        Me.MusicBypassEQ.Location = New Point(8, 20)
+        Me.MusicBypassEQ.Location = New Point(914, 20)
         Me.MusicBypassEQ.Name = "MusicBypassEQ"
         Me.MusicBypassEQ.Size = New Size(136, 25)
-        Me.MusicBypassEQ.TabIndex = 0
+        Me.MusicBypassEQ.TabIndex = 1
         Me.MusicBypassEQ.Text = "Bypass music EQ"
-        Me.MusicResetEQ.Location = New Point(150, 20)
+        Me.MusicResetEQ.Location = New Point(1056, 20)
         Me.MusicResetEQ.Name = "MusicResetEQ"
         Me.MusicResetEQ.Size = New Size(128, 25)
-        Me.MusicResetEQ.TabIndex = 1
+        Me.MusicResetEQ.TabIndex = 2
         Me.MusicResetEQ.Text = "Reset music EQ"
         Me.GroupBox7.Controls.AddRange(New System.Windows.Forms.Control() {Me.FirHighGain, Me.DomainUpDown14, Me.FirHighStartFreq, Me.FirMidHighGain, Me.FirMidHighEndFreq, Me.FirMidHighStartFreq, Me.FirMidlowGain, Me.FirLowGain, Me.FirMidlowEndfreq, Me.FirLowEndfreq, Me.FirMidlowStartfreq, Me.DomainUpDown11})
-        Me.GroupBox7.Location = New Point(8, 392)
+        Me.GroupBox7.Location = New Point(8, 406)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New Size(1044, 49)
-        Me.GroupBox7.TabIndex = 2
+        Me.GroupBox7.TabIndex = 3
         Me.GroupBox7.Text = "GroupBox7"
         Me.FirHighGain.Location = New Point(8, 20)
         Me.FirHighGain.Name = "FirHighGain"
@@ -1410,10 +1410,10 @@ Partial Class C8PROForm
         Me.DomainUpDown11.Size = New Size(80, 21)
         Me.DomainUpDown11.TabIndex = 11
         Me.GroupBox6.Controls.AddRange(New System.Windows.Forms.Control() {Me.MusicBypassEQ7, Me.MusicBypassEQ6, Me.MusicBypassEQ5, Me.MusicBypassEQ4, Me.MusicBypassEQ3, Me.MusicBypassEQ2, Me.MusicBypassEQ1, Me.Label200, Me.Label11, Me.Label10, Me.Label8, Me.Label7, Me.Label6, Me.Label5, Me.MusicFreqEQ1, Me.MusicFreqEQ2, Me.MusicTypeEQ7, Me.MusicTypeEQ5, Me.MusicQEQ7, Me.MusicQEQ5, Me.MusicGainEQ1, Me.MusicGainEQ7, Me.MusicGainEQ5, Me.MusicFreqEQ7, Me.MusicTypeEQ6, Me.MusicFreqEQ5, Me.MusicQEQ6, Me.MusicTypeEQ4, Me.MusicFreqEQ3, Me.MusicQEQ4, Me.MusicTypeEQ1, Me.MusicFreqEQ6, Me.MusicQEQ1, Me.MusicTypeEQ3, Me.MusicFreqEQ4, Me.MusicQEQ3, Me.MusicGainEQ6, Me.MusicGainEQ4, Me.MusicTypeEQ2, Me.MusicQEQ2, Me.Label9, Me.MusicGainEQ3, Me.MusicGainEQ2})
-        Me.GroupBox6.Location = New Point(8, 447)
+        Me.GroupBox6.Location = New Point(8, 461)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New Size(600, 180)
-        Me.GroupBox6.TabIndex = 3
+        Me.GroupBox6.TabIndex = 4
         Me.GroupBox6.Text = "GroupBox6"
         Me.MusicBypassEQ7.Location = New Point(512, 124)
         Me.MusicBypassEQ7.Name = "MusicBypassEQ7"
@@ -1594,10 +1594,10 @@ Partial Class C8PROForm
         Me.MusicGainEQ2.Name = "MusicGainEQ2"
         Me.MusicGainEQ2.Size = New Size(80, 21)
         Me.MusicGainEQ2.TabIndex = 42
-        Me.MicGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicBypassEQ, Me.MicResetEQ, Me.MicPic})
+        Me.MicGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicBypassEQ, Me.MicResetEQ, Me.MicPic, Me.GroupBox36, Me.MicLimGrp, Me.GroupBox38, Me.MicEQ, Me.MicBassLable, Me.MicHpfLable, Me.GroupBox1, Me.MicEffVolLable, Me.MicEffVol})
         Me.MicGrp.Location = New Point(8, 6)
         Me.MicGrp.Name = "MicGrp"
-        Me.MicGrp.Size = New Size(1162, 408)
+        Me.MicGrp.Size = New Size(1290, 898)
         Me.MicGrp.TabIndex = 0
         Me.MicGrp.Text = "MicGrp"
         Me.MicBypassEQ.Location = New Point(914, 20)
@@ -1616,10 +1616,10 @@ Partial Class C8PROForm
         Me.MicPic.BackColor = System.Drawing.Color.Black
         Me.MicPic.TabIndex = 2
         Me.GroupBox36.Controls.AddRange(New System.Windows.Forms.Control() {Me.FeedBack, Me.Label20, Me.Label19, Me.Label220, Me.Label21, Me.MicHpfTrabar, Me.MicBassTrabar})
-        Me.GroupBox36.Location = New Point(8, 420)
+        Me.GroupBox36.Location = New Point(8, 406)
         Me.GroupBox36.Name = "GroupBox36"
         Me.GroupBox36.Size = New Size(754, 73)
-        Me.GroupBox36.TabIndex = 1
+        Me.GroupBox36.TabIndex = 3
         Me.GroupBox36.Text = "GroupBox36"
         Me.FeedBack.Items.AddRange(New Object() {"Off", "1", "2", "3"})
         Me.FeedBack.Location = New Point(8, 20)
@@ -1653,10 +1653,10 @@ Partial Class C8PROForm
         Me.MicBassTrabar.Size = New Size(160, 45)
         Me.MicBassTrabar.TabIndex = 6
         Me.MicLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicLimiterPic, Me.Label18, Me.Label17, Me.Label16, Me.Label23, Me.Label15, Me.Label221, Me.MicKnee, Me.MicRatio, Me.MicDecTime, Me.MicAttTime, Me.MicThreshold})
-        Me.MicLimGrp.Location = New Point(8, 499)
+        Me.MicLimGrp.Location = New Point(8, 485)
         Me.MicLimGrp.Name = "MicLimGrp"
         Me.MicLimGrp.Size = New Size(976, 163)
-        Me.MicLimGrp.TabIndex = 2
+        Me.MicLimGrp.TabIndex = 4
         Me.MicLimGrp.Text = "MicLimGrp"
         Me.MicLimiterPic.Location = New Point(8, 20)
         Me.MicLimiterPic.Name = "MicLimiterPic"
@@ -1712,10 +1712,10 @@ Partial Class C8PROForm
         Me.MicAttTime.Tag = 1
         Me.MicAttTime.TabIndex = 1
         Me.GroupBox38.Controls.AddRange(New System.Windows.Forms.Control() {Me.MicBypassEQ7, Me.MicBypassEQ6, Me.MicBypassEQ5, Me.MicBypassEQ4, Me.MicBypassEQ3, Me.Label189, Me.Label191, Me.Label197, Me.Label198, Me.MicGainEQ7, Me.MicBypassEQ15, Me.MicBypassEQ14, Me.MicBypassEQ13, Me.MicBypassEQ12, Me.MicBypassEQ11, Me.MicBypassEQ10, Me.MicBypassEQ9, Me.MicBypassEQ8, Me.MicFreqEQ8, Me.MicFreqEQ9, Me.MicQEQ15, Me.MicQEQ14, Me.MicQEQ12, Me.MicGainEQ8, Me.MicGainEQ15, Me.MicGainEQ14, Me.MicGainEQ12, Me.MicFreqEQ15, Me.MicFreqEQ14, Me.MicFreqEQ12, Me.MicQEQ13, Me.MicFreqEQ10, Me.MicQEQ11, Me.MicFreqEQ13, Me.MicQEQ8, Me.MicFreqEQ11, Me.MicQEQ10, Me.MicGainEQ13, Me.MicGainEQ11, Me.MicQEQ9, Me.MicGainEQ10, Me.MicGainEQ9, Me.MicBypassEQ2, Me.MicBypassEQ1, Me.MicFreqEQ1, Me.MicFreqEQ2, Me.MicTypeEQ7, Me.MicQEQ7, Me.MicTypeEQ5, Me.MicQEQ5, Me.MicGainEQ1, Me.MicGainEQ5, Me.MicFreqEQ7, Me.MicFreqEQ5, Me.MicTypeEQ6, Me.MicQEQ6, Me.MicFreqEQ3, Me.MicTypeEQ4, Me.MicQEQ4, Me.MicTypeEQ1, Me.MicFreqEQ6, Me.MicQEQ1, Me.MicTypeEQ3, Me.MicFreqEQ4, Me.MicQEQ3, Me.MicGainEQ6, Me.MicGainEQ4, Me.MicTypeEQ2, Me.MicQEQ2, Me.MicGainEQ3, Me.MicGainEQ2, Me.MicTypeEQ15, Me.MicTypeEQ14, Me.MicTypeEQ12, Me.MicTypeEQ13, Me.MicTypeEQ11, Me.MicTypeEQ8, Me.MicTypeEQ10, Me.MicTypeEQ9})
-        Me.GroupBox38.Location = New Point(8, 668)
+        Me.GroupBox38.Location = New Point(8, 654)
         Me.GroupBox38.Name = "GroupBox38"
         Me.GroupBox38.Size = New Size(1272, 180)
-        Me.GroupBox38.TabIndex = 3
+        Me.GroupBox38.TabIndex = 5
         Me.GroupBox38.Text = "GroupBox38"
         Me.MicBypassEQ7.Location = New Point(512, 124)
         Me.MicBypassEQ7.Name = "MicBypassEQ7"
@@ -2048,30 +2048,30 @@ Partial Class C8PROForm
         Me.Mic2GainEQ2.Name = "Mic2GainEQ2"
         Me.Mic2GainEQ2.Size = New Size(80, 21)
         Me.Mic2GainEQ2.TabIndex = 69
-        Me.Mic2Pic.Location = New Point(8, 6)
+        Me.Mic2Pic.Location = New Point(8, 20)
         Me.Mic2Pic.Name = "Mic2Pic"
         Me.Mic2Pic.Size = New Size(900, 380)
         Me.Mic2Pic.BackColor = System.Drawing.Color.Black
         Me.Mic2Pic.TabIndex = 0
-        Me.Mic2BassLable.Location = New Point(914, 6)
+        Me.Mic2BassLable.Location = New Point(914, 20)
         Me.Mic2BassLable.Name = "Mic2BassLable"
         Me.Mic2BassLable.Size = New Size(60, 21)
         Me.Mic2BassLable.TabIndex = 1
-        Me.Mic2HpfLable.Location = New Point(980, 6)
+        Me.Mic2HpfLable.Location = New Point(980, 20)
         Me.Mic2HpfLable.Name = "Mic2HpfLable"
         Me.Mic2HpfLable.Size = New Size(60, 21)
         Me.Mic2HpfLable.TabIndex = 2
         Me.FeedBack2.Items.AddRange(New Object() {"Off", "1", "2", "3"})
-        Me.FeedBack2.Location = New Point(1046, 6)
+        Me.FeedBack2.Location = New Point(1046, 20)
         Me.FeedBack2.Name = "FeedBack2"
         Me.FeedBack2.Size = New Size(110, 21)
         Me.FeedBack2.TabIndex = 3
-        Me.Mic2HpfTrabar.Location = New Point(8, 392)
+        Me.Mic2HpfTrabar.Location = New Point(8, 406)
         Me.Mic2HpfTrabar.Name = "Mic2HpfTrabar"
         Me.Mic2HpfTrabar.Maximum = 205
         Me.Mic2HpfTrabar.Size = New Size(160, 45)
         Me.Mic2HpfTrabar.TabIndex = 4
-        Me.Mic2BassTrabar.Location = New Point(174, 392)
+        Me.Mic2BassTrabar.Location = New Point(174, 406)
         Me.Mic2BassTrabar.Name = "Mic2BassTrabar"
         Me.Mic2BassTrabar.Maximum = 50
         Me.Mic2BassTrabar.Size = New Size(160, 45)
@@ -2111,12 +2111,12 @@ Partial Class C8PROForm
         Me.Mic2AttTime.Size = New Size(80, 21)
         Me.Mic2AttTime.Tag = 1
         Me.Mic2AttTime.TabIndex = 1
-        Me.Mic2ResetEQ.Location = New Point(340, 392)
+        Me.Mic2ResetEQ.Location = New Point(340, 406)
         Me.Mic2ResetEQ.Name = "Mic2ResetEQ"
         Me.Mic2ResetEQ.Size = New Size(112, 25)
         Me.Mic2ResetEQ.TabIndex = 6
         Me.Mic2ResetEQ.Text = "Reset Mic EQ"
-        Me.Mic2BypassEQ.Location = New Point(458, 392)
+        Me.Mic2BypassEQ.Location = New Point(458, 406)
         Me.Mic2BypassEQ.Name = "Mic2BypassEQ"
         Me.Mic2BypassEQ.Size = New Size(120, 25)
         Me.Mic2BypassEQ.TabIndex = 7
@@ -2382,11 +2382,11 @@ Partial Class C8PROForm
         Me.RecTrab.Maximum = 100
         Me.RecTrab.Size = New Size(160, 45)
         Me.RecTrab.TabIndex = 22
-        Me.MusicInput3.Location = New Point(614, 447)
+        Me.MusicInput3.Location = New Point(614, 461)
         Me.MusicInput3.Name = "MusicInput3"
         Me.MusicInput3.Size = New Size(80, 20)
         Me.MusicInput3.Tag = 2
-        Me.MusicInput3.TabIndex = 4
+        Me.MusicInput3.TabIndex = 5
         Me.MusicInput3.Text = "Input 3"
         Me.Label13.Location = New Point(8, 40)
         Me.Label13.Name = "Label13"
@@ -2572,10 +2572,10 @@ Partial Class C8PROForm
         Me.MicGainEQ9.Name = "MicGainEQ9"
         Me.MicGainEQ9.Size = New Size(80, 21)
         Me.MicGainEQ9.TabIndex = 41
-        Me.FirEQReset.Location = New Point(700, 447)
+        Me.FirEQReset.Location = New Point(700, 461)
         Me.FirEQReset.Name = "FirEQReset"
         Me.FirEQReset.Size = New Size(80, 25)
-        Me.FirEQReset.TabIndex = 5
+        Me.FirEQReset.TabIndex = 6
         Me.FirEQReset.Text = "Reset EQ"
         Me.Splitter1.Name = "Splitter1"
         Me.Splitter1.TabIndex = 0
@@ -2693,7 +2693,7 @@ Partial Class C8PROForm
         Me.Label228.Name = "Label228"
         Me.Label228.Size = New Size(64, 18)
         Me.Label228.Text = "Label228"
-        Me.MicEQ.Location = New Point(8, 854)
+        Me.MicEQ.Location = New Point(8, 840)
         Me.MicEQ.Name = "MicEQ"
         Me.MicEQ.Size = New Size(40, 18)
         Me.MicEQ.Text = "EQ"
@@ -2825,32 +2825,32 @@ Partial Class C8PROForm
         Me.MicGainEQ2.Name = "MicGainEQ2"
         Me.MicGainEQ2.Size = New Size(80, 21)
         Me.MicGainEQ2.TabIndex = 70
-        Me.EffectGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.EffectBypassEQ, Me.EffectResetEQ})
-        Me.EffectGrp.Location = New Point(224, 6)
+        Me.EffectGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.EffectBypassEQ, Me.EffectResetEQ, Me.GroupBox3, Me.GroupBox5, Me.GroupBox4, Me.EchoVolLable, Me.GroupBox8, Me.EchoDirectVolLable, Me.EchoDirectVolTrabar, Me.EchoDirectVolPhase, Me.EchoPic})
+        Me.EffectGrp.Location = New Point(8, 6)
         Me.EffectGrp.Name = "EffectGrp"
-        Me.EffectGrp.Size = New Size(272, 53)
+        Me.EffectGrp.Size = New Size(1217, 876)
         Me.EffectGrp.TabIndex = 0
         Me.EffectGrp.Text = "EffectGrp"
-        Me.EffectBypassEQ.Location = New Point(8, 20)
+        Me.EffectBypassEQ.Location = New Point(224, 20)
         Me.EffectBypassEQ.Name = "EffectBypassEQ"
         Me.EffectBypassEQ.Size = New Size(128, 25)
         Me.EffectBypassEQ.TabIndex = 0
         Me.EffectBypassEQ.Text = "Bypass Echo EQ"
-        Me.EffectResetEQ.Location = New Point(142, 20)
+        Me.EffectResetEQ.Location = New Point(358, 20)
         Me.EffectResetEQ.Name = "EffectResetEQ"
         Me.EffectResetEQ.Size = New Size(120, 25)
         Me.EffectResetEQ.TabIndex = 1
         Me.EffectResetEQ.Text = "Reset Echo EQ"
-        Me.GroupBox3.Location = New Point(502, 6)
+        Me.GroupBox3.Location = New Point(484, 20)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New Size(120, 50)
-        Me.GroupBox3.TabIndex = 1
+        Me.GroupBox3.TabIndex = 2
         Me.GroupBox3.Text = "GroupBox3"
         Me.GroupBox5.Controls.AddRange(New System.Windows.Forms.Control() {Me.EchoPhaseR, Me.EchoLRLock, Me.EchoPhaseL, Me.Label28, Me.Label29, Me.Label45, Me.Label37, Me.Label31, Me.Label32, Me.EchoPreDelayR, Me.EchoPreDelayL, Me.EchoDelayR, Me.EchoDelayL, Me.EchoRepeatR, Me.EchoRepeatL, Me.Label24, Me.EchoVolPhase, Me.Label35, Me.Label34, Me.Label33, Me.EchoLpf, Me.EchoHpf, Me.EchoVolTrabar})
-        Me.GroupBox5.Location = New Point(8, 122)
+        Me.GroupBox5.Location = New Point(8, 136)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New Size(1239, 104)
-        Me.GroupBox5.TabIndex = 2
+        Me.GroupBox5.Size = New Size(1169, 104)
+        Me.GroupBox5.TabIndex = 3
         Me.GroupBox5.Text = "GroupBox5"
         Me.EchoPhaseR.Location = New Point(8, 20)
         Me.EchoPhaseR.Name = "EchoPhaseR"
@@ -2935,36 +2935,36 @@ Partial Class C8PROForm
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New Size(64, 18)
         Me.Label35.Text = "Echo HPF"
-        Me.Label34.Location = New Point(1165, 20)
+        Me.Label34.Location = New Point(8, 51)
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New Size(64, 18)
         Me.Label34.Text = "Echo LPF"
-        Me.Label33.Location = New Point(8, 51)
+        Me.Label33.Location = New Point(78, 51)
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New Size(40, 18)
         Me.Label33.Text = "Echo"
         Me.EchoLpf.Items.AddRange(New Object() {"32kHz", "31.4kHz", "30.8kHz", "30.2kHz", "29.6kHz", "29.1kHz", "28.5kHz", "28kHz", "27.4kHz", "26.9kHz", "26.4kHz", "25.9kHz", "25.4kHz", "24.9kHz", "24.4kHz", "24kHz", "23.5kHz", "23.1kHz", "22.6kHz", "22.2kHz", "21.8kHz", "21.4kHz", "21kHz", "20.6kHz", "20.2kHz", "19.8kHz", "19.4kHz", "19kHz", "18.7kHz", "18.3kHz", "18kHz", "17.6kHz", "17.3kHz", "17kHz", "16.6kHz", "16.3kHz", "16kHz", "15.7kHz", "15.4kHz", "15.1kHz", "14.8kHz", "14.5kHz", "14.3kHz", "14kHz", "13.7kHz", "13.5kHz", "13.2kHz", "12.9kHz", "12.7kHz", "12.5kHz", "12.2kHz", "12kHz", "11.8kHz", "11.5kHz", "11.3kHz", "11.1kHz", "10.9kHz", "10.7kHz", "10.5kHz", "10.3kHz", "10.1kHz", "9.89kHz", "9.7kHz", "9.51kHz", "9.33kHz", "9.15kHz", "8.98kHz", "8.81kHz", "8.64kHz", "8.48kHz", "8.31kHz", "8.16kHz", "8kHz", "7.85kHz", "7.7kHz", "7.55kHz", "7.41kHz", "7.27kHz", "7.13kHz", "6.99kHz", "6.86kHz", "6.73kHz", "6.6kHz", "6.47kHz", "6.35kHz", "6.23kHz", "6.11kHz"})
-        Me.EchoLpf.Location = New Point(54, 51)
+        Me.EchoLpf.Location = New Point(124, 51)
         Me.EchoLpf.Name = "EchoLpf"
         Me.EchoLpf.Size = New Size(80, 21)
         Me.EchoLpf.Tag = 1
         Me.EchoLpf.TabIndex = 20
         Me.EchoHpf.Items.AddRange(New Object() {"1.02kHz", "1kHz", "981Hz", "962Hz", "944Hz", "926Hz", "908Hz", "891Hz", "874Hz", "857Hz", "841Hz", "825Hz", "809Hz", "794Hz", "779Hz", "764Hz", "749Hz", "735Hz", "721Hz", "707Hz", "694Hz", "680Hz", "667Hz", "655Hz", "642Hz", "630Hz", "618Hz", "606Hz", "595Hz", "583Hz", "572Hz", "561Hz", "551Hz", "540Hz", "530Hz", "520Hz", "510Hz", "500Hz", "490Hz", "481Hz", "472Hz", "463Hz", "454Hz", "445Hz", "437Hz", "429Hz", "420Hz", "412Hz", "405Hz", "397Hz", "389Hz", "382Hz", "375Hz", "367Hz", "360Hz", "354Hz", "347Hz", "340Hz", "334Hz", "327Hz", "321Hz", "315Hz", "309Hz", "303Hz", "297Hz", "292Hz", "286Hz", "281Hz", "275Hz", "270Hz", "265Hz", "260Hz", "255Hz", "250Hz", "245Hz", "241Hz", "236Hz", "231Hz", "227Hz", "223Hz", "218Hz", "214Hz", "210Hz", "206Hz", "202Hz", "198Hz", "195Hz", "191Hz", "187Hz", "184Hz", "180Hz", "177Hz", "173Hz", "170Hz", "167Hz", "164Hz", "161Hz", "157Hz", "154Hz", "152Hz", "149Hz", "146Hz", "143Hz", "140Hz", "138Hz", "135Hz", "132Hz", "130Hz", "127Hz", "125Hz", "123Hz", "120Hz", "118Hz", "116Hz", "114Hz", "111Hz", "109Hz", "107Hz", "105Hz", "103Hz", "101Hz", "99Hz", "97Hz", "95Hz", "94Hz", "91.9Hz", "90.1Hz", "88.4Hz", "86.7Hz", "85Hz", "83.4Hz", "81.8Hz", "80.3Hz", "78.7Hz", "77.2Hz", "75.8Hz", "74.3Hz", "72.9Hz", "71.5Hz", "70.2Hz", "68.8Hz", "67.5Hz", "66.2Hz", "65Hz", "63.7Hz", "62.5Hz", "61.3Hz", "60.1Hz", "59Hz", "57.9Hz", "56.8Hz", "55.7Hz", "54.6Hz", "53.6Hz", "52.6Hz", "51.6Hz", "50.6Hz", "49.6Hz", "48.7Hz", "47.7Hz", "46.8Hz", "45.9Hz", "45.1Hz", "44.2Hz", "43.4Hz", "42.5Hz", "41.7Hz", "40.9Hz", "40.1Hz", "39.4Hz", "38.6Hz", "37.9Hz", "37.2Hz", "36.5Hz", "35.8Hz", "35.1Hz", "34.4Hz", "33.8Hz", "33.1Hz", "32.5Hz", "31.9Hz", "31.3Hz", "30.7Hz", "30.1Hz", "29.5Hz", "28.9Hz", "28.4Hz", "27.8Hz", "27.3Hz", "26.8Hz", "26.3Hz", "25.8Hz", "25.3Hz", "24.8Hz", "24.3Hz", "23.9Hz", "23.4Hz", "23Hz", "22.5Hz", "22.1Hz", "21.7Hz", "21.3Hz", "20.9Hz", "20.5Hz", "20.1Hz", "19.7Hz"})
-        Me.EchoHpf.Location = New Point(140, 51)
+        Me.EchoHpf.Location = New Point(210, 51)
         Me.EchoHpf.Name = "EchoHpf"
         Me.EchoHpf.Size = New Size(80, 21)
         Me.EchoHpf.Tag = 0
         Me.EchoHpf.TabIndex = 21
-        Me.EchoVolTrabar.Location = New Point(226, 51)
+        Me.EchoVolTrabar.Location = New Point(296, 51)
         Me.EchoVolTrabar.Name = "EchoVolTrabar"
         Me.EchoVolTrabar.Maximum = 100
         Me.EchoVolTrabar.Size = New Size(160, 45)
         Me.EchoVolTrabar.TabIndex = 22
         Me.GroupBox4.Controls.AddRange(New System.Windows.Forms.Control() {Me.EffectBypassEQ3, Me.EffectBypassEQ2, Me.EffectBypassEQ1, Me.Label38, Me.Label39, Me.Label40, Me.EffectEQ, Me.EffectFreqEQ1, Me.EffectFreqEQ2, Me.EffectTypeEQ1, Me.EffectGainEQ1, Me.EffectFreqEQ3, Me.EffectQEQ1, Me.EffectQEQ3, Me.EffectTypeEQ3, Me.EffectTypeEQ2, Me.Label42, Me.Label43, Me.Label44, Me.Label134, Me.EffectQEQ2, Me.Label187, Me.EffectGainEQ3, Me.EffectGainEQ2, Me.EffectPic})
-        Me.GroupBox4.Location = New Point(8, 232)
+        Me.GroupBox4.Location = New Point(8, 246)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New Size(1245, 566)
-        Me.GroupBox4.TabIndex = 3
+        Me.GroupBox4.Size = New Size(1199, 566)
+        Me.GroupBox4.TabIndex = 4
         Me.GroupBox4.Text = "GroupBox4"
         Me.EffectBypassEQ3.Location = New Point(176, 124)
         Me.EffectBypassEQ3.Name = "EffectBypassEQ3"
@@ -3037,15 +3037,15 @@ Partial Class C8PROForm
         Me.Label42.Name = "Label42"
         Me.Label42.Size = New Size(40, 18)
         Me.Label42.Text = "Type"
-        Me.Label43.Location = New Point(1195, 154)
+        Me.Label43.Location = New Point(8, 540)
         Me.Label43.Name = "Label43"
         Me.Label43.Size = New Size(40, 18)
         Me.Label43.Text = "Q"
-        Me.Label44.Location = New Point(8, 540)
+        Me.Label44.Location = New Point(54, 540)
         Me.Label44.Name = "Label44"
         Me.Label44.Size = New Size(40, 18)
         Me.Label44.Text = "Gain"
-        Me.Label134.Location = New Point(54, 540)
+        Me.Label134.Location = New Point(100, 540)
         Me.Label134.Name = "Label134"
         Me.Label134.Size = New Size(40, 18)
         Me.Label134.Text = "Freq"
@@ -3053,7 +3053,7 @@ Partial Class C8PROForm
         Me.EffectQEQ2.Name = "EffectQEQ2"
         Me.EffectQEQ2.Size = New Size(80, 21)
         Me.EffectQEQ2.TabIndex = 20
-        Me.Label187.Location = New Point(100, 540)
+        Me.Label187.Location = New Point(146, 540)
         Me.Label187.Name = "Label187"
         Me.Label187.Size = New Size(64, 18)
         Me.Label187.Text = "Label187"
@@ -3070,10 +3070,10 @@ Partial Class C8PROForm
         Me.EffectPic.Size = New Size(900, 380)
         Me.EffectPic.BackColor = System.Drawing.Color.Black
         Me.EffectPic.TabIndex = 24
-        Me.MainGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label80, Me.MainHpfSlope, Me.MainBypassEQ, Me.MainResetEQ, Me.MainPic})
+        Me.MainGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label80, Me.MainHpfSlope, Me.MainBypassEQ, Me.MainResetEQ, Me.MainPic, Me.GroupBox9, Me.MainLimGrp, Me.GroupBox11, Me.MainEchoVolLable, Me.MainRevVolLable, Me.MainMicVolLable, Me.MainMusicVolLable, Me.GroupBox12})
         Me.MainGrp.Location = New Point(8, 6)
         Me.MainGrp.Name = "MainGrp"
-        Me.MainGrp.Size = New Size(1238, 439)
+        Me.MainGrp.Size = New Size(1238, 983)
         Me.MainGrp.TabIndex = 0
         Me.MainGrp.Text = "MainGrp"
         Me.Label80.Location = New Point(914, 20)
@@ -3102,10 +3102,10 @@ Partial Class C8PROForm
         Me.MainPic.BackColor = System.Drawing.Color.Black
         Me.MainPic.TabIndex = 4
         Me.GroupBox9.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label84, Me.Label77, Me.MainWorkMode, Me.Label75, Me.Label73, Me.Label50, Me.MainRevVolPhase, Me.MainEchoVolPhase, Me.MainMicVolPhase, Me.MainMusicVolPhase, Me.MainEchoVolTrabar, Me.MainMicVolTrabar, Me.MainMusicVolTrabar, Me.Label53, Me.MainRevVolTrabar, Me.Label83, Me.Label81, Me.Label82, Me.Label79, Me.Label78})
-        Me.GroupBox9.Location = New Point(8, 451)
+        Me.GroupBox9.Location = New Point(8, 437)
         Me.GroupBox9.Name = "GroupBox9"
         Me.GroupBox9.Size = New Size(1190, 124)
-        Me.GroupBox9.TabIndex = 1
+        Me.GroupBox9.TabIndex = 5
         Me.GroupBox9.Text = "GroupBox9"
         Me.Label84.Location = New Point(8, 20)
         Me.Label84.Name = "Label84"
@@ -3198,10 +3198,10 @@ Partial Class C8PROForm
         Me.Label78.Size = New Size(57, 18)
         Me.Label78.Text = "HpfFreq"
         Me.MainLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.MainLimiterPic, Me.Label54, Me.Label55, Me.Label56, Me.Label57, Me.Label58, Me.Label59, Me.MainKneeGain, Me.MainRatio, Me.MainThrehold, Me.MainDecayTIme, Me.MainAttTime})
-        Me.MainLimGrp.Location = New Point(8, 581)
+        Me.MainLimGrp.Location = New Point(8, 567)
         Me.MainLimGrp.Name = "MainLimGrp"
         Me.MainLimGrp.Size = New Size(976, 163)
-        Me.MainLimGrp.TabIndex = 2
+        Me.MainLimGrp.TabIndex = 6
         Me.MainLimGrp.Text = "MainLimGrp"
         Me.MainLimiterPic.Location = New Point(8, 20)
         Me.MainLimiterPic.Name = "MainLimiterPic"
@@ -3263,10 +3263,10 @@ Partial Class C8PROForm
         Me.MainAttTime.Tag = 1
         Me.MainAttTime.TabIndex = 1
         Me.GroupBox11.Controls.AddRange(New System.Windows.Forms.Control() {Me.MainBypassEQ7, Me.MainBypassEQ6, Me.MainBypassEQ5, Me.MainBypassEQ4, Me.MainBypassEQ3, Me.MainBypassEQ2, Me.MainBypassEQ1, Me.Label60, Me.Label61, Me.Label62, Me.Label63, Me.Label64, Me.Label65, Me.Label66, Me.MainEQ, Me.MainFreqEQ1, Me.MainFreqEQ2, Me.MainTypeEQ1, Me.MainTypeEQ7, Me.MainTypeEQ5, Me.MainTypeEQ6, Me.MainTypeEQ4, Me.MainQEQ7, Me.MainQEQ5, Me.MainGainEQ1, Me.MainGainEQ7, Me.MainGainEQ5, Me.MainFreqEQ7, Me.MainFreqEQ5, Me.MainQEQ6, Me.MainFreqEQ3, Me.MainQEQ4, Me.MainFreqEQ6, Me.MainQEQ1, Me.MainFreqEQ4, Me.MainQEQ3, Me.MainGainEQ6, Me.MainGainEQ4, Me.MainTypeEQ3, Me.MainTypeEQ2, Me.Label68, Me.Label69, Me.Label70, Me.Label71, Me.MainQEQ2, Me.Label72, Me.MainGainEQ3, Me.MainGainEQ2, Me.MainMuteR, Me.MainMuteL, Me.MainDelayR, Me.MainDelayL, Me.MainHpf})
-        Me.GroupBox11.Location = New Point(8, 750)
+        Me.GroupBox11.Location = New Point(8, 736)
         Me.GroupBox11.Name = "GroupBox11"
         Me.GroupBox11.Size = New Size(1136, 187)
-        Me.GroupBox11.TabIndex = 3
+        Me.GroupBox11.TabIndex = 7
         Me.GroupBox11.Text = "GroupBox11"
         Me.MainBypassEQ7.Location = New Point(512, 124)
         Me.MainBypassEQ7.Name = "MainBypassEQ7"
@@ -3491,10 +3491,10 @@ Partial Class C8PROForm
         Me.MainHpf.Size = New Size(80, 21)
         Me.MainHpf.Tag = 0
         Me.MainHpf.TabIndex = 52
-        Me.CenGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label85, Me.CenHpfSlope, Me.CenBypassEQ, Me.CenResetEQ, Me.CenPic})
+        Me.CenGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label85, Me.CenHpfSlope, Me.CenBypassEQ, Me.CenResetEQ, Me.CenPic, Me.GroupBox13, Me.CenLimGrp, Me.GroupBox15, Me.CenMusicVolLable, Me.CenMicVolLable, Me.CenEchoVolLable, Me.CenRevVolLable})
         Me.CenGrp.Location = New Point(8, 6)
         Me.CenGrp.Name = "CenGrp"
-        Me.CenGrp.Size = New Size(1230, 439)
+        Me.CenGrp.Size = New Size(1230, 958)
         Me.CenGrp.TabIndex = 0
         Me.CenGrp.Text = "CenGrp"
         Me.Label85.Location = New Point(914, 20)
@@ -3523,10 +3523,10 @@ Partial Class C8PROForm
         Me.CenPic.BackColor = System.Drawing.Color.Black
         Me.CenPic.TabIndex = 4
         Me.GroupBox13.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label86, Me.Label87, Me.CenWorkMode, Me.Label88, Me.Label89, Me.Label90, Me.CenRevVolPhase, Me.CenEchoVolPhase, Me.CenMicVolPhase, Me.CenMusicVolPhase, Me.CenEchoVolTrabar, Me.CenMicVolTrabar, Me.CenMusicVolTrabar, Me.Label95, Me.CenRevVolTrabar, Me.Label99, Me.Label100, Me.Label101})
-        Me.GroupBox13.Location = New Point(8, 451)
+        Me.GroupBox13.Location = New Point(8, 437)
         Me.GroupBox13.Name = "GroupBox13"
         Me.GroupBox13.Size = New Size(1169, 124)
-        Me.GroupBox13.TabIndex = 1
+        Me.GroupBox13.TabIndex = 5
         Me.GroupBox13.Text = "GroupBox13"
         Me.Label86.Location = New Point(8, 20)
         Me.Label86.Name = "Label86"
@@ -3611,10 +3611,10 @@ Partial Class C8PROForm
         Me.Label101.Size = New Size(57, 18)
         Me.Label101.Text = "HpfFreq"
         Me.CenLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.CenLimiterPic, Me.Label102, Me.Label103, Me.Label104, Me.Label105, Me.Label106, Me.Label107, Me.CenKneeGain, Me.CenRatio, Me.CenThrehold, Me.CenDecayTime, Me.CenAttTime})
-        Me.CenLimGrp.Location = New Point(8, 581)
+        Me.CenLimGrp.Location = New Point(8, 567)
         Me.CenLimGrp.Name = "CenLimGrp"
         Me.CenLimGrp.Size = New Size(976, 163)
-        Me.CenLimGrp.TabIndex = 2
+        Me.CenLimGrp.TabIndex = 6
         Me.CenLimGrp.Text = "CenLimGrp"
         Me.CenLimiterPic.Location = New Point(8, 20)
         Me.CenLimiterPic.Name = "CenLimiterPic"
@@ -3676,10 +3676,10 @@ Partial Class C8PROForm
         Me.CenAttTime.Tag = 1
         Me.CenAttTime.TabIndex = 1
         Me.GroupBox15.Controls.AddRange(New System.Windows.Forms.Control() {Me.CenBypassEQ7, Me.CenBypassEQ6, Me.CenBypassEQ5, Me.CenBypassEQ4, Me.CenBypassEQ3, Me.CenBypassEQ2, Me.CenBypassEQ1, Me.Label108, Me.Label109, Me.Label111, Me.Label113, Me.Label114, Me.Label115, Me.Label116, Me.CenEQ, Me.CenFreqEQ1, Me.CenFreqEQ2, Me.CenTypeEQ1, Me.CenTypeEQ7, Me.CenTypeEQ5, Me.CenTypeEQ6, Me.CenTypeEQ4, Me.CenQEQ7, Me.CenQEQ5, Me.CenGainEQ1, Me.CenGainEQ7, Me.CenGainEQ5, Me.CenFreqEQ7, Me.CenFreqEQ5, Me.CenQEQ6, Me.CenFreqEQ3, Me.CenQEQ4, Me.CenFreqEQ6, Me.CenQEQ1, Me.CenFreqEQ4, Me.CenQEQ3, Me.CenGainEQ6, Me.CenGainEQ4, Me.CenTypeEQ3, Me.CenTypeEQ2, Me.Label118, Me.Label165, Me.Label166, Me.Label167, Me.CenQEQ2, Me.Label168, Me.CenGainEQ3, Me.CenGainEQ2, Me.CenMute, Me.CenDelay, Me.CenHpf})
-        Me.GroupBox15.Location = New Point(8, 750)
+        Me.GroupBox15.Location = New Point(8, 736)
         Me.GroupBox15.Name = "GroupBox15"
         Me.GroupBox15.Size = New Size(1040, 187)
-        Me.GroupBox15.TabIndex = 3
+        Me.GroupBox15.TabIndex = 7
         Me.GroupBox15.Text = "GroupBox15"
         Me.CenBypassEQ7.Location = New Point(512, 124)
         Me.CenBypassEQ7.Name = "CenBypassEQ7"
@@ -3895,10 +3895,10 @@ Partial Class C8PROForm
         Me.CenHpf.Size = New Size(80, 21)
         Me.CenHpf.Tag = 0
         Me.CenHpf.TabIndex = 50
-        Me.SubGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubLpfQ, Me.SubLpfSlope, Me.SubHpfQ, Me.SubHpfSlope, Me.SubBypassEQ, Me.SubResetEQ1, Me.SubPic, Me.Label12})
+        Me.SubGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubLpfQ, Me.SubLpfSlope, Me.SubHpfQ, Me.SubHpfSlope, Me.SubBypassEQ, Me.SubResetEQ1, Me.SubPic, Me.Label12, Me.GroupBox17, Me.SubLimGrp, Me.GroupBox19, Me.SubMusicVolLable, Me.SubMicVolLable})
         Me.SubGrp.Location = New Point(8, 6)
         Me.SubGrp.Name = "SubGrp"
-        Me.SubGrp.Size = New Size(1150, 439)
+        Me.SubGrp.Size = New Size(1215, 900)
         Me.SubGrp.TabIndex = 0
         Me.SubGrp.Text = "SubGrp"
         Me.SubLpfQ.Items.AddRange(New Object() {"1.5", "1.4", "1.3", "1.26", "1.19", "1.12", "1.06", "1", "0.94", "0.89", "0.84", "0.79", "0.75", "0.71", "0.67", "0.63", "0.59", "0.56", "0.53", "0.5", "0.47", "0.45", "0.42", "0.4"})
@@ -3945,10 +3945,10 @@ Partial Class C8PROForm
         Me.Label12.Size = New Size(40, 18)
         Me.Label12.Text = "LPF"
         Me.GroupBox17.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label97, Me.SubWorkMode, Me.Label119, Me.Label120, Me.SubMicVolPhase, Me.SubMusicVolPhase, Me.Label131, Me.Label133, Me.SubMicVolTrabar, Me.SubMusicVolTrabar, Me.Label125, Me.SubMute, Me.SubDelay, Me.Label110, Me.Label98, Me.Label96, Me.Label135})
-        Me.GroupBox17.Location = New Point(8, 451)
+        Me.GroupBox17.Location = New Point(8, 437)
         Me.GroupBox17.Name = "GroupBox17"
-        Me.GroupBox17.Size = New Size(1243, 73)
-        Me.GroupBox17.TabIndex = 1
+        Me.GroupBox17.Size = New Size(1197, 97)
+        Me.GroupBox17.TabIndex = 4
         Me.GroupBox17.Text = "GroupBox17"
         Me.Label97.Location = New Point(8, 20)
         Me.Label97.Name = "Label97"
@@ -4021,15 +4021,15 @@ Partial Class C8PROForm
         Me.Label96.Name = "Label96"
         Me.Label96.Size = New Size(40, 18)
         Me.Label96.Text = "Freq"
-        Me.Label135.Location = New Point(1193, 20)
+        Me.Label135.Location = New Point(8, 71)
         Me.Label135.Name = "Label135"
         Me.Label135.Size = New Size(40, 18)
         Me.Label135.Text = "HPF"
         Me.SubLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubLimiterPic, Me.Label136, Me.Label137, Me.Label138, Me.Label139, Me.Label140, Me.Label163, Me.SubKneeGain, Me.SubRatio, Me.SubThrehold, Me.SubDecayTime, Me.SubAttTime, Me.SubLpf})
-        Me.SubLimGrp.Location = New Point(8, 530)
+        Me.SubLimGrp.Location = New Point(8, 540)
         Me.SubLimGrp.Name = "SubLimGrp"
         Me.SubLimGrp.Size = New Size(1062, 163)
-        Me.SubLimGrp.TabIndex = 2
+        Me.SubLimGrp.TabIndex = 5
         Me.SubLimGrp.Text = "SubLimGrp"
         Me.SubLimiterPic.Location = New Point(8, 20)
         Me.SubLimiterPic.Name = "SubLimiterPic"
@@ -4097,10 +4097,10 @@ Partial Class C8PROForm
         Me.SubLpf.Tag = 0
         Me.SubLpf.TabIndex = 1
         Me.GroupBox19.Controls.AddRange(New System.Windows.Forms.Control() {Me.SubQEQ2, Me.SubBypassEQ5, Me.SubBypassEQ4, Me.SubBypassEQ3, Me.SubBypassEQ2, Me.SubBypassEQ1, Me.Label170, Me.Label175, Me.Label176, Me.Label177, Me.Label178, Me.SubEQ, Me.SubFreqEQ1, Me.SubFreqEQ2, Me.SubTypeEQ1, Me.SubTypeEQ5, Me.SubTypeEQ4, Me.SubQEQ5, Me.SubGainEQ1, Me.SubGainEQ5, Me.SubFreqEQ5, Me.SubFreqEQ3, Me.SubQEQ4, Me.SubQEQ1, Me.SubFreqEQ4, Me.SubQEQ3, Me.SubGainEQ4, Me.SubTypeEQ3, Me.SubTypeEQ2, Me.Label180, Me.Label181, Me.Label182, Me.Label188, Me.Label190, Me.SubGainEQ3, Me.SubGainEQ2, Me.SubHpf})
-        Me.GroupBox19.Location = New Point(8, 699)
+        Me.GroupBox19.Location = New Point(8, 709)
         Me.GroupBox19.Name = "GroupBox19"
         Me.GroupBox19.Size = New Size(748, 183)
-        Me.GroupBox19.TabIndex = 3
+        Me.GroupBox19.TabIndex = 6
         Me.GroupBox19.Text = "GroupBox19"
         Me.SubBypassEQ5.Location = New Point(344, 124)
         Me.SubBypassEQ5.Name = "SubBypassEQ5"
@@ -4253,10 +4253,10 @@ Partial Class C8PROForm
         Me.SubHpf.Size = New Size(80, 21)
         Me.SubHpf.Tag = 0
         Me.SubHpf.TabIndex = 0
-        Me.SurGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label126, Me.SurHpfSlope, Me.SurBypassEQ, Me.SurResetEQ, Me.SurPic})
+        Me.SurGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label126, Me.SurHpfSlope, Me.SurBypassEQ, Me.SurResetEQ, Me.SurPic, Me.GroupBox21, Me.SurLimGrp, Me.GroupBox23})
         Me.SurGrp.Location = New Point(8, 6)
         Me.SurGrp.Name = "SurGrp"
-        Me.SurGrp.Size = New Size(1230, 439)
+        Me.SurGrp.Size = New Size(1230, 931)
         Me.SurGrp.TabIndex = 0
         Me.SurGrp.Text = "SurGrp"
         Me.Label126.Location = New Point(914, 20)
@@ -4285,10 +4285,10 @@ Partial Class C8PROForm
         Me.SurPic.BackColor = System.Drawing.Color.Black
         Me.SurPic.TabIndex = 4
         Me.GroupBox21.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label128, Me.Label130, Me.SurWorkMode, Me.Label132, Me.Label141, Me.Label142, Me.SurRevVolPhase, Me.SurEchoVolPhase, Me.SurMicVolPhase, Me.SurMusicVolPhase, Me.SurEchoVolTrabar, Me.SurMicVolTrabar, Me.SurMusicVolTrabar, Me.Label147, Me.SurRevVolTrabar, Me.Label148, Me.Label149, Me.Label150, Me.Label151, Me.Label152})
-        Me.GroupBox21.Location = New Point(8, 451)
+        Me.GroupBox21.Location = New Point(8, 437)
         Me.GroupBox21.Name = "GroupBox21"
         Me.GroupBox21.Size = New Size(1190, 124)
-        Me.GroupBox21.TabIndex = 1
+        Me.GroupBox21.TabIndex = 5
         Me.GroupBox21.Text = "GroupBox21"
         Me.Label128.Location = New Point(8, 20)
         Me.Label128.Name = "Label128"
@@ -4381,10 +4381,10 @@ Partial Class C8PROForm
         Me.Label152.Size = New Size(57, 18)
         Me.Label152.Text = "HpfFreq"
         Me.SurLimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.SurLimiterPic, Me.Label153, Me.Label155, Me.Label157, Me.Label158, Me.Label159, Me.Label160, Me.SurKneeGain, Me.SurRatio, Me.SurThrehold, Me.SurDecayTime, Me.SurAttTime})
-        Me.SurLimGrp.Location = New Point(8, 581)
+        Me.SurLimGrp.Location = New Point(8, 567)
         Me.SurLimGrp.Name = "SurLimGrp"
         Me.SurLimGrp.Size = New Size(976, 163)
-        Me.SurLimGrp.TabIndex = 2
+        Me.SurLimGrp.TabIndex = 6
         Me.SurLimGrp.Text = "SurLimGrp"
         Me.SurLimiterPic.Location = New Point(8, 20)
         Me.SurLimiterPic.Name = "SurLimiterPic"
@@ -4446,10 +4446,10 @@ Partial Class C8PROForm
         Me.SurAttTime.Tag = 1
         Me.SurAttTime.TabIndex = 1
         Me.GroupBox23.Controls.AddRange(New System.Windows.Forms.Control() {Me.SurBypassEQ7, Me.SurBypassEQ6, Me.SurBypassEQ5, Me.SurBypassEQ4, Me.SurBypassEQ3, Me.SurBypassEQ2, Me.SurBypassEQ1, Me.Label161, Me.Label162, Me.Label171, Me.Label172, Me.Label173, Me.Label174, Me.Label184, Me.SurEQ, Me.SurFreqEQ1, Me.SurFreqEQ2, Me.SurTypeEQ1, Me.SurTypeEQ7, Me.SurTypeEQ5, Me.SurTypeEQ6, Me.SurTypeEQ4, Me.SurQEQ7, Me.SurQEQ5, Me.SurGainEQ1, Me.SurGainEQ7, Me.SurGainEQ5, Me.SurFreqEQ7, Me.SurFreqEQ5, Me.SurQEQ6, Me.SurFreqEQ3, Me.SurQEQ4, Me.SurFreqEQ6, Me.SurQEQ1, Me.SurFreqEQ4, Me.SurQEQ3, Me.SurGainEQ6, Me.SurGainEQ4, Me.SurTypeEQ3, Me.SurTypeEQ2, Me.Label192, Me.Label193, Me.Label194, Me.Label195, Me.SurQEQ2, Me.Label196, Me.SurGainEQ3, Me.SurGainEQ2, Me.SurMuteR, Me.SurMuteL, Me.SurDelayR, Me.SurDelayL, Me.SurHpf})
-        Me.GroupBox23.Location = New Point(8, 750)
+        Me.GroupBox23.Location = New Point(8, 736)
         Me.GroupBox23.Name = "GroupBox23"
         Me.GroupBox23.Size = New Size(1192, 187)
-        Me.GroupBox23.TabIndex = 3
+        Me.GroupBox23.TabIndex = 7
         Me.GroupBox23.Text = "GroupBox23"
         Me.SurBypassEQ7.Location = New Point(512, 124)
         Me.SurBypassEQ7.Name = "SurBypassEQ7"
@@ -4853,31 +4853,31 @@ Partial Class C8PROForm
         Me.SelectUserAdminModeGroup.Size = New Size(567, 49)
         Me.SelectUserAdminModeGroup.TabIndex = 5
         Me.SelectUserAdminModeGroup.Text = "Access Selection"
-        Me.FirGain.Location = New Point(786, 447)
+        Me.FirGain.Location = New Point(786, 461)
         Me.FirGain.Name = "FirGain"
         Me.FirGain.Size = New Size(57, 18)
         Me.FirGain.Text = "FirGain"
-        Me.FirEnd.Location = New Point(849, 447)
+        Me.FirEnd.Location = New Point(849, 461)
         Me.FirEnd.Name = "FirEnd"
         Me.FirEnd.Size = New Size(50, 18)
         Me.FirEnd.Text = "FirEnd"
-        Me.FirStart.Location = New Point(905, 447)
+        Me.FirStart.Location = New Point(905, 461)
         Me.FirStart.Name = "FirStart"
         Me.FirStart.Size = New Size(64, 18)
         Me.FirStart.Text = "FirStart"
-        Me.FirHigh.Location = New Point(975, 447)
+        Me.FirHigh.Location = New Point(975, 461)
         Me.FirHigh.Name = "FirHigh"
         Me.FirHigh.Size = New Size(57, 18)
         Me.FirHigh.Text = "FirHigh"
-        Me.FirMidHigh.Location = New Point(1038, 447)
+        Me.FirMidHigh.Location = New Point(1038, 461)
         Me.FirMidHigh.Name = "FirMidHigh"
         Me.FirMidHigh.Size = New Size(78, 18)
         Me.FirMidHigh.Text = "FirMidHigh"
-        Me.FirMidLow.Location = New Point(1122, 447)
+        Me.FirMidLow.Location = New Point(1122, 461)
         Me.FirMidLow.Name = "FirMidLow"
         Me.FirMidLow.Size = New Size(71, 18)
         Me.FirMidLow.Text = "FirMidLow"
-        Me.FirLow.Location = New Point(8, 633)
+        Me.FirLow.Location = New Point(8, 647)
         Me.FirLow.Name = "FirLow"
         Me.FirLow.Size = New Size(50, 18)
         Me.FirLow.Text = "FirLow"
@@ -4885,23 +4885,23 @@ Partial Class C8PROForm
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New Size(57, 18)
         Me.Label14.Text = "Label14"
-        Me.MusicEQ.Location = New Point(64, 633)
+        Me.MusicEQ.Location = New Point(64, 647)
         Me.MusicEQ.Name = "MusicEQ"
         Me.MusicEQ.Size = New Size(40, 18)
         Me.MusicEQ.Text = "EQ"
-        Me.MusicType.Location = New Point(110, 633)
+        Me.MusicType.Location = New Point(110, 647)
         Me.MusicType.Name = "MusicType"
         Me.MusicType.Size = New Size(40, 18)
         Me.MusicType.Text = "Type"
-        Me.MusicQ.Location = New Point(156, 633)
+        Me.MusicQ.Location = New Point(156, 647)
         Me.MusicQ.Name = "MusicQ"
         Me.MusicQ.Size = New Size(40, 18)
         Me.MusicQ.Text = "Q"
-        Me.MusicGain.Location = New Point(202, 633)
+        Me.MusicGain.Location = New Point(202, 647)
         Me.MusicGain.Name = "MusicGain"
         Me.MusicGain.Size = New Size(40, 18)
         Me.MusicGain.Text = "Gain"
-        Me.MusicFreq.Location = New Point(248, 633)
+        Me.MusicFreq.Location = New Point(248, 647)
         Me.MusicFreq.Name = "MusicFreq"
         Me.MusicFreq.Size = New Size(40, 18)
         Me.MusicFreq.Text = "Freq"
@@ -4929,50 +4929,50 @@ Partial Class C8PROForm
         Me.CustomerMode.Tag = 2
         Me.CustomerMode.TabIndex = 3
         Me.CustomerMode.Text = "Guest"
-        Me.EchoVolLable.Location = New Point(8, 804)
+        Me.EchoVolLable.Location = New Point(8, 818)
         Me.EchoVolLable.Name = "EchoVolLable"
         Me.EchoVolLable.Size = New Size(60, 21)
-        Me.EchoVolLable.TabIndex = 4
-        Me.MainEchoVolLable.Location = New Point(1150, 750)
+        Me.EchoVolLable.TabIndex = 5
+        Me.MainEchoVolLable.Location = New Point(1150, 736)
         Me.MainEchoVolLable.Name = "MainEchoVolLable"
         Me.MainEchoVolLable.Size = New Size(60, 21)
-        Me.MainEchoVolLable.TabIndex = 4
-        Me.MainRevVolLable.Location = New Point(8, 943)
+        Me.MainEchoVolLable.TabIndex = 8
+        Me.MainRevVolLable.Location = New Point(8, 929)
         Me.MainRevVolLable.Name = "MainRevVolLable"
         Me.MainRevVolLable.Size = New Size(60, 21)
-        Me.MainRevVolLable.TabIndex = 5
-        Me.MainMicVolLable.Location = New Point(74, 943)
+        Me.MainRevVolLable.TabIndex = 9
+        Me.MainMicVolLable.Location = New Point(74, 929)
         Me.MainMicVolLable.Name = "MainMicVolLable"
         Me.MainMicVolLable.Size = New Size(60, 21)
-        Me.MainMicVolLable.TabIndex = 6
-        Me.MainMusicVolLable.Location = New Point(140, 943)
+        Me.MainMicVolLable.TabIndex = 10
+        Me.MainMusicVolLable.Location = New Point(140, 929)
         Me.MainMusicVolLable.Name = "MainMusicVolLable"
         Me.MainMusicVolLable.Size = New Size(60, 21)
-        Me.MainMusicVolLable.TabIndex = 7
-        Me.CenMusicVolLable.Location = New Point(1054, 750)
+        Me.MainMusicVolLable.TabIndex = 11
+        Me.CenMusicVolLable.Location = New Point(1054, 736)
         Me.CenMusicVolLable.Name = "CenMusicVolLable"
         Me.CenMusicVolLable.Size = New Size(60, 21)
-        Me.CenMusicVolLable.TabIndex = 4
-        Me.CenMicVolLable.Location = New Point(1120, 750)
+        Me.CenMusicVolLable.TabIndex = 8
+        Me.CenMicVolLable.Location = New Point(1120, 736)
         Me.CenMicVolLable.Name = "CenMicVolLable"
         Me.CenMicVolLable.Size = New Size(60, 21)
-        Me.CenMicVolLable.TabIndex = 5
-        Me.CenEchoVolLable.Location = New Point(8, 943)
+        Me.CenMicVolLable.TabIndex = 9
+        Me.CenEchoVolLable.Location = New Point(8, 929)
         Me.CenEchoVolLable.Name = "CenEchoVolLable"
         Me.CenEchoVolLable.Size = New Size(60, 21)
-        Me.CenEchoVolLable.TabIndex = 6
-        Me.CenRevVolLable.Location = New Point(74, 943)
+        Me.CenEchoVolLable.TabIndex = 10
+        Me.CenRevVolLable.Location = New Point(74, 929)
         Me.CenRevVolLable.Name = "CenRevVolLable"
         Me.CenRevVolLable.Size = New Size(60, 21)
-        Me.CenRevVolLable.TabIndex = 7
-        Me.SubMusicVolLable.Location = New Point(762, 699)
+        Me.CenRevVolLable.TabIndex = 11
+        Me.SubMusicVolLable.Location = New Point(762, 709)
         Me.SubMusicVolLable.Name = "SubMusicVolLable"
         Me.SubMusicVolLable.Size = New Size(60, 21)
-        Me.SubMusicVolLable.TabIndex = 4
-        Me.SubMicVolLable.Location = New Point(828, 699)
+        Me.SubMusicVolLable.TabIndex = 7
+        Me.SubMicVolLable.Location = New Point(828, 709)
         Me.SubMicVolLable.Name = "SubMicVolLable"
         Me.SubMicVolLable.Size = New Size(60, 21)
-        Me.SubMicVolLable.TabIndex = 5
+        Me.SubMicVolLable.TabIndex = 8
         Me.SurMusicVolLable.Location = New Point(299, 20)
         Me.SurMusicVolLable.Name = "SurMusicVolLable"
         Me.SurMusicVolLable.Size = New Size(60, 21)
@@ -4989,52 +4989,52 @@ Partial Class C8PROForm
         Me.SurRevVolLable.Name = "SurRevVolLable"
         Me.SurRevVolLable.Size = New Size(60, 21)
         Me.SurRevVolLable.TabIndex = 7
-        Me.MicBassLable.Location = New Point(54, 854)
+        Me.MicBassLable.Location = New Point(54, 840)
         Me.MicBassLable.Name = "MicBassLable"
         Me.MicBassLable.Size = New Size(60, 21)
-        Me.MicBassLable.TabIndex = 5
-        Me.MicHpfLable.Location = New Point(120, 854)
+        Me.MicBassLable.TabIndex = 7
+        Me.MicHpfLable.Location = New Point(120, 840)
         Me.MicHpfLable.Name = "MicHpfLable"
         Me.MicHpfLable.Size = New Size(60, 21)
-        Me.MicHpfLable.TabIndex = 6
-        Me.GroupBox1.Location = New Point(186, 854)
+        Me.MicHpfLable.TabIndex = 8
+        Me.GroupBox1.Location = New Point(186, 840)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New Size(120, 50)
-        Me.GroupBox1.TabIndex = 7
+        Me.GroupBox1.TabIndex = 9
         Me.GroupBox1.Text = "GroupBox1"
-        Me.GroupBox8.Location = New Point(74, 804)
+        Me.GroupBox8.Location = New Point(74, 818)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New Size(120, 50)
-        Me.GroupBox8.TabIndex = 5
+        Me.GroupBox8.TabIndex = 6
         Me.GroupBox8.Text = "GroupBox8"
-        Me.GroupBox10.Location = New Point(8, 6)
+        Me.GroupBox10.Location = New Point(8, 20)
         Me.GroupBox10.Name = "GroupBox10"
         Me.GroupBox10.Size = New Size(120, 50)
         Me.GroupBox10.TabIndex = 0
         Me.GroupBox10.Text = "GroupBox10"
         Me.GroupBox12.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label2})
-        Me.GroupBox12.Location = New Point(206, 943)
+        Me.GroupBox12.Location = New Point(206, 929)
         Me.GroupBox12.Name = "GroupBox12"
         Me.GroupBox12.Size = New Size(120, 46)
-        Me.GroupBox12.TabIndex = 8
+        Me.GroupBox12.TabIndex = 12
         Me.GroupBox12.Text = "GroupBox12"
-        Me.EchoDirectVolLable.Location = New Point(200, 804)
+        Me.EchoDirectVolLable.Location = New Point(200, 818)
         Me.EchoDirectVolLable.Name = "EchoDirectVolLable"
         Me.EchoDirectVolLable.Size = New Size(60, 21)
-        Me.EchoDirectVolLable.TabIndex = 6
-        Me.EchoDirectVolTrabar.Location = New Point(266, 804)
+        Me.EchoDirectVolLable.TabIndex = 7
+        Me.EchoDirectVolTrabar.Location = New Point(266, 818)
         Me.EchoDirectVolTrabar.Name = "EchoDirectVolTrabar"
         Me.EchoDirectVolTrabar.Maximum = 100
         Me.EchoDirectVolTrabar.Size = New Size(160, 45)
-        Me.EchoDirectVolTrabar.TabIndex = 7
+        Me.EchoDirectVolTrabar.TabIndex = 8
         Me.Label2.Location = New Point(8, 20)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New Size(78, 18)
         Me.Label2.Text = "Direct(F5)"
-        Me.EchoDirectVolPhase.Location = New Point(432, 804)
+        Me.EchoDirectVolPhase.Location = New Point(432, 818)
         Me.EchoDirectVolPhase.Name = "EchoDirectVolPhase"
         Me.EchoDirectVolPhase.Size = New Size(30, 25)
-        Me.EchoDirectVolPhase.TabIndex = 8
+        Me.EchoDirectVolPhase.TabIndex = 9
         Me.EchoDirectVolPhase.Text = "+"
         Me.MusicVolLb.Location = New Point(265, 40)
         Me.MusicVolLb.Name = "MusicVolLb"
@@ -5091,31 +5091,31 @@ Partial Class C8PROForm
         Me.ButtonMus.Tag = 1
         Me.ButtonMus.TabIndex = 11
         Me.ButtonMus.Text = "-"
-        Me.GroupBox14.Location = New Point(294, 633)
+        Me.GroupBox14.Location = New Point(294, 647)
         Me.GroupBox14.Name = "GroupBox14"
         Me.GroupBox14.Size = New Size(120, 50)
-        Me.GroupBox14.TabIndex = 18
+        Me.GroupBox14.TabIndex = 19
         Me.GroupBox14.Text = "Music Storing Preset"
         Me.GroupBox31.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label3, Me.Label22, Me.Label4})
-        Me.GroupBox31.Location = New Point(420, 633)
+        Me.GroupBox31.Location = New Point(420, 647)
         Me.GroupBox31.Name = "GroupBox31"
         Me.GroupBox31.Size = New Size(236, 46)
-        Me.GroupBox31.TabIndex = 19
+        Me.GroupBox31.TabIndex = 20
         Me.GroupBox31.Text = "GroupBox31"
-        Me.MusicBassLable.Location = New Point(662, 633)
+        Me.MusicBassLable.Location = New Point(662, 647)
         Me.MusicBassLable.Name = "MusicBassLable"
         Me.MusicBassLable.Size = New Size(60, 21)
-        Me.MusicBassLable.TabIndex = 20
+        Me.MusicBassLable.TabIndex = 21
         Me.Label3.Location = New Point(8, 20)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New Size(106, 18)
         Me.Label3.Text = "Bass incentive"
-        Me.MusicBassTrabar.Location = New Point(728, 633)
+        Me.MusicBassTrabar.Location = New Point(728, 647)
         Me.MusicBassTrabar.Name = "MusicBassTrabar"
         Me.MusicBassTrabar.Maximum = 50
         Me.MusicBassTrabar.Size = New Size(160, 45)
-        Me.MusicBassTrabar.TabIndex = 21
-        Me.MusicWkMd.Location = New Point(894, 633)
+        Me.MusicBassTrabar.TabIndex = 22
+        Me.MusicWkMd.Location = New Point(894, 647)
         Me.MusicWkMd.Name = "MusicWkMd"
         Me.MusicWkMd.Size = New Size(71, 18)
         Me.MusicWkMd.Text = "Work Mode"
@@ -5123,37 +5123,37 @@ Partial Class C8PROForm
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New Size(50, 18)
         Me.Label22.Text = "Others"
-        Me.MusicInGain.Location = New Point(971, 633)
+        Me.MusicInGain.Location = New Point(971, 647)
         Me.MusicInGain.Name = "MusicInGain"
         Me.MusicInGain.Size = New Size(71, 18)
         Me.MusicInGain.Text = "InputGain"
-        Me.MusicInSel.Location = New Point(1048, 633)
+        Me.MusicInSel.Location = New Point(1048, 647)
         Me.MusicInSel.Name = "MusicInSel"
         Me.MusicInSel.Size = New Size(71, 18)
         Me.MusicInSel.Text = "Input Sel"
-        Me.MusicInput1.Location = New Point(1125, 633)
+        Me.MusicInput1.Location = New Point(1125, 647)
         Me.MusicInput1.Name = "MusicInput1"
         Me.MusicInput1.Size = New Size(80, 20)
         Me.MusicInput1.Tag = 0
-        Me.MusicInput1.TabIndex = 25
+        Me.MusicInput1.TabIndex = 26
         Me.MusicInput1.Text = "Input 1"
-        Me.MusicInput2.Location = New Point(8, 689)
+        Me.MusicInput2.Location = New Point(8, 703)
         Me.MusicInput2.Name = "MusicInput2"
         Me.MusicInput2.Size = New Size(80, 20)
         Me.MusicInput2.Tag = 1
-        Me.MusicInput2.TabIndex = 26
+        Me.MusicInput2.TabIndex = 27
         Me.MusicInput2.Text = "Input 2"
         Me.MusicInputGain.Items.AddRange(New Object() {"0dB", "6dB", "12dB", "18dB"})
-        Me.MusicInputGain.Location = New Point(94, 689)
+        Me.MusicInputGain.Location = New Point(94, 703)
         Me.MusicInputGain.Name = "MusicInputGain"
         Me.MusicInputGain.Size = New Size(110, 21)
-        Me.MusicInputGain.TabIndex = 27
+        Me.MusicInputGain.TabIndex = 28
         Me.MusicWorkMode.Items.AddRange(New Object() {"唱歌", "的士高", "自动"})
-        Me.MusicWorkMode.Location = New Point(210, 689)
+        Me.MusicWorkMode.Location = New Point(210, 703)
         Me.MusicWorkMode.Name = "MusicWorkMode"
         Me.MusicWorkMode.Size = New Size(110, 21)
         Me.MusicWorkMode.Tag = 0
-        Me.MusicWorkMode.TabIndex = 28
+        Me.MusicWorkMode.TabIndex = 29
         Me.MinLb.Location = New Point(210, 90)
         Me.MinLb.Name = "MinLb"
         Me.MinLb.Size = New Size(40, 18)
@@ -5170,26 +5170,27 @@ Partial Class C8PROForm
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New Size(50, 18)
         Me.Label4.Text = "Label4"
-        Me.EchoPic.Location = New Point(8, 6)
+        Me.EchoPic.Location = New Point(8, 20)
         Me.EchoPic.Name = "EchoPic"
         Me.EchoPic.Size = New Size(210, 110)
         Me.EchoPic.BackColor = System.Drawing.Color.Black
-        Me.EchoPic.TabIndex = 9
+        Me.EchoPic.TabIndex = 10
         Me.TrackBarAddMus.Location = New Point(8, 78)
         Me.TrackBarAddMus.Name = "TrackBarAddMus"
         Me.TrackBarAddMus.Maximum = 10
         Me.TrackBarAddMus.Size = New Size(160, 45)
         Me.TrackBarAddMus.TabIndex = 15
-        Me.Mic2Grp.Location = New Point(584, 392)
+        Me.Mic2Grp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Mic2Pic, Me.Mic2BassLable, Me.Mic2HpfLable, Me.FeedBack2, Me.Mic2HpfTrabar, Me.Mic2BassTrabar, Me.Mic2ResetEQ, Me.Mic2BypassEQ, Me.GroupBox18, Me.Mic2LimGrp, Me.GroupBox22, Me.Panel2, Me.Mic2EffVolLable, Me.Mic2EffVol})
+        Me.Mic2Grp.Location = New Point(8, 6)
         Me.Mic2Grp.Name = "Mic2Grp"
-        Me.Mic2Grp.Size = New Size(120, 50)
-        Me.Mic2Grp.TabIndex = 8
+        Me.Mic2Grp.Size = New Size(1290, 931)
+        Me.Mic2Grp.TabIndex = 0
         Me.Mic2Grp.Text = "Mic2Grp"
         Me.GroupBox18.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label30, Me.Label41, Me.Label67, Me.Label117})
-        Me.GroupBox18.Location = New Point(710, 392)
+        Me.GroupBox18.Location = New Point(584, 406)
         Me.GroupBox18.Name = "GroupBox18"
         Me.GroupBox18.Size = New Size(313, 46)
-        Me.GroupBox18.TabIndex = 9
+        Me.GroupBox18.TabIndex = 8
         Me.GroupBox18.Text = "GroupBox18"
         Me.Label30.Location = New Point(8, 20)
         Me.Label30.Name = "Label30"
@@ -5208,10 +5209,10 @@ Partial Class C8PROForm
         Me.Label117.Size = New Size(50, 18)
         Me.Label117.Text = "Others"
         Me.Mic2LimGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.Mic2LimiterPic, Me.Mic2Knee, Me.Mic2Ratio, Me.Mic2DecTime, Me.Mic2Threshold, Me.Mic2AttTime, Me.Label145, Me.Label146, Me.Label164, Me.Label169, Me.Label179, Me.Label183})
-        Me.Mic2LimGrp.Location = New Point(8, 448)
+        Me.Mic2LimGrp.Location = New Point(8, 458)
         Me.Mic2LimGrp.Name = "Mic2LimGrp"
         Me.Mic2LimGrp.Size = New Size(976, 163)
-        Me.Mic2LimGrp.TabIndex = 10
+        Me.Mic2LimGrp.TabIndex = 9
         Me.Mic2LimGrp.Text = "Mic2LimGrp"
         Me.Label145.Location = New Point(594, 20)
         Me.Label145.Name = "Label145"
@@ -5238,16 +5239,16 @@ Partial Class C8PROForm
         Me.Label183.Size = New Size(57, 18)
         Me.Label183.Text = "Limiter"
         Me.GroupBox22.Controls.AddRange(New System.Windows.Forms.Control() {Me.Mic2BypassEQ10, Me.Mic2BypassEQ9, Me.Mic2BypassEQ8, Me.Mic2FreqEQ8, Me.Mic2FreqEQ9, Me.Mic2TypeEQ15, Me.Mic2TypeEQ14, Me.Mic2QEQ15, Me.Mic2QEQ14, Me.Mic2TypeEQ12, Me.Mic2QEQ12, Me.Mic2GainEQ8, Me.Mic2GainEQ15, Me.Mic2GainEQ14, Me.Mic2GainEQ12, Me.Mic2FreqEQ15, Me.Mic2FreqEQ14, Me.Mic2FreqEQ12, Me.Mic2TypeEQ13, Me.Mic2QEQ13, Me.Mic2FreqEQ10, Me.Mic2TypeEQ11, Me.Mic2QEQ11, Me.Mic2TypeEQ8, Me.Mic2FreqEQ13, Me.Mic2QEQ8, Me.Mic2TypeEQ10, Me.Mic2FreqEQ11, Me.Mic2QEQ10, Me.Mic2GainEQ13, Me.Mic2GainEQ11, Me.Mic2TypeEQ9, Me.Mic2QEQ9, Me.Mic2GainEQ10, Me.Mic2GainEQ9, Me.Mic2BypassEQ7, Me.Mic2BypassEQ6, Me.Mic2BypassEQ5, Me.Mic2BypassEQ4, Me.Mic2BypassEQ3, Me.Mic2BypassEQ2, Me.Mic2BypassEQ1, Me.Mic2FreqEQ1, Me.Mic2FreqEQ2, Me.Mic2TypeEQ7, Me.Mic2QEQ7, Me.Mic2TypeEQ5, Me.Mic2QEQ5, Me.Mic2GainEQ1, Me.Mic2GainEQ7, Me.Mic2GainEQ5, Me.Mic2FreqEQ7, Me.Mic2FreqEQ5, Me.Mic2TypeEQ6, Me.Mic2QEQ6, Me.Mic2FreqEQ3, Me.Mic2TypeEQ4, Me.Mic2QEQ4, Me.Mic2TypeEQ1, Me.Mic2FreqEQ6, Me.Mic2QEQ1, Me.Mic2TypeEQ3, Me.Mic2FreqEQ4, Me.Mic2QEQ3, Me.Mic2GainEQ6, Me.Mic2GainEQ4, Me.Mic2TypeEQ2, Me.Mic2QEQ2, Me.Mic2GainEQ3, Me.Mic2GainEQ2, Me.Mic2BypassEQ15, Me.Mic2BypassEQ14, Me.Mic2BypassEQ13, Me.Mic2BypassEQ12, Me.Mic2BypassEQ11})
-        Me.GroupBox22.Location = New Point(8, 617)
+        Me.GroupBox22.Location = New Point(8, 627)
         Me.GroupBox22.Name = "GroupBox22"
         Me.GroupBox22.Size = New Size(1272, 162)
-        Me.GroupBox22.TabIndex = 11
+        Me.GroupBox22.TabIndex = 10
         Me.GroupBox22.Text = "GroupBox22"
         Me.Panel2.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label185, Me.Label186, Me.Label199, Me.Label201, Me.Label202, Me.Label203, Me.Label204, Me.Label205, Me.Label206, Me.Label207, Me.Label208, Me.Label209, Me.Label210, Me.Label211, Me.Label212, Me.Label213, Me.Label214, Me.Label235})
-        Me.Panel2.Location = New Point(8, 785)
+        Me.Panel2.Location = New Point(8, 795)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New Size(292, 128)
-        Me.Panel2.TabIndex = 12
+        Me.Panel2.TabIndex = 11
         Me.Label185.Location = New Point(8, 6)
         Me.Label185.Name = "Label185"
         Me.Label185.Size = New Size(64, 18)
@@ -5436,27 +5437,28 @@ Partial Class C8PROForm
         Me.Label239.Size = New Size(64, 18)
         Me.Label239.Text = "HPF Freq"
         Me.MusicHpf.Items.AddRange(New Object() {"309Hz", "303Hz", "297Hz", "292Hz", "286Hz", "281Hz", "275Hz", "270Hz", "265Hz", "260Hz", "255Hz", "250Hz", "245Hz", "241Hz", "236Hz", "231Hz", "227Hz", "223Hz", "218Hz", "214Hz", "210Hz", "206Hz", "202Hz", "198Hz", "195Hz", "191Hz", "187Hz", "184Hz", "180Hz", "177Hz", "173Hz", "170Hz", "167Hz", "164Hz", "161Hz", "157Hz", "154Hz", "152Hz", "149Hz", "146Hz", "143Hz", "140Hz", "138Hz", "135Hz", "132Hz", "130Hz", "127Hz", "125Hz", "123Hz", "120Hz", "118Hz", "116Hz", "114Hz", "111Hz", "109Hz", "107Hz", "105Hz", "103Hz", "101Hz", "99Hz", "97Hz", "95Hz", "94Hz", "91.9Hz", "90.1Hz", "88.4Hz", "86.7Hz", "85Hz", "83.4Hz", "81.8Hz", "80.3Hz", "78.7Hz", "77.2Hz", "75.8Hz", "74.3Hz", "72.9Hz", "71.5Hz", "70.2Hz", "68.8Hz", "67.5Hz", "66.2Hz", "65Hz", "63.7Hz", "62.5Hz", "61.3Hz", "60.1Hz", "59Hz", "57.9Hz", "56.8Hz", "55.7Hz", "54.6Hz", "53.6Hz", "52.6Hz", "51.6Hz", "50.6Hz", "49.6Hz", "48.7Hz", "47.7Hz", "46.8Hz", "45.9Hz", "45.1Hz", "44.2Hz", "43.4Hz", "42.5Hz", "41.7Hz", "40.9Hz", "40.1Hz", "39.4Hz", "38.6Hz", "37.9Hz", "37.2Hz", "36.5Hz", "35.8Hz", "35.1Hz", "34.4Hz", "33.8Hz", "33.1Hz", "32.5Hz", "31.9Hz", "31.3Hz", "30.7Hz", "30.1Hz", "29.5Hz", "28.9Hz", "28.4Hz", "27.8Hz", "27.3Hz", "26.8Hz", "26.3Hz", "25.8Hz", "25.3Hz", "24.8Hz", "24.3Hz", "23.9Hz", "23.4Hz", "23Hz", "22.5Hz", "22.1Hz", "21.7Hz", "21.3Hz", "20.9Hz", "20.5Hz", "20.1Hz", "19.7Hz"})
-        Me.MusicHpf.Location = New Point(326, 689)
+        Me.MusicHpf.Location = New Point(326, 703)
         Me.MusicHpf.Name = "MusicHpf"
         Me.MusicHpf.Size = New Size(80, 21)
         Me.MusicHpf.Tag = 0
-        Me.MusicHpf.TabIndex = 29
+        Me.MusicHpf.TabIndex = 30
         Me.MusicHpfSlope.Items.AddRange(New Object() {"12dB", "24dB"})
-        Me.MusicHpfSlope.Location = New Point(412, 689)
+        Me.MusicHpfSlope.Location = New Point(412, 703)
         Me.MusicHpfSlope.Name = "MusicHpfSlope"
         Me.MusicHpfSlope.Size = New Size(110, 21)
         Me.MusicHpfSlope.Tag = 1
-        Me.MusicHpfSlope.TabIndex = 30
-        Me.RevGrp.Location = New Point(134, 6)
+        Me.MusicHpfSlope.TabIndex = 31
+        Me.RevGrp.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox10, Me.GroupBox27, Me.GroupBox29})
+        Me.RevGrp.Location = New Point(8, 6)
         Me.RevGrp.Name = "RevGrp"
-        Me.RevGrp.Size = New Size(120, 50)
-        Me.RevGrp.TabIndex = 1
+        Me.RevGrp.Size = New Size(1227, 708)
+        Me.RevGrp.TabIndex = 0
         Me.RevGrp.Text = "RevGrp"
         Me.GroupBox27.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label247, Me.Label248, Me.Label249, Me.Label251, Me.Label253, Me.Label254})
-        Me.GroupBox27.Location = New Point(260, 6)
+        Me.GroupBox27.Location = New Point(134, 20)
         Me.GroupBox27.Name = "GroupBox27"
         Me.GroupBox27.Size = New Size(401, 46)
-        Me.GroupBox27.TabIndex = 2
+        Me.GroupBox27.TabIndex = 1
         Me.GroupBox27.Text = "GroupBox27"
         Me.Label247.Location = New Point(8, 20)
         Me.Label247.Name = "Label247"
@@ -5483,10 +5485,10 @@ Partial Class C8PROForm
         Me.Label254.Size = New Size(40, 18)
         Me.Label254.Text = "Rev"
         Me.GroupBox29.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label259, Me.Label260, Me.Label261, Me.Label262, Me.Label264, Me.Label265, Me.Label266, Me.Label267, Me.Label268, Me.RevPic, Me.Label252, Me.RevBypassEQ3, Me.RevBypassEQ2, Me.RevBypassEQ1, Me.RevFreqEQ1, Me.RevFreqEQ2, Me.RevTypeEQ1, Me.RevGainEQ1, Me.RevFreqEQ3, Me.RevQEQ1, Me.RevQEQ3, Me.RevTypeEQ3, Me.RevTypeEQ2, Me.RevQEQ2, Me.RevGainEQ3, Me.RevGainEQ2, Me.RevDirectVolLable, Me.RevVolLable, Me.RevDirectVolPhase, Me.RevVolPhase, Me.RevTime, Me.RevPreDelay, Me.RevLpf, Me.RevHpf, Me.RevDirectVolTrabar, Me.RevVolTrabar, Me.RevEQBypass, Me.RevEQReset})
-        Me.GroupBox29.Location = New Point(8, 62)
+        Me.GroupBox29.Location = New Point(8, 76)
         Me.GroupBox29.Name = "GroupBox29"
-        Me.GroupBox29.Size = New Size(1220, 624)
-        Me.GroupBox29.TabIndex = 3
+        Me.GroupBox29.Size = New Size(1209, 624)
+        Me.GroupBox29.TabIndex = 2
         Me.GroupBox29.Text = "GroupBox29"
         Me.Label259.Location = New Point(914, 154)
         Me.Label259.Name = "Label259"
@@ -5504,23 +5506,23 @@ Partial Class C8PROForm
         Me.Label262.Name = "Label262"
         Me.Label262.Size = New Size(40, 18)
         Me.Label262.Text = "EQ"
-        Me.Label264.Location = New Point(1170, 154)
+        Me.Label264.Location = New Point(8, 540)
         Me.Label264.Name = "Label264"
         Me.Label264.Size = New Size(40, 18)
         Me.Label264.Text = "Type"
-        Me.Label265.Location = New Point(8, 540)
+        Me.Label265.Location = New Point(54, 540)
         Me.Label265.Name = "Label265"
         Me.Label265.Size = New Size(40, 18)
         Me.Label265.Text = "Q"
-        Me.Label266.Location = New Point(54, 540)
+        Me.Label266.Location = New Point(100, 540)
         Me.Label266.Name = "Label266"
         Me.Label266.Size = New Size(40, 18)
         Me.Label266.Text = "Gain"
-        Me.Label267.Location = New Point(100, 540)
+        Me.Label267.Location = New Point(146, 540)
         Me.Label267.Name = "Label267"
         Me.Label267.Size = New Size(40, 18)
         Me.Label267.Text = "Freq"
-        Me.Label268.Location = New Point(146, 540)
+        Me.Label268.Location = New Point(192, 540)
         Me.Label268.Name = "Label268"
         Me.Label268.Size = New Size(64, 18)
         Me.Label268.Text = "Label268"
@@ -5529,7 +5531,7 @@ Partial Class C8PROForm
         Me.RevPic.Size = New Size(900, 380)
         Me.RevPic.BackColor = System.Drawing.Color.Black
         Me.RevPic.TabIndex = 9
-        Me.Label252.Location = New Point(216, 540)
+        Me.Label252.Location = New Point(262, 540)
         Me.Label252.Name = "Label252"
         Me.Label252.Size = New Size(57, 18)
         Me.Label252.Text = "Rev LPF"
@@ -5596,52 +5598,52 @@ Partial Class C8PROForm
         Me.RevGainEQ2.Name = "RevGainEQ2"
         Me.RevGainEQ2.Size = New Size(80, 21)
         Me.RevGainEQ2.TabIndex = 25
-        Me.RevDirectVolLable.Location = New Point(279, 540)
+        Me.RevDirectVolLable.Location = New Point(325, 540)
         Me.RevDirectVolLable.Name = "RevDirectVolLable"
         Me.RevDirectVolLable.Size = New Size(60, 21)
         Me.RevDirectVolLable.TabIndex = 26
-        Me.RevVolLable.Location = New Point(345, 540)
+        Me.RevVolLable.Location = New Point(391, 540)
         Me.RevVolLable.Name = "RevVolLable"
         Me.RevVolLable.Size = New Size(60, 21)
         Me.RevVolLable.TabIndex = 27
-        Me.RevDirectVolPhase.Location = New Point(411, 540)
+        Me.RevDirectVolPhase.Location = New Point(457, 540)
         Me.RevDirectVolPhase.Name = "RevDirectVolPhase"
         Me.RevDirectVolPhase.Size = New Size(30, 25)
         Me.RevDirectVolPhase.TabIndex = 28
         Me.RevDirectVolPhase.Text = "+"
-        Me.RevVolPhase.Location = New Point(447, 540)
+        Me.RevVolPhase.Location = New Point(493, 540)
         Me.RevVolPhase.Name = "RevVolPhase"
         Me.RevVolPhase.Size = New Size(30, 25)
         Me.RevVolPhase.TabIndex = 29
         Me.RevVolPhase.Text = "+"
         Me.RevTime.Items.AddRange(New Object() {"100", "99", "98", "97", "96", "95", "94", "93", "92", "91", "90", "89", "88", "87", "86", "85", "84", "83", "82", "81", "80", "79", "78", "77", "76", "75", "74", "73", "72", "71", "70", "69", "68", "67", "66", "65", "64", "63", "62", "61", "60", "59", "58", "57", "56", "55", "54", "53", "52", "51", "50", "49", "48", "47", "46", "45", "44", "43", "42", "41", "40", "39", "38", "37", "36", "35", "34", "33", "32", "31", "30", "29", "28", "27", "26", "25", "24", "23", "22", "21", "20", "19", "18", "17", "16", "15", "14", "13", "12", "11", "10", "9", "8", "7", "6", "5", "4", "3", "2", "1", "0"})
-        Me.RevTime.Location = New Point(483, 540)
+        Me.RevTime.Location = New Point(529, 540)
         Me.RevTime.Name = "RevTime"
         Me.RevTime.Size = New Size(80, 21)
         Me.RevTime.TabIndex = 30
         Me.RevPreDelay.Items.AddRange(New Object() {"100ms", "99ms", "98ms", "97ms", "96ms", "95ms", "94ms", "93ms", "92ms", "91ms", "90ms", "89ms", "88ms", "87ms", "86ms", "85ms", "84ms", "83ms", "82ms", "81ms", "80ms", "79ms", "78ms", "77ms", "76ms", "75ms", "74ms", "73ms", "72ms", "71ms", "70ms", "69ms", "68ms", "67ms", "66ms", "65ms", "64ms", "63ms", "62ms", "61ms", "60ms", "59ms", "58ms", "57ms", "56ms", "55ms", "54ms", "53ms", "52ms", "51ms", "50ms", "49ms", "48ms", "47ms", "46ms", "45ms", "44ms", "43ms", "42ms", "41ms", "40ms", "39ms", "38ms", "37ms", "36ms", "35ms", "34ms", "33ms", "32ms", "31ms", "30ms", "29ms", "28ms", "27ms", "26ms", "25ms", "24ms", "23ms", "22ms", "21ms", "20ms", "19ms", "18ms", "17ms", "16ms", "15ms", "14ms", "13ms", "12ms", "11ms", "10ms", "9ms", "8ms", "7ms", "6ms", "5ms", "4ms", "3ms", "2ms", "1ms", "0ms"})
-        Me.RevPreDelay.Location = New Point(569, 540)
+        Me.RevPreDelay.Location = New Point(615, 540)
         Me.RevPreDelay.Name = "RevPreDelay"
         Me.RevPreDelay.Size = New Size(80, 21)
         Me.RevPreDelay.TabIndex = 31
         Me.RevLpf.Items.AddRange(New Object() {"32kHz", "31.4kHz", "30.8kHz", "30.2kHz", "29.6kHz", "29.1kHz", "28.5kHz", "28kHz", "27.4kHz", "26.9kHz", "26.4kHz", "25.9kHz", "25.4kHz", "24.9kHz", "24.4kHz", "24kHz", "23.5kHz", "23.1kHz", "22.6kHz", "22.2kHz", "21.8kHz", "21.4kHz", "21kHz", "20.6kHz", "20.2kHz", "19.8kHz", "19.4kHz", "19kHz", "18.7kHz", "18.3kHz", "18kHz", "17.6kHz", "17.3kHz", "17kHz", "16.6kHz", "16.3kHz", "16kHz", "15.7kHz", "15.4kHz", "15.1kHz", "14.8kHz", "14.5kHz", "14.3kHz", "14kHz", "13.7kHz", "13.5kHz", "13.2kHz", "12.9kHz", "12.7kHz", "12.5kHz", "12.2kHz", "12kHz", "11.8kHz", "11.5kHz", "11.3kHz", "11.1kHz", "10.9kHz", "10.7kHz", "10.5kHz", "10.3kHz", "10.1kHz", "9.89kHz", "9.7kHz", "9.51kHz", "9.33kHz", "9.15kHz", "8.98kHz", "8.81kHz", "8.64kHz", "8.48kHz", "8.31kHz", "8.16kHz", "8kHz", "7.85kHz", "7.7kHz", "7.55kHz", "7.41kHz", "7.27kHz", "7.13kHz", "6.99kHz", "6.86kHz", "6.73kHz", "6.6kHz", "6.47kHz", "6.35kHz", "6.23kHz", "6.11kHz"})
-        Me.RevLpf.Location = New Point(655, 540)
+        Me.RevLpf.Location = New Point(701, 540)
         Me.RevLpf.Name = "RevLpf"
         Me.RevLpf.Size = New Size(80, 21)
         Me.RevLpf.Tag = 1
         Me.RevLpf.TabIndex = 32
         Me.RevHpf.Items.AddRange(New Object() {"1.02kHz", "1kHz", "981Hz", "962Hz", "944Hz", "926Hz", "908Hz", "891Hz", "874Hz", "857Hz", "841Hz", "825Hz", "809Hz", "794Hz", "779Hz", "764Hz", "749Hz", "735Hz", "721Hz", "707Hz", "694Hz", "680Hz", "667Hz", "655Hz", "642Hz", "630Hz", "618Hz", "606Hz", "595Hz", "583Hz", "572Hz", "561Hz", "551Hz", "540Hz", "530Hz", "520Hz", "510Hz", "500Hz", "490Hz", "481Hz", "472Hz", "463Hz", "454Hz", "445Hz", "437Hz", "429Hz", "420Hz", "412Hz", "405Hz", "397Hz", "389Hz", "382Hz", "375Hz", "367Hz", "360Hz", "354Hz", "347Hz", "340Hz", "334Hz", "327Hz", "321Hz", "315Hz", "309Hz", "303Hz", "297Hz", "292Hz", "286Hz", "281Hz", "275Hz", "270Hz", "265Hz", "260Hz", "255Hz", "250Hz", "245Hz", "241Hz", "236Hz", "231Hz", "227Hz", "223Hz", "218Hz", "214Hz", "210Hz", "206Hz", "202Hz", "198Hz", "195Hz", "191Hz", "187Hz", "184Hz", "180Hz", "177Hz", "173Hz", "170Hz", "167Hz", "164Hz", "161Hz", "157Hz", "154Hz", "152Hz", "149Hz", "146Hz", "143Hz", "140Hz", "138Hz", "135Hz", "132Hz", "130Hz", "127Hz", "125Hz", "123Hz", "120Hz", "118Hz", "116Hz", "114Hz", "111Hz", "109Hz", "107Hz", "105Hz", "103Hz", "101Hz", "99Hz", "97Hz", "95Hz", "94Hz", "91.9Hz", "90.1Hz", "88.4Hz", "86.7Hz", "85Hz", "83.4Hz", "81.8Hz", "80.3Hz", "78.7Hz", "77.2Hz", "75.8Hz", "74.3Hz", "72.9Hz", "71.5Hz", "70.2Hz", "68.8Hz", "67.5Hz", "66.2Hz", "65Hz", "63.7Hz", "62.5Hz", "61.3Hz", "60.1Hz", "59Hz", "57.9Hz", "56.8Hz", "55.7Hz", "54.6Hz", "53.6Hz", "52.6Hz", "51.6Hz", "50.6Hz", "49.6Hz", "48.7Hz", "47.7Hz", "46.8Hz", "45.9Hz", "45.1Hz", "44.2Hz", "43.4Hz", "42.5Hz", "41.7Hz", "40.9Hz", "40.1Hz", "39.4Hz", "38.6Hz", "37.9Hz", "37.2Hz", "36.5Hz", "35.8Hz", "35.1Hz", "34.4Hz", "33.8Hz", "33.1Hz", "32.5Hz", "31.9Hz", "31.3Hz", "30.7Hz", "30.1Hz", "29.5Hz", "28.9Hz", "28.4Hz", "27.8Hz", "27.3Hz", "26.8Hz", "26.3Hz", "25.8Hz", "25.3Hz", "24.8Hz", "24.3Hz", "23.9Hz", "23.4Hz", "23Hz", "22.5Hz", "22.1Hz", "21.7Hz", "21.3Hz", "20.9Hz", "20.5Hz", "20.1Hz", "19.7Hz"})
-        Me.RevHpf.Location = New Point(741, 540)
+        Me.RevHpf.Location = New Point(787, 540)
         Me.RevHpf.Name = "RevHpf"
         Me.RevHpf.Size = New Size(80, 21)
         Me.RevHpf.Tag = 0
         Me.RevHpf.TabIndex = 33
-        Me.RevDirectVolTrabar.Location = New Point(827, 540)
+        Me.RevDirectVolTrabar.Location = New Point(873, 540)
         Me.RevDirectVolTrabar.Name = "RevDirectVolTrabar"
         Me.RevDirectVolTrabar.Maximum = 100
         Me.RevDirectVolTrabar.Size = New Size(160, 45)
         Me.RevDirectVolTrabar.TabIndex = 34
-        Me.RevVolTrabar.Location = New Point(993, 540)
+        Me.RevVolTrabar.Location = New Point(1039, 540)
         Me.RevVolTrabar.Name = "RevVolTrabar"
         Me.RevVolTrabar.Maximum = 100
         Me.RevVolTrabar.Size = New Size(160, 45)
@@ -5677,45 +5679,45 @@ Partial Class C8PROForm
         Me.MainLb2.Name = "MainLb2"
         Me.MainLb2.Size = New Size(40, 18)
         Me.MainLb2.Text = "HPF"
-        Me.PitchShiftLable.Location = New Point(528, 689)
+        Me.PitchShiftLable.Location = New Point(528, 703)
         Me.PitchShiftLable.Name = "PitchShiftLable"
         Me.PitchShiftLable.Size = New Size(60, 21)
-        Me.PitchShiftLable.TabIndex = 31
+        Me.PitchShiftLable.TabIndex = 32
         Me.Label1.Location = New Point(8, 6)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New Size(78, 18)
         Me.Label1.Text = "Music tone"
-        Me.PitchShift.Location = New Point(594, 689)
+        Me.PitchShift.Location = New Point(594, 703)
         Me.PitchShift.Name = "PitchShift"
         Me.PitchShift.Maximum = 10
         Me.PitchShift.Size = New Size(160, 45)
-        Me.PitchShift.TabIndex = 32
-        Me.MicEffVolLable.Location = New Point(312, 854)
+        Me.PitchShift.TabIndex = 33
+        Me.MicEffVolLable.Location = New Point(312, 840)
         Me.MicEffVolLable.Name = "MicEffVolLable"
         Me.MicEffVolLable.Size = New Size(60, 21)
-        Me.MicEffVolLable.TabIndex = 8
+        Me.MicEffVolLable.TabIndex = 10
         Me.Label25.Location = New Point(92, 6)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New Size(92, 18)
         Me.Label25.Text = "Mic1 Eff vol"
-        Me.MicEffVol.Location = New Point(378, 854)
+        Me.MicEffVol.Location = New Point(378, 840)
         Me.MicEffVol.Name = "MicEffVol"
         Me.MicEffVol.Maximum = 100
         Me.MicEffVol.Size = New Size(160, 45)
-        Me.MicEffVol.TabIndex = 9
-        Me.Mic2EffVolLable.Location = New Point(306, 785)
+        Me.MicEffVol.TabIndex = 11
+        Me.Mic2EffVolLable.Location = New Point(306, 795)
         Me.Mic2EffVolLable.Name = "Mic2EffVolLable"
         Me.Mic2EffVolLable.Size = New Size(60, 21)
-        Me.Mic2EffVolLable.TabIndex = 13
+        Me.Mic2EffVolLable.TabIndex = 12
         Me.Label26.Location = New Point(190, 6)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New Size(92, 18)
         Me.Label26.Text = "Mic2 Eff vol"
-        Me.Mic2EffVol.Location = New Point(372, 785)
+        Me.Mic2EffVol.Location = New Point(372, 795)
         Me.Mic2EffVol.Name = "Mic2EffVol"
         Me.Mic2EffVol.Maximum = 100
         Me.Mic2EffVol.Size = New Size(160, 45)
-        Me.Mic2EffVol.TabIndex = 14
+        Me.Mic2EffVol.TabIndex = 13
         Me.Rec1.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label27, Me.Label46})
         Me.Rec1.Location = New Point(689, 92)
         Me.Rec1.Name = "Rec1"
@@ -6006,14 +6008,14 @@ Partial Class C8PROForm
         'EchoLockLine
         '
         Me.EchoLockLine.Name = "EchoLockLine"
-        Me.EchoLockLine.X1 = 72
-        Me.EchoLockLine.X2 = 132
-        Me.EchoLockLine.Y1 = 172
-        Me.EchoLockLine.Y2 = 172
+        Me.EchoLockLine.X1 = 80
+        Me.EchoLockLine.X2 = 140
+        Me.EchoLockLine.Y1 = 192
+        Me.EchoLockLine.Y2 = 192
         '
         'EchoLockRect
         '
-        Me.EchoLockRect.Location = New System.Drawing.Point(92, 168)
+        Me.EchoLockRect.Location = New System.Drawing.Point(100, 188)
         Me.EchoLockRect.Name = "EchoLockRect"
         Me.EchoLockRect.Size = New System.Drawing.Size(20, 8)
         '

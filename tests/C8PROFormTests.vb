@@ -14,6 +14,10 @@ Public Class C8PROFormTests
         WindowsApplication1.My.Settings.UnitAddress = UnitAddress
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
+        ' A panel left open by a failed test goes first.
+        For Each child In main.MdiChildren
+            child.Close()
+        Next
         main.C8PRO效果器.PerformClick()
         Dim f = WindowsApplication1.My.MyProject.Forms.C8PROForm
         Application.DoEvents()
