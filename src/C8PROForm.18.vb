@@ -170,6 +170,10 @@ Partial Public Class C8PROForm
         SendEnable = SendEnableOld
     End Sub
 
+    Private Sub 语言ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中文ToolStripMenuItem.Click, 英文ToolStripMenuItem.Click
+        LangeugeChange(sender.Tag)
+    End Sub
+
     Private Sub EQ_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
         ' Takes back the leading space EQ_GetFocus put before the text.
         If Microsoft.VisualBasic.Left(sender.text, 1) = " " Then

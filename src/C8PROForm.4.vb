@@ -116,7 +116,7 @@ Partial Public Class C8PROForm
     ''' Built once when the field is initialized, so later changes to Company1 don't change this
     ''' path.
     ''' </summary>
-    Public DefaultPath As String = "d:\" + Company1 + "C8PRO Parameter"
+    Public DefaultPath As String = "d:/" + Company1 + "C8PRO Parameter"
     Public MusicEqData As Object = False
     Public EQoffsetTbl() As Object = {0, 7, 22, 25, 32, 39, 44, 51, 66, 69}
 

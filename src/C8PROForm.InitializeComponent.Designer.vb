@@ -54,11 +54,17 @@ Partial Class C8PROForm
     Friend WithEvents SurLb3 As System.Windows.Forms.Label
     Friend WithEvents SurLb4 As System.Windows.Forms.Label
     Friend WithEvents SurLb5 As System.Windows.Forms.Label
+    Friend WithEvents 语言ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 中文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 英文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
     '注意: 以下过程是 Windows 窗体设计器所必需的
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.语言ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.中文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.英文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ShapeContainer1 = New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
         Me.EchoLockLine = New Microsoft.VisualBasic.PowerPacks.LineShape()
         Me.MusicPic = New System.Windows.Forms.PictureBox()
@@ -6230,12 +6236,30 @@ Partial Class C8PROForm
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.联机ToolStripMenuItem, Me.帮助ToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.联机ToolStripMenuItem, Me.语言ToolStripMenuItem, Me.帮助ToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1274, 25)
         Me.MenuStrip1.TabIndex = 0
         Me.MenuStrip1.Text = "MenuStrip1"
+        '
+        '语言ToolStripMenuItem
+        '
+        Me.语言ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.中文ToolStripMenuItem, Me.英文ToolStripMenuItem})
+        Me.语言ToolStripMenuItem.Name = "语言ToolStripMenuItem"
+        Me.语言ToolStripMenuItem.Text = "语言"
+        '
+        '中文ToolStripMenuItem
+        '
+        Me.中文ToolStripMenuItem.Name = "中文ToolStripMenuItem"
+        Me.中文ToolStripMenuItem.Tag = 0
+        Me.中文ToolStripMenuItem.Text = "中文"
+        '
+        '英文ToolStripMenuItem
+        '
+        Me.英文ToolStripMenuItem.Name = "英文ToolStripMenuItem"
+        Me.英文ToolStripMenuItem.Tag = 1
+        Me.英文ToolStripMenuItem.Text = "英文"
         '
         '联机ToolStripMenuItem
         '

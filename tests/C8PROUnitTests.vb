@@ -255,4 +255,95 @@ Public Class C8PROUnitTests
                End Sub)
     End Sub
 
+    ''' <summary>Clicks the button with this caption somewhere in a dialog (Mono's file dialogs).</summary>
+    Private Shared Function ClickButton(ByVal d As Control, ByVal text As String) As Boolean
+        For Each c As Control In d.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If ClickButton(c, text) Then Return True
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub PcPresetsAreSavedListedRecalledAndDeleted()
+        Ui.Run(Sub()
+                   Dim f = Usb()
+                   f.Table.SelectedTab = f.SysControl
+                   Dim file = IO.Path.Combine(Environment.CurrentDirectory, f.DefaultPath, "c8pro test.lc")
+                   IO.File.Delete(file)
+                   f.SaveFileDialog1.FileName = file
+                   Ui.Answer(Sub(d) ClickButton(d, "Save"))
+                   f.SaveParaToPC.PerformClick()
+                   Assert.Equal(921, IO.File.ReadAllLines(file).Length)
+                   Dim row = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(2).Text.EndsWith("c8pro test.lc"))
+                   row.Selected = True
+                   f.RecallPresetFromPc.PerformClick()
+                   Assert.Equal("8 214 " & f.RxBuf(678), Sent(f))
+                   f.DeletePreset.PerformClick()
+                   Assert.False(IO.File.Exists(file))
+                   Assert.Equal(0, f.ListView1.Items.Count)
+
+                   Dim all = IO.Path.Combine(Environment.CurrentDirectory, f.DefaultPath, "c8pro test.lcAll")
+                   f.SaveFileDialog1.FileName = all
+                   Ui.Answer(Sub(d) ClickButton(d, "Save"))
+                   f.SaveAllPresetToPc.PerformClick()
+                   Dim allRow = f.ListView3.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(2).Text.EndsWith("c8pro test.lcAll"))
+                   allRow.Selected = True
+                   f.RecallAllPreset.PerformClick()
+                   f.DeleteAllPreset.PerformClick()
+                   Assert.False(IO.File.Exists(all))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutEqWindowAndEnglishCaptions()
+        Ui.Run(Sub()
+                   Dim f = C8PROFormTests.Open()
+                   f.关闭帮助ToolStripMenuItem.PerformClick()
+                   Assert.False(f.HelpTool.Active)
+                   f.开启帮助ToolStripMenuItem.PerformClick()
+                   Assert.True(f.HelpTool.Active)
+                   Dim about As Form = Nothing
+                   Ui.Answer(Sub(d)
+                                 about = d
+                                 d.Close()
+                             End Sub)
+                   f.关于ToolStripMenuItem.PerformClick()
+                   Assert.IsType(Of AboutBox1)(about)
+                   Raise(f.MainEQ, "OnClick", EventArgs.Empty)
+                   Assert.True(WindowsApplication1.My.MyProject.Forms.Form2.Visible)
+                   WindowsApplication1.My.MyProject.Forms.Form2.Close()
+                   f.英文ToolStripMenuItem.PerformClick()
+                   Assert.Equal("Usb Connect", f.USB联机.Text)
+                   Assert.Equal("Music vol", f.MusicLb2.Text)
+                   Assert.Equal("Sing", f.MainWorkMode.Items(0))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HotkeysFocusTheVolumeBarsOfThePageShown()
+        Ui.Run(Sub()
+                   Dim f = C8PROFormTests.Open()
+                   Dim wndProc = GetType(C8PROForm).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Dim press = Sub(id As Integer)
+                                   wndProc.Invoke(f, New Object() {Message.Create(f.Handle, C8PROForm.WM_HOTKEY, New IntPtr(id), IntPtr.Zero)})
+                                   Application.DoEvents()
+                               End Sub
+                   press(1)
+                   Assert.Same(f.MicVolTrack, f.ActiveControl)
+                   f.Table.SelectedTab = f.Echo
+                   press(3)
+                   Assert.Same(f.EchoVolTrabar, f.ActiveControl)
+                   f.Table.SelectedTab = f.Rev
+                   press(4)
+                   Assert.Same(f.RevDirectVolTrabar, f.ActiveControl)
+                   f.Close()
+               End Sub)
+    End Sub
+
 End Class
