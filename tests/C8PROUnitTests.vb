@@ -103,12 +103,20 @@ Public Class C8PROUnitTests
                    Assert.Equal("7 156 " & f.MicHpfTrabar.Value, Sent(f))
                    Enter(f.MicBassLable, "12")
                    Assert.Equal("8 253 12", Sent(f))
+                   f.MicAttTime.SelectedIndex = 3
+                   Assert.Equal("7 152 12", Sent(f))
                    f.Table.SelectedTab = f.MIC22
                    Enter(f.Mic2EffVolLable, "40")
                    Assert.Equal("8 223 40", Sent(f))
                    f.Table.SelectedTab = f.Echo
                    f.EchoVolTrabar.Value = 55
                    Assert.Equal("7 173 55", Sent(f))
+                   f.EchoHpf.SelectedIndex = 100
+                   Assert.Equal("7 175 105", Sent(f))
+                   If f.EchoLRLock.Text = "LR Unlock" Then f.EchoLRLock.PerformClick()
+                   f.EchoLRLock.PerformClick()
+                   f.EchoRepeatL.SelectedIndex = 30
+                   Assert.Equal(30, f.EchoRepeatR.SelectedIndex)
                    f.Table.SelectedTab = f.Rev
                    f.RevDirectVolPhase.PerformClick()
                    Assert.Equal("8 232 " & If(f.RevDirectVolPhase.Text = "-", 1, 0), Sent(f))
@@ -117,6 +125,9 @@ Public Class C8PROUnitTests
                    Assert.Equal("7 246 " & If(f.MainMuteL.BackColor = Drawing.Color.Red, 1, 0), Sent(f))
                    Enter(f.MainDelayL, "12.5ms")
                    Assert.Equal("12.5ms", f.MainDelayL.SelectedItem)
+                   f.Table.SelectedTab = f.CenOut
+                   Enter(f.CenMusicVolLable, "150%")
+                   Assert.Equal("8 40 150", Sent(f))
                    f.Table.SelectedTab = f.SubOut
                    f.SubHpfSlope.SelectedIndex = 3
                    Assert.True(f.SubHpfQ.Enabled)
