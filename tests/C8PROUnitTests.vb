@@ -298,12 +298,18 @@ Public Class C8PROUnitTests
                    Assert.Equal(0, f.ListView1.Items.Count)
 
                    Dim all = IO.Path.Combine(Environment.CurrentDirectory, f.DefaultPath, "c8pro test.lcAll")
+                   For Each item As ListViewItem In f.ListView2.Items
+                       item.SubItems(1).Text = If(item.Index = 0, "Saved", "")
+                   Next
                    f.SaveFileDialog1.FileName = all
                    Ui.Answer(Sub(d) ClickButton(d, "Save"))
                    f.SaveAllPresetToPc.PerformClick()
+                   ' Preset 1 only: its number, then its image.
+                   Assert.Equal(1 + 921, IO.File.ReadAllLines(all).Length)
                    Dim allRow = f.ListView3.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(2).Text.EndsWith("c8pro test.lcAll"))
                    allRow.Selected = True
                    f.RecallAllPreset.PerformClick()
+                   Assert.Equal("8 220 0", Sent(f))
                    f.DeleteAllPreset.PerformClick()
                    Assert.False(IO.File.Exists(all))
                    f.Close()
