@@ -4916,19 +4916,16 @@ Partial Class C8PROForm
         Me.MusicVolLbMute.Size = New Size(60, 25)
         Me.MusicVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.MusicVolLbMute.TabIndex = 4
-        Me.MusicVolLbMute.Text = "Mute"
         Me.MicVolLbMute.Location = New Point(666, 40)
         Me.MicVolLbMute.Name = "MicVolLbMute"
         Me.MicVolLbMute.Size = New Size(60, 25)
         Me.MicVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.MicVolLbMute.TabIndex = 5
-        Me.MicVolLbMute.Text = "Mute"
         Me.EffectVolLbMute.Location = New Point(1021, 40)
         Me.EffectVolLbMute.Name = "EffectVolLbMute"
         Me.EffectVolLbMute.Size = New Size(60, 25)
         Me.EffectVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.EffectVolLbMute.TabIndex = 6
-        Me.EffectVolLbMute.Text = "Mute"
         Me.CustomerMode.Location = New Point(223, 20)
         Me.CustomerMode.Name = "CustomerMode"
         Me.CustomerMode.Size = New Size(70, 20)
@@ -5085,13 +5082,13 @@ Partial Class C8PROForm
         Me.PresetNoTextBox.Name = "PresetNoTextBox"
         Me.PresetNoTextBox.Size = New Size(60, 21)
         Me.PresetNoTextBox.TabIndex = 5
-        Me.ButtonAdd.Location = New Point(174, 90)
+        Me.ButtonAdd.Location = New Point(210, 90)
         Me.ButtonAdd.Name = "ButtonAdd"
         Me.ButtonAdd.Size = New Size(30, 25)
         Me.ButtonAdd.Tag = 0
         Me.ButtonAdd.TabIndex = 10
         Me.ButtonAdd.Text = "+"
-        Me.ButtonMus.Location = New Point(1087, 40)
+        Me.ButtonMus.Location = New Point(174, 90)
         Me.ButtonMus.Name = "ButtonMus"
         Me.ButtonMus.Size = New Size(30, 25)
         Me.ButtonMus.Tag = 1
@@ -5160,15 +5157,15 @@ Partial Class C8PROForm
         Me.MusicWorkMode.Size = New Size(110, 21)
         Me.MusicWorkMode.Tag = 0
         Me.MusicWorkMode.TabIndex = 29
-        Me.MinLb.Location = New Point(210, 90)
+        Me.MinLb.Location = New Point(246, 90)
         Me.MinLb.Name = "MinLb"
         Me.MinLb.Size = New Size(40, 18)
         Me.MinLb.Text = "Min"
-        Me.MidLb.Location = New Point(256, 90)
+        Me.MidLb.Location = New Point(292, 90)
         Me.MidLb.Name = "MidLb"
         Me.MidLb.Size = New Size(40, 18)
         Me.MidLb.Text = "Mid"
-        Me.MaxLb.Location = New Point(302, 90)
+        Me.MaxLb.Location = New Point(338, 90)
         Me.MaxLb.Name = "MaxLb"
         Me.MaxLb.Size = New Size(40, 18)
         Me.MaxLb.Text = "Max"
@@ -6325,7 +6322,7 @@ Partial Class C8PROForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1274, 946)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Table, Me.Label13, Me.MusicVolTrack, Me.MusicVolLb, Me.MusicVolLbMute, Me.Label154, Me.MicVolTrack, Me.MicVolLb, Me.MicVolLbMute, Me.Label156, Me.EffectVolTrack, Me.EffectVolLb, Me.EffectVolLbMute, Me.ButtonMus, Me.TrackBarAddMus, Me.ButtonAdd, Me.MinLb, Me.MidLb, Me.MaxLb, Me.MenuStrip1})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Table, Me.Label13, Me.MusicVolTrack, Me.MusicVolLb, Me.MusicVolLbMute, Me.Label154, Me.MicVolTrack, Me.MicVolLb, Me.MicVolLbMute, Me.Label156, Me.EffectVolTrack, Me.EffectVolLb, Me.EffectVolLbMute, Me.TrackBarAddMus, Me.ButtonMus, Me.ButtonAdd, Me.MinLb, Me.MidLb, Me.MaxLb, Me.MenuStrip1})
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "C8PROForm"
         Me.Text = "C8PRO"
