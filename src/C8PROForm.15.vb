@@ -64,7 +64,7 @@ Partial Public Class C8PROForm
             PresetStr = System.Text.Encoding.ASCII.GetBytes(PresetTextBox.Text)
             '第二步:
             '取每个字符的ASCII码存储到另一个byte数组中
-            For OffsetPreset = 0 To PresetStr.Length - 1
+            For OffsetPreset = 0 To Math.Min(PresetStr.Length, bb.Length) - 1
                 bb(OffsetPreset) = PresetStr(OffsetPreset)
             Next
             ' Unused and zero bytes become spaces (32), so a shorter name fully overwrites a
@@ -309,7 +309,7 @@ Partial Public Class C8PROForm
         If uu = vbYes Then
             ' Deletes the file at the full path stored by ListViewShow, then rebuilds both lists.
             PresetFile = ListView1.Items(ListView1.SelectedItems(0).Index).SubItems(2).Text
-            File.Delete(PresetFile)
+            IO.File.Delete(PresetFile)
             ListViewShow()
         End If
     End Sub
