@@ -5,7 +5,7 @@ Partial Public Class C8Form
         GroupBox6.Enabled = en
         GroupBox7.Enabled = en
 
-        For n = 1 To 4
+        For n As Integer = 1 To 4
             LimiterAttTimeArray(n).Enabled = en
             LimiterDecTimeArray(n).Enabled = en
             LimiterKneeTimeArray(n).Enabled = en
@@ -21,7 +21,7 @@ Partial Public Class C8Form
         MainRevVolTrabar.Enabled = en
         MainRevVolPhase.Enabled = en
 
-        For n = 0 To 5
+        For n As Integer = 0 To 5
             DelayArray(n).Enabled = en
         Next
         MainHpf.Enabled = en
@@ -78,7 +78,7 @@ Partial Public Class C8Form
             WorkMode = MainWorkMode.SelectedIndex
             RxBuf(SysOffset) = WorkMode
             SendEnable = False
-            InitControlData()
+            InitControlData(False, False)
             MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
             SendEnable = True
 
@@ -166,15 +166,15 @@ Partial Public Class C8Form
         Sys2 = RxBuf(SysOffset)
         If (RxBuf(SysOffset) = 1) Then
             RxBuf(SysOffset) = 0
-            InitControlData(True) '两表都清除
+            InitControlData(True, False) '两表都清除
             RxBuf(SysOffset) = Sys2
         Else
             RxBuf(SysOffset) = 1
-            InitControlData(True) '两表都清除
+            InitControlData(True, False) '两表都清除
             RxBuf(SysOffset) = Sys2
         End If
         InitSecond = True
-        InitControlData(True) '两表都清除
+        InitControlData(True, False) '两表都清除
         InitSecond = False
 
         CommandSend(8, 214, RxBuf(SysOffset))

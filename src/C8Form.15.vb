@@ -364,5 +364,13 @@ Partial Public Class C8Form
         sender.forecolor = Color.Red
     End Sub
 
+    Private Sub EQ_LostFocus(sender As Object, e As EventArgs)
+        ' Undoes EQ_GetFocus: the leading space goes, so the next focus binds the slider again.
+        If (Microsoft.VisualBasic.Left(sender.text, 1) = " ") And (sender.GetType.Name = "DomainUpDown") Then
+            sender.text = Mid(sender.text, 2)
+        End If
+        sender.forecolor = Color.Black
+    End Sub
+
 
 End Class

@@ -412,6 +412,33 @@ Partial Public Class C8Form
     End Sub
 
 
+    Private Sub LimAttTime_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If e.KeyChar = Chr(13) Then
+            Dim ddd, tmp As Double
+            Dim index As Integer
+            Dim iii As Object
+            Dim Str, value As String
+            ddd = 100000
+            index = 0
+            ' Takes "12", "12ms" or " 12 ms"; the items end in "ms", which is removed before
+            ' comparing.
+            Str = Replace(LCase(Trim(sender.Text)), "ms", "")
+            For iii = 0 To sender.Items.Count - 1
+                value = Replace(sender.Items(iii), "ms", "")
+                tmp = 0
+                Try
+                    tmp = Math.Abs(Str - value)
+                Catch ex As Exception
+                    MsgBox("请正确输入，只能包含数字")
+                    Exit Sub
+                End Try
+                ' The nearest item is chosen, and on a tie the later item wins.
+                If tmp <= ddd Then ddd = tmp : index = iii
+            Next
+            sender.SelectedIndex = index
+        End If
+    End Sub
+
     Private Sub EchoRepeat_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If e.KeyChar = Chr(13) Then
             Dim ddd, tmp As Double

@@ -105,8 +105,8 @@ Partial Public Class C8Form
     ''' </summary>
     Public LimiterDecayTime As String() = New String() {2, 4, 6, 8, 12, 16, 24, 32}
 
-    Public LimThredholdLgnd As Object = 3
-    Public CompLevelLgnd As Object = 3
+    Public lb As Object = 3
+    Public la As Object = 3
 
     Public a(3) As Double
     Public b(3) As Double

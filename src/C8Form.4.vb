@@ -15,6 +15,7 @@ Partial Public Class C8Form
     End Sub
 
     Private Sub Form1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosing
+        C8FormClose()
         ' This is sent first, while WIFI_OK, USB_OK and SendEnable are still set.
         CommandSend(2, 204, &HDDEE)
         If WIFI_OK = True Then
@@ -28,6 +29,122 @@ Partial Public Class C8Form
         ' FormClosing runs while the window handle still exists, so the hot key with id 0
         ' registered on Me.Handle can still be released.
         UnRegisterHotKey(Me.Handle, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Sets up the lists the handlers index (graphs in PageIndex order, limiters in Limiteroffset
+    ''' order), joins the handlers nothing else joins, and registers F1-F5 for WndProc.
+    ''' </summary>
+    Private Sub C8Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        InitBypassArray()
+        InitFreqArray()
+        InitGainArray()
+        InitEQ_QArray()
+        InitEQ_TypeArray()
+        InitAmpArray()
+        InitDelayArray()
+        InitFirEQ()
+        PicArray.AddRange(New PictureBox() {MusicPic, MicPic, EffectPic, MainPic, CenPic, SubPic, SurPic, Mic2Pic, RevPic})
+        BypassEQArray.AddRange(New Button() {MusicBypassEQ, MicBypassEQ, EffectBypassEQ, MainBypassEQ, CenBypassEQ, SubBypassEQ, SurBypassEQ, Mic2BypassEQ, RevEQBypass})
+        ResetEQArray.AddRange(New Button() {MusicResetEQ, MicResetEQ, EffectResetEQ, MainResetEQ, CenResetEQ, SubResetEQ1, SurResetEQ, Mic2ResetEQ, RevEQReset})
+        For i As Integer = 0 To 8
+            BypassEQArray(i).Tag = i
+            ResetEQArray(i).Tag = i
+            AddHandler CType(BypassEQArray(i), Button).Click, AddressOf BypassEQ_Click
+            AddHandler CType(ResetEQArray(i), Button).Click, AddressOf ResetEQ_Click
+            AddHandler CType(PicArray(i), PictureBox).MouseDown, AddressOf Pic_MouseDown
+            AddHandler CType(PicArray(i), PictureBox).MouseMove, AddressOf Pic_MouseMove
+            AddHandler CType(PicArray(i), PictureBox).MouseUp, AddressOf Pic_MouseUp
+        Next
+        WorkModeArray.AddRange(New ComboBox() {MusicWorkMode, MainWorkMode, CenWorkMode, SubWorkMode, SurWorkMode})
+        For Each cb As ComboBox In WorkModeArray
+            AddHandler cb.SelectedIndexChanged, AddressOf WorkMode_SelectedIndexChanged
+        Next
+        LimiterThredholdArray.AddRange(New DomainUpDown() {MicThreshold, CenThrehold, MainThrehold, SurThrehold, SubThrehold, Mic2Threshold})
+        LimiterAttTimeArray.AddRange(New DomainUpDown() {MicAttTime, CenAttTime, MainAttTime, SurAttTime, SubAttTime, Mic2AttTime})
+        LimiterDecTimeArray.AddRange(New DomainUpDown() {MicDecTime, CenDecayTime, MainDecayTIme, SurDecayTime, SubDecayTime, Mic2DecTime})
+        LimiterRatioTimeArray.AddRange(New DomainUpDown() {MicRatio, CenRatio, MainRatio, SurRatio, SubRatio, Mic2Ratio})
+        LimiterKneeTimeArray.AddRange(New DomainUpDown() {MicKnee, CenKneeGain, MainKneeGain, SurKneeGain, SubKneeGain, Mic2Knee})
+        LimPicArray.AddRange(New PictureBox() {MicLimiterPic, CenLimiterPic, MainLimiterPic, SurLimiterPic, SubLimiterPic, Mic2LimiterPic})
+        For i As Integer = 0 To 5
+            For Each lim As DomainUpDown In New DomainUpDown() {LimiterThredholdArray(i), LimiterAttTimeArray(i), LimiterDecTimeArray(i), LimiterRatioTimeArray(i), LimiterKneeTimeArray(i)}
+                AddHandler lim.SelectedItemChanged, AddressOf Limiter_Changed
+                AddHandler lim.GotFocus, AddressOf EQ_GetFocus
+                AddHandler lim.LostFocus, AddressOf EQ_LostFocus
+            Next
+            AddHandler CType(LimPicArray(i), PictureBox).MouseDown, AddressOf limPic_MouseDown
+            AddHandler CType(LimPicArray(i), PictureBox).MouseMove, AddressOf limPic_MouseMove
+            AddHandler CType(LimPicArray(i), PictureBox).MouseUp, AddressOf limPic_MouseUp
+        Next
+        AddHandler EchoHpf.SelectedItemChanged, AddressOf EchoHLpf_SelectedItemChanged
+        AddHandler EchoLpf.SelectedItemChanged, AddressOf EchoHLpf_SelectedItemChanged
+        AddHandler RevHpf.SelectedItemChanged, AddressOf RevHLpf_SelectedItemChanged
+        AddHandler RevLpf.SelectedItemChanged, AddressOf RevHLpf_SelectedItemChanged
+        AddHandler MusicHpf.SelectedItemChanged, AddressOf MusicHpf_SelectedItemChanged
+        AddHandler MusicHpfSlope.SelectedIndexChanged, AddressOf MusicHpf_SelectedItemChanged
+        AddHandler MainHpf.SelectedItemChanged, AddressOf MainHpf_SelectedItemChanged
+        AddHandler MainHpfSlope.SelectedIndexChanged, AddressOf MainHpf_SelectedItemChanged
+        AddHandler CenHpf.SelectedItemChanged, AddressOf CenHpf_SelectedItemChanged
+        AddHandler CenHpfSlope.SelectedIndexChanged, AddressOf CenHpf_SelectedItemChanged
+        AddHandler SurHpf.SelectedItemChanged, AddressOf surHpf_SelectedItemChanged
+        AddHandler SurHpfSlope.SelectedIndexChanged, AddressOf surHpf_SelectedItemChanged
+        AddHandler SubHpf.SelectedItemChanged, AddressOf SubHLpf_SelectedItemChanged
+        AddHandler SubLpf.SelectedItemChanged, AddressOf SubHLpf_SelectedItemChanged
+        For Each cb As ComboBox In New ComboBox() {SubHpfSlope, SubHpfQ, SubLpfSlope, SubLpfQ}
+            AddHandler cb.SelectedIndexChanged, AddressOf SubHLpf_SelectedItemChanged
+        Next
+        For Each lb As Label In New Label() {Label215, MusicLb1, Label236, MusicLb3, MusicLb2, Label263, MicLb2, MicLb5, MicLb7, MicLb6, MicLb4, MicLb3,
+                                             Label235, Label217, Label216, Label219, Label218, Label229, EffectLb1, EffectLb2, EffectLb3, EffectLb4, EffectLb5,
+                                             EffectLb6, EffectLb7, EffectLb8, EffectLb9, EffectLb10, MainLb1, MainLb2, MainLb3, MainLb4, MainLb5, Label238,
+                                             CenLb1, CenLb2, CenLb3, CenLb4, CenLb5, Label246, SubLb1, SubLb2, SubLb3, SubLb4, SubLb5, 低音输出,
+                                             SurLb1, SurLb2, SurLb3, SurLb4, SurLb5, Label250}
+            AddHandler lb.Click, AddressOf FlowPicProcess
+        Next
+        AddHandler MouseDragTimer.Elapsed, AddressOf MouseDragTimer_Tick
+        System.IO.Directory.CreateDirectory(DefaultPath)
+        ListViewShow()
+        ' Ids 0-4 are F1-F5, the ids WndProc tells apart.
+        For i As Integer = 0 To 4
+            RegisterHotKey(Me.Handle, i, 0, Keys.F1 + i)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Table.SelectedIndexChanged: maps the tab to PageIndex (Flow, Music, Mic1, Mic2, Echo, Rev,
+    ''' Main, Cen, Sub, Sur, System) and redraws the new page's graph from its own controls,
+    ''' sending nothing.
+    ''' </summary>
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table.SelectedIndexChanged
+        Dim PageOfTab() As Integer = {-1, 0, 1, 7, 2, 8, 3, 4, 5, 6, -1}
+        Dim BandCnt() As Integer = {7, 15, 3, 7, 7, 5, 7, 15, 3}
+        Dim FilterCnt() As Integer = {1, 1, 2, 1, 1, 2, 1, 1, 2}
+        Dim LimiterOfPage() As Integer = {-1, 0, -1, 2, 1, 4, 3, 5, -1}
+        If Table.SelectedIndex < 0 OrElse PageOfTab(Table.SelectedIndex) < 0 Then Exit Sub
+        PageIndex = PageOfTab(Table.SelectedIndex)
+        EQoffset = EQoffsetTbl(PageIndex)
+        EQcnt = BandCnt(PageIndex)
+        PointCnt = EQcnt + FilterCnt(PageIndex)
+        Dim Send As Boolean = SendEnable
+        SendEnable = False
+        Select Case PageIndex
+            Case 0 : MusicHpf_SelectedItemChanged(MusicHpf, Nothing)
+            Case 1 : MicHpfTrabar_Scroll(MicHpfTrabar, Nothing)
+            Case 2 : EchoHLpf_SelectedItemChanged(EchoHpf, Nothing) : EchoHLpf_SelectedItemChanged(EchoLpf, Nothing)
+            Case 3 : MainHpf_SelectedItemChanged(MainHpf, Nothing)
+            Case 4 : CenHpf_SelectedItemChanged(CenHpf, Nothing)
+            Case 5 : SubHLpf_SelectedItemChanged(SubHpf, Nothing) : SubHLpf_SelectedItemChanged(SubLpf, Nothing)
+            Case 6 : surHpf_SelectedItemChanged(SurHpf, Nothing)
+            Case 7 : Mic2HpfTrabar_Scroll(Mic2HpfTrabar, Nothing)
+            Case 8 : RevHLpf_SelectedItemChanged(RevHpf, Nothing) : RevHLpf_SelectedItemChanged(RevLpf, Nothing)
+        End Select
+        For i As Integer = 0 To EQcnt - 1
+            EQ_Changed(FreqArray(EQoffset + i), Nothing)
+        Next
+        If LimiterOfPage(PageIndex) >= 0 Then
+            Limiteroffset = LimiterOfPage(PageIndex)
+            Limiter_Changed(LimiterThredholdArray(Limiteroffset), Nothing)
+        End If
+        SendEnable = Send
     End Sub
 
     ''' <summary>

@@ -15,6 +15,26 @@ Partial Public Class C8Form
     Private PageIndex As Byte
     Private EnReceive As Boolean
     Private Const N4 As Integer = 50
+    Const PI As Double = 3.1415926535897931
+    Const N As Integer = 960000
+    Dim Limiteroffset As Byte
+    Dim FirNo As Integer
+    Const RevOffset As Integer = 239
+    Private Const EchoOffset As Integer = 198
+    Private Const MusicOffset As Integer = 265
+    Public Const WM_HOTKEY As Integer = &H312
+    ''' <summary>
+    ''' RxBuf addresses shared by InitControlData and SaveControlPara: the work-mode byte, the
+    ''' work-mode-0 bases of the mix blocks (mode 1 sits one byte higher), the first user-key byte.
+    ''' </summary>
+    Private Const SysOffset As Integer = 667
+    Private Const MainOffset As Integer = 356
+    Private Const CenOffset As Integer = 505
+    Private Const SubOffset As Integer = 439
+    Private Const SurOffset As Integer = 583
+    Private Const OtherOffset As Integer = 682
+    Private Const N2 As Integer = &HE8
+    Public MouseDragTimer_cnt = 0
 
     Private s As Socket
     Private WIFI_OK As Boolean

@@ -13,4 +13,8 @@ Public Class MainForm
         ModelForm.Show()
     End Sub
 
+    Private Sub C8效果器_Click(ByVal sender As Object, ByVal e As EventArgs) Handles C8效果器.Click
+        ShowModelForm(C8Form)
+    End Sub
+
 End Class
