@@ -18,7 +18,9 @@ Public Class C8FormTests
                    For pg = 1 To 9
                        c8.Table.SelectedIndex = pg
                        Application.DoEvents()
-                       Assert.NotNull(CType(c8.PicArray(c8.PicArray.Count - 1), PictureBox).Image)
+                       For Each pic As PictureBox In c8.PicArray
+                           If c8.Table.SelectedTab.Contains(pic) Then Assert.NotNull(pic.Image)
+                       Next
                    Next
                    c8.Table.SelectedIndex = 1
                    Assert.NotNull(c8.MusicPic.Image)
