@@ -7093,6 +7093,7 @@ Partial Class C8Form
         'ListView2
         Me.ListView2.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader4, Me.ColumnHeader5, Me.ColumnHeader6})
         Me.ListView2.FullRowSelect = True
+        Me.ListView2.View = System.Windows.Forms.View.Details
         Me.ListView2.Items.AddRange(New System.Windows.Forms.ListViewItem() {New System.Windows.Forms.ListViewItem(New String() {"1", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"2", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"3", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"4", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"5", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"6", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"7", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"8", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"9", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"10", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"11", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"12", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"13", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"14", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"15", "", ""}), New System.Windows.Forms.ListViewItem(New String() {"16", "", ""})})
         Me.ListView2.Location = New Point(6, 49)
         Me.ListView2.Name = "ListView2"
@@ -7130,6 +7131,7 @@ Partial Class C8Form
         'ListView1
         Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2, Me.ColumnHeader3})
         Me.ListView1.FullRowSelect = True
+        Me.ListView1.View = System.Windows.Forms.View.Details
         Me.ListView1.Location = New Point(6, 18)
         Me.ListView1.Name = "ListView1"
         Me.ListView1.Size = New Size(360, 200)
@@ -7449,6 +7451,7 @@ Partial Class C8Form
         'ListView3
         Me.ListView3.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader10, Me.ColumnHeader11, Me.ColumnHeader12})
         Me.ListView3.FullRowSelect = True
+        Me.ListView3.View = System.Windows.Forms.View.Details
         Me.ListView3.Location = New Point(6, 49)
         Me.ListView3.Name = "ListView3"
         Me.ListView3.Size = New Size(360, 200)
