@@ -637,8 +637,8 @@ Partial Public Class C8Form
 
     Private Sub MusicInputGain_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MusicInputGain.SelectedIndexChanged
         CommandSend(7, 71, MusicInputGain.SelectedIndex)
-        ' Keeps RxBuf(674) equal to the gain index just sent.
-        RxBuf(674) = CByte(MusicInputGain.SelectedIndex)
+        ' Keeps RxBuf(675) equal to the gain index just sent.
+        RxBuf(675) = CByte(MusicInputGain.SelectedIndex)
     End Sub
 
 

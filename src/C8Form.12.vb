@@ -100,7 +100,7 @@ Partial Public Class C8Form
         Else
             Rect(4).X = (RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 333 + 6) * 2 + 20
             Rect(4).Y = 125
-            freq = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 332)
+            freq = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 333)
             SetCrossOver(1, 1, freq, 1, 1, H, 4)
             EQno = 4
             CommandSend(7, &HBC, RevLpf.Items.Count - 1 - RevLpf.SelectedIndex)

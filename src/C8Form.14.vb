@@ -255,7 +255,7 @@ Partial Public Class C8Form
                 End If
             End If
         End If
-        If ((USB_OK = 0) And (WIFI_OK = 0)) Then adminUserStr = ""
+        If ((USB_OK = 0) And (WIFI_OK = 0) And (Uart_OK = 0)) Then adminUserStr = ""
         MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
         KeySureDialog.PasswordTextBox.Text = ""
         OldKey.Text = ""
@@ -404,7 +404,6 @@ Partial Public Class C8Form
 
     Private Sub WiFiHeartBeatTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'WiFiHeartBeatTimer
-        Static Dim WiFiHeartBeatTimer_Cnt As Object
         WiFiHeartBeatTimer_Cnt = WiFiHeartBeatTimer_Cnt + 1
         If WiFiHeartBeatTimer_Cnt > 3 Then
             WiFiHeartBeatTimer_Cnt = 0
@@ -456,7 +455,6 @@ Partial Public Class C8Form
         Dim IpEP As New System.Net.IPEndPoint(Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
         Dim TextCallback As New SetTextCallback(AddressOf setText)
         Dim InitDataCallback As InitData
-        Static Dim Wifi_Cnt As Object
         Dim canReach As Boolean
 
         InitDataCallback = New InitData(AddressOf InitControlData)

@@ -18,6 +18,18 @@ Partial Public Class C8Form
         End If
     End Sub
 
+    Private Sub MicBassLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MicBassLable.KeyPress
+        If e.KeyChar = Chr(13) Then
+            If IsNumeric(MicBassLable.Text) Then
+                If MicBassLable.Text >= 50 Then MicBassLable.Text = N4
+                MicBassTrabar.Value = MicBassLable.Text
+            Else
+                MsgBox("请输入数字!")
+                MicBassLable.Text = ""
+            End If
+        End If
+    End Sub
+
     Private Sub PitchShiftLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles PitchShiftLable.KeyPress
         If e.KeyChar = Chr(13) Then
             If IsNumeric(PitchShiftLable.Text) Then

@@ -248,7 +248,7 @@ Partial Public Class C8Form
                 Dim arr(0) As String
                 arr(0) = "Saving device present " & (i + 1) & " To the machine, please wait..."
 
-                Me.Invoke(hmy, New Object() {arr})
+                Me.Invoke(hmy, New Object() {arr(0)})
 
                 ' Command 221 loads preset i on the device. The 4 s sleep blocks the UI while the
                 ' device answers before UsbOpen reads it into RxBuf.
