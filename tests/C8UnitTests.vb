@@ -8,6 +8,7 @@ Public Class C8UnitTests
         WindowsApplication1.My.Settings.UnitAddress = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
+        main.Text = ""
         main.C8效果器.PerformClick()
         Return WindowsApplication1.My.MyProject.Forms.C8Form
     End Function
@@ -29,6 +30,7 @@ Public Class C8UnitTests
                        WifiConnect(c8)
                        c8.离线操作ToolStripMenuItem.PerformClick()
                        Assert.Contains("Offline operation", Title())
+                       WindowsApplication1.My.MyProject.Forms.MainForm.Text = ""
                    Next
                    c8.Close()
                End Sub)
@@ -64,7 +66,7 @@ Public Class C8UnitTests
                    Assert.Equal("30", c8.MusicVolLb.Text)
                    c8.MusicMaxVolTb.Value = 20
                    Assert.Equal(20, c8.MusicVolTrack.Value)
-                   Assert.Equal(20, c8.RxBuf(689))
+                   Assert.Equal(20, CInt(c8.RxBuf(689)))
                    c8.Close()
                End Sub)
     End Sub
@@ -78,7 +80,85 @@ Public Class C8UnitTests
                    For Each cb As ComboBox In c8.WorkModeArray
                        Assert.Equal(1, cb.SelectedIndex)
                    Next
-                   Assert.Equal(1, c8.RxBuf(667))
+                   Assert.Equal(1, CInt(c8.RxBuf(667)))
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnitPresetSavedWithNameIsBootPresetAndComesBackOnDownload()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 10
+                   c8.ListView2.Items(2).Selected = True
+                   c8.PresetNoTextBox.Text = "3"
+                   c8.PresetTextBox.Text = "Song"
+                   c8.SavePreset.PerformClick()
+                   Assert.True("Boot call" = c8.ListView2.Items(2).SubItems(2).Text, String.Join("|", Ui.Messages))
+                   c8.离线操作ToolStripMenuItem.PerformClick()
+                   WindowsApplication1.My.MyProject.Forms.MainForm.Text = ""
+                   c8.ListView2.Items(2).SubItems(1).Text = ""
+                   WifiConnect(c8)
+                   Assert.Equal("Song", c8.ListView2.Items(2).SubItems(1).Text)
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EqBypassAllAndResetOnAPage()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 6
+                   c8.MainBypassEQ.PerformClick()
+                   Assert.True(c8.MainBypassEQ3.Checked And c8.MainBypassEQ7.Checked)
+                   Assert.False(c8.MainResetEQ.Enabled)
+                   c8.MainBypassEQ.PerformClick()
+                   Assert.False(c8.MainBypassEQ3.Checked)
+                   c8.MainGainEQ2.SelectedIndex = 10
+                   c8.MainResetEQ.PerformClick()
+                   Assert.Equal(60, c8.MainGainEQ2.SelectedIndex)
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AdminWithSuperKeyThenGuest()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   Ui.Answer(Sub(f)
+                                 CType(f, KeySureDialog).PasswordTextBox.Text = "121018"
+                                 CType(f, KeySureDialog).OK.PerformClick()
+                             End Sub)
+                   c8.AdminMode.PerformClick()
+                   Assert.Contains("administrator", Title())
+                   c8.CustomerMode.PerformClick()
+                   Assert.Contains("Guest", Title())
+                   Ui.Answer(Sub(f)
+                                 CType(f, KeySureDialog).PasswordTextBox.Text = "121018"
+                                 CType(f, KeySureDialog).OK.PerformClick()
+                             End Sub)
+                   c8.AdminMode.PerformClick()
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FineAdjustButtonsStepTheFocusedList()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   c8.Table.SelectedIndex = 1
+                   c8.MusicGainEQ1.Focus()
+                   Application.DoEvents()
+                   Dim down = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Dim up = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   Dim before = c8.MusicGainEQ1.SelectedIndex
+                   down.Invoke(c8.ButtonAdd, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+                   Ui.WaitFor(Function() False, 1500)
+                   up.Invoke(c8.ButtonAdd, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+                   Assert.True(c8.MusicGainEQ1.SelectedIndex < before - 1, before & " " & c8.MusicGainEQ1.SelectedIndex)
                    c8.Close()
                End Sub)
     End Sub
