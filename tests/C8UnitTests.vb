@@ -51,7 +51,7 @@ Public Class C8UnitTests
         Ui.Run(Sub()
                    Dim c8 = Open()
                    c8.串口联机.PerformClick()
-                   Assert.True(Ui.WaitFor(Function() Title().Contains("Uart Connect"), 15000), Title())
+                   Assert.True(Ui.WaitFor(Function() Title().Contains("Uart Connect"), 15000), Title() & " on " & c8.SerialPort1.PortName)
                    c8.Close()
                End Sub)
     End Sub
