@@ -101,6 +101,12 @@ Partial Public Class C8Form
             AddHandler lb.Click, AddressOf FlowPicProcess
         Next
         AddHandler MouseDragTimer.Elapsed, AddressOf MouseDragTimer_Tick
+        ' The EQ and limiter handles are 10x10 boxes around the points the code moves.
+        For i As Integer = 0 To Rect.Length - 1
+            Rect(i).Size = New Size(10, 10)
+        Next
+        LimRect(0).Size = New Size(10, 10)
+        LimRect(1).Size = New Size(10, 10)
         System.IO.Directory.CreateDirectory(DefaultPath)
         ListViewShow()
         ' Ids 0-4 are F1-F5, the ids WndProc tells apart.

@@ -13,6 +13,9 @@ Namespace Stubs
 
         Public Sub New(ByVal container As System.ComponentModel.IContainer)
             MyBase.New(container)
+            ' Mono's SerialPort(container) leaves the port out of the container, so disposing the
+            ' form would leave it open.
+            If container IsNot Nothing AndAlso Site Is Nothing Then container.Add(Me)
             If Type.GetType("Mono.Runtime") IsNot Nothing Then Poller = New PortPoller(Me)
         End Sub
 

@@ -86,7 +86,7 @@ Public Class C8UnitTests
     End Sub
 
     <Fact>
-    Public Sub UnitPresetSavedWithNameIsBootPresetAndComesBackOnDownload()
+    Public Sub UnitPresetSavedRecalledAndDeleted()
         Ui.Run(Sub()
                    Dim c8 = Open()
                    WifiConnect(c8)
@@ -101,6 +101,15 @@ Public Class C8UnitTests
                    c8.ListView2.Items(2).SubItems(1).Text = ""
                    WifiConnect(c8)
                    Assert.Equal("Song", c8.ListView2.Items(2).SubItems(1).Text)
+                   c8.Table.SelectedIndex = 10
+                   c8.ListView2.Items(2).Selected = True
+                   c8.PresetTextBox.Text = "Song"
+                   c8.PresetNoTextBox.Text = "3"
+                   c8.RecallPreset.PerformClick()
+                   Assert.Contains("USB Connect", Title())
+                   c8.DeleteDevicePreset.PerformClick()
+                   Assert.Equal("", c8.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("Boot call", c8.ListView2.Items(15).SubItems(2).Text)
                    c8.Close()
                End Sub)
     End Sub
@@ -159,6 +168,85 @@ Public Class C8UnitTests
                    Ui.WaitFor(Function() False, 1500)
                    up.Invoke(c8.ButtonAdd, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
                    Assert.True(c8.MusicGainEQ1.SelectedIndex < before - 1, before & " " & c8.MusicGainEQ1.SelectedIndex)
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    Private Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    <Fact>
+    Public Sub ChannelPagesStoreWhatTheySend()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 6
+                   c8.MainMuteL.PerformClick()
+                   Assert.Equal(1, CInt(c8.RxBuf(384)))
+                   c8.Table.SelectedIndex = 4
+                   c8.EchoPhaseL.PerformClick()
+                   Assert.Equal(1, CInt(c8.RxBuf(206)))
+                   c8.CenDelay.SelectedIndex = 990
+                   Assert.Equal(10, CInt(c8.RxBuf(522)))
+                   c8.SubHpf.SelectedIndex = 100
+                   Assert.Equal(43, CInt(c8.RxBuf(459)))
+                   c8.MicBassTrabar.Value = 7
+                   Assert.Equal(7, CInt(c8.RxBuf(5)))
+                   ' The input gain goes to its own byte, not over the input select.
+                   c8.MusicInput1.Checked = True
+                   c8.MusicInputGain.SelectedIndex = 2
+                   Assert.Equal(2, CInt(c8.RxBuf(675)))
+                   Assert.Equal(1, CInt(c8.RxBuf(674)))
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EqTypedEntryAndDragOnTheGraph()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 1
+                   c8.MusicFreqEQ3.Text = "1k"
+                   Raise(c8.MusicFreqEQ3, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal("1kHz", c8.MusicFreqEQ3.Text)
+                   Dim before = c8.MusicPic.Image
+                   Dim gain = c8.MusicGainEQ3.SelectedIndex
+                   Dim p = c8.Rect(2).Location + New Drawing.Size(5, 5)
+                   Raise(c8.MusicPic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+                   Raise(c8.MusicPic, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, p.X, p.Y - 40, 0))
+                   Raise(c8.MusicPic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y - 40, 0))
+                   Assert.Equal(gain - 20, c8.MusicGainEQ3.SelectedIndex)
+                   Assert.NotSame(before, c8.MusicPic.Image)
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HotKeysFocusTheMasterVolumes()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   Dim wndProc = GetType(C8Form).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   wndProc.Invoke(c8, {Message.Create(c8.Handle, &H312, New IntPtr(1), IntPtr.Zero)})
+                   Assert.Same(c8.MicVolTrack, c8.ActiveControl)
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpAboutAndEqLabel()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   c8.关闭帮助ToolStripMenuItem.PerformClick()
+                   Assert.False(c8.HelpTool.Active)
+                   c8.开启帮助ToolStripMenuItem.PerformClick()
+                   Assert.True(c8.HelpTool.Active)
+                   Ui.Answer(Sub(f) f.Close())
+                   c8.关于ToolStripMenuItem.PerformClick()
+                   Raise(c8.MainEQ, "OnClick", EventArgs.Empty)
+                   Assert.True(WindowsApplication1.My.MyProject.Forms.Form2.Visible)
+                   WindowsApplication1.My.MyProject.Forms.Form2.Close()
                    c8.Close()
                End Sub)
     End Sub

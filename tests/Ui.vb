@@ -71,7 +71,10 @@ Public Module Ui
             If f.GetType().Name = "MessageBoxForm" Then
                 Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Messages.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
-                f.DialogResult = DialogResult.OK
+                ' A Yes/No box is answered Yes, any other OK.
+                Dim buttons = f.GetType().GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim kind = If(buttons Is Nothing, MessageBoxButtons.OK, CType(buttons.GetValue(f), MessageBoxButtons))
+                f.DialogResult = If(kind = MessageBoxButtons.YesNo Or kind = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK)
                 f.Close()
             Else
                 Dim code As Action(Of Form) = Nothing
