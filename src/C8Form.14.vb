@@ -108,7 +108,7 @@ Partial Public Class C8Form
         Dim File As String
         ListView1.Items.Clear()
         ListView3.Items.Clear()
-        Files = System.IO.Directory.GetFiles(DefaultPath)
+        Files = My.Computer.FileSystem.GetFiles(DefaultPath).ToArray()
 
         For I = 0 To Files.Length - 1
             File = Files(I)

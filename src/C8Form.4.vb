@@ -107,7 +107,7 @@ Partial Public Class C8Form
         Next
         LimRect(0).Size = New Size(10, 10)
         LimRect(1).Size = New Size(10, 10)
-        System.IO.Directory.CreateDirectory(DefaultPath)
+        My.Computer.FileSystem.CreateDirectory(DefaultPath)
         ListViewShow()
         ' Ids 0-4 are F1-F5, the ids WndProc tells apart.
         For i As Integer = 0 To 4

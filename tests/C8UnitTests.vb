@@ -251,4 +251,25 @@ Public Class C8UnitTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PcPresetListedRecalledAndDeleted()
+        Ui.Run(Sub()
+                   ' The preset folder as the program names it (d:\C8 Parameter) under MONO_IOMAP.
+                   Dim file = IO.Path.Combine(Environment.CurrentDirectory, "d:", "C8 Parameter", "c8test.lc")
+                   IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+                   IO.File.WriteAllLines(file, Enumerable.Range(0, 897).Select(Function(i) If(i = 668, "7", If(i = 671, "50", "0"))))
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 10
+                   Dim item = c8.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.SubItems(2).Text.EndsWith("c8test.lc"))
+                   item.Selected = True
+                   c8.RecallPresetFromPc.PerformClick()
+                   Assert.Equal(7, c8.MusicStVolTb.Value)
+                   c8.DeletePreset.PerformClick()
+                   Assert.False(IO.File.Exists(file))
+                   Assert.Empty(c8.ListView1.Items)
+                   c8.Close()
+               End Sub)
+    End Sub
+
 End Class
