@@ -27,7 +27,11 @@ Namespace Stubs
                 Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
                 Dim args = Activator.CreateInstance(GetType(System.IO.Ports.SerialDataReceivedEventArgs), flags, Nothing, New Object() {System.IO.Ports.SerialData.Chars}, Nothing)
                 GetType(System.IO.Ports.SerialPort).GetMethod("OnDataReceived", flags, Nothing, New Type() {args.GetType()}, Nothing).Invoke(Me, New Object() {args})
+                Dim seen = count
                 count = Waiting()
+                ' Bytes that came while a handler read what it saw are new: they raise the event
+                ' again on the next look.
+                If count < seen Then count = 0
             End If
             LastCount = count
         End Sub

@@ -50,9 +50,12 @@ Public Class C8UnitTests
     Public Sub SerialConnectsAndDownloads()
         Ui.Run(Sub()
                    Dim c8 = Open()
-                   c8.串口联机.PerformClick()
-                   Assert.True(Ui.WaitFor(Function() Title().Contains("Uart Connect"), 15000), Title() & " on " & c8.SerialPort1.PortName)
-                   c8.Close()
+                   Try
+                       c8.串口联机.PerformClick()
+                       Assert.True(Ui.WaitFor(Function() Title().Contains("Uart Connect"), 15000), Title() & " on " & c8.SerialPort1.PortName)
+                   Finally
+                       c8.Close()
+                   End Try
                End Sub)
     End Sub
 
