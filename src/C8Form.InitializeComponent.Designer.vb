@@ -7489,11 +7489,11 @@ Partial Class C8Form
         Me.Label13.Name = "Label13"
         Me.Label13.Text = "Music(F1)："
         'MusicVolLbMute
+        Me.MusicVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.MusicVolLbMute.Location = New Point(90, 54)
         Me.MusicVolLbMute.Name = "MusicVolLbMute"
         Me.MusicVolLbMute.Size = New Size(48, 23)
         Me.MusicVolLbMute.TabIndex = 1
-        Me.MusicVolLbMute.Text = "Mute"
         'MusicVolLb
         Me.MusicVolLb.AutoSize = True
         Me.MusicVolLb.Location = New Point(144, 54)
@@ -7523,11 +7523,11 @@ Partial Class C8Form
         Me.Label154.Name = "Label154"
         Me.Label154.Text = "Mic(F2)："
         'MicVolLbMute
+        Me.MicVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.MicVolLbMute.Location = New Point(6, 54)
         Me.MicVolLbMute.Name = "MicVolLbMute"
         Me.MicVolLbMute.Size = New Size(48, 23)
         Me.MicVolLbMute.TabIndex = 1
-        Me.MicVolLbMute.Text = "Mute"
         'MicVolLb
         Me.MicVolLb.AutoSize = True
         Me.MicVolLb.Location = New Point(60, 54)
@@ -7557,11 +7557,11 @@ Partial Class C8Form
         Me.Label156.Name = "Label156"
         Me.Label156.Text = "Eff(F3)："
         'EffectVolLbMute
+        Me.EffectVolLbMute.Image = Global.WindowsApplication1.My.Resources.Resources.unmute
         Me.EffectVolLbMute.Location = New Point(6, 54)
         Me.EffectVolLbMute.Name = "EffectVolLbMute"
         Me.EffectVolLbMute.Size = New Size(48, 23)
         Me.EffectVolLbMute.TabIndex = 1
-        Me.EffectVolLbMute.Text = "Mute"
         'EffectVolLb
         Me.EffectVolLb.AutoSize = True
         Me.EffectVolLb.Location = New Point(60, 54)

@@ -70,6 +70,25 @@ Public Class C8UnitTests
                    c8.MusicMaxVolTb.Value = 20
                    Assert.Equal(20, c8.MusicVolTrack.Value)
                    Assert.Equal(20, CInt(c8.RxBuf(689)))
+                   Dim unmuted = c8.MusicVolLbMute.Image
+                   c8.MusicVolLbMute.PerformClick()
+                   Assert.NotSame(unmuted, c8.MusicVolLbMute.Image)
+                   Assert.Equal(1, CInt(c8.RxBuf(265)))
+                   c8.Table.SelectedIndex = 10
+                   c8.MusicStVolOn.Checked = True
+                   Assert.True(c8.MusicStVolTb.Enabled)
+                   c8.MusicStVolOn.Checked = False
+                   Assert.False(c8.MusicStVolTb.Enabled)
+                   ' Typed entries move their bars.
+                   c8.MainMusicVolLable.Text = "150"
+                   Raise(c8.MainMusicVolLable, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal(150, c8.MainMusicVolTrabar.Value)
+                   c8.MicBassLable.Text = "9"
+                   Raise(c8.MicBassLable, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal(9, c8.MicBassTrabar.Value)
+                   c8.PitchShiftLable.Text = "-3"
+                   Raise(c8.PitchShiftLable, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Assert.Equal(2, c8.PitchShift.Value)
                    c8.Close()
                End Sub)
     End Sub
