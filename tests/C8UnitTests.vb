@@ -294,4 +294,21 @@ Public Class C8UnitTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub LimiterDraggedOnItsGraph()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   WifiConnect(c8)
+                   c8.Table.SelectedIndex = 2
+                   Dim before = c8.MicThreshold.SelectedIndex
+                   Dim p = c8.LimRect(0).Location + New Drawing.Size(5, 5)
+                   Raise(c8.MicLimiterPic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+                   Raise(c8.MicLimiterPic, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, p.X, p.Y - 22, 0))
+                   Raise(c8.MicLimiterPic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y - 22, 0))
+                   Assert.Equal(before - 10, c8.MicThreshold.SelectedIndex)
+                   Assert.NotNull(c8.MicLimiterPic.Image)
+                   c8.Close()
+               End Sub)
+    End Sub
+
 End Class
