@@ -115,6 +115,10 @@ Partial Public Class C8Form
         Next
     End Sub
 
+    Private Sub 语言ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中文ToolStripMenuItem.Click, 英文ToolStripMenuItem.Click
+        LangeugeChange(sender.Tag)
+    End Sub
+
     ''' <summary>
     ''' Table.SelectedIndexChanged: maps the tab to PageIndex (Flow, Music, Mic1, Mic2, Echo, Rev,
     ''' Main, Cen, Sub, Sur, System) and redraws the new page's graph from its own controls,

@@ -38,6 +38,9 @@ Partial Class C8Form
     Friend WithEvents SurLb3 As System.Windows.Forms.Label
     Friend WithEvents SurLb4 As System.Windows.Forms.Label
     Friend WithEvents SurLb5 As System.Windows.Forms.Label
+    Friend WithEvents 语言ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 中文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 英文ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -852,6 +855,7 @@ Partial Class C8Form
         Me.LineShape22 = New Microsoft.VisualBasic.PowerPacks.LineShape()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.联机ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.语言ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.USB联机 = New System.Windows.Forms.ToolStripMenuItem()
         Me.WIFI联机 = New System.Windows.Forms.ToolStripMenuItem()
         Me.离线操作ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1090,6 +1094,8 @@ Partial Class C8Form
         Me.SurLb3 = New Label()
         Me.SurLb4 = New Label()
         Me.SurLb5 = New Label()
+        Me.中文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.英文ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Table.SuspendLayout()
         Me.Music.SuspendLayout()
         Me.MusicGrp.SuspendLayout()
@@ -1162,7 +1168,7 @@ Partial Class C8Form
         Me.Panel2.SuspendLayout()
         Me.SuspendLayout()
         'MenuStrip1
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.联机ToolStripMenuItem, Me.帮助ToolStripMenuItem, Me.关于ToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.联机ToolStripMenuItem, Me.语言ToolStripMenuItem, Me.帮助ToolStripMenuItem, Me.关于ToolStripMenuItem})
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New Size(1392, 25)
         Me.MenuStrip1.TabIndex = 0
@@ -1182,6 +1188,18 @@ Partial Class C8Form
         '离线操作ToolStripMenuItem
         Me.离线操作ToolStripMenuItem.Name = "离线操作ToolStripMenuItem"
         Me.离线操作ToolStripMenuItem.Text = "DisConnect"
+        '语言ToolStripMenuItem
+        Me.语言ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.中文ToolStripMenuItem, Me.英文ToolStripMenuItem})
+        Me.语言ToolStripMenuItem.Name = "语言ToolStripMenuItem"
+        Me.语言ToolStripMenuItem.Text = "语言"
+        '中文ToolStripMenuItem
+        Me.中文ToolStripMenuItem.Name = "中文ToolStripMenuItem"
+        Me.中文ToolStripMenuItem.Tag = 0
+        Me.中文ToolStripMenuItem.Text = "中文"
+        '英文ToolStripMenuItem
+        Me.英文ToolStripMenuItem.Name = "英文ToolStripMenuItem"
+        Me.英文ToolStripMenuItem.Tag = 1
+        Me.英文ToolStripMenuItem.Text = "English"
         '帮助ToolStripMenuItem
         Me.帮助ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.开启帮助ToolStripMenuItem, Me.关闭帮助ToolStripMenuItem})
         Me.帮助ToolStripMenuItem.Name = "帮助ToolStripMenuItem"

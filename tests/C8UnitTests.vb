@@ -257,7 +257,7 @@ Public Class C8UnitTests
     End Sub
 
     <Fact>
-    Public Sub HelpAboutAndEqLabel()
+    Public Sub HelpAboutEqLabelAndEnglishCaptions()
         Ui.Run(Sub()
                    Dim c8 = Open()
                    c8.关闭帮助ToolStripMenuItem.PerformClick()
@@ -269,6 +269,9 @@ Public Class C8UnitTests
                    Raise(c8.MainEQ, "OnClick", EventArgs.Empty)
                    Assert.True(WindowsApplication1.My.MyProject.Forms.Form2.Visible)
                    WindowsApplication1.My.MyProject.Forms.Form2.Close()
+                   c8.英文ToolStripMenuItem.PerformClick()
+                   Assert.Equal("Sing", c8.MainWorkMode.Items(0))
+                   Assert.Equal("C8 Karaoke", WindowsApplication1.My.MyProject.Forms.MainForm.C8效果器.Text)
                    c8.Close()
                End Sub)
     End Sub
