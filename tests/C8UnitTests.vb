@@ -276,23 +276,51 @@ Public Class C8UnitTests
                End Sub)
     End Sub
 
+    Private Shared Function ClickButton(ByVal d As Control, ByVal text As String) As Boolean
+        For Each c As Control In d.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If ClickButton(c, text) Then Return True
+        Next
+        Return False
+    End Function
+
     <Fact>
-    Public Sub PcPresetListedRecalledAndDeleted()
+    Public Sub PcPresetsSavedListedRecalledAndDeleted()
         Ui.Run(Sub()
-                   ' The preset folder as the program names it (d:\C8 Parameter) under MONO_IOMAP.
-                   Dim file = IO.Path.Combine(Environment.CurrentDirectory, "d:", "C8 Parameter", "c8test.lc")
-                   IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
-                   IO.File.WriteAllLines(file, Enumerable.Range(0, 897).Select(Function(i) If(i = 668, "7", If(i = 671, "50", "0"))))
                    Dim c8 = Open()
                    WifiConnect(c8)
                    c8.Table.SelectedIndex = 10
-                   Dim item = c8.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.SubItems(2).Text.EndsWith("c8test.lc"))
-                   item.Selected = True
+                   ' The preset folder as the program names it (d:\C8 Parameter) under MONO_IOMAP.
+                   Dim file = IO.Path.Combine(Environment.CurrentDirectory, "d:", "C8 Parameter", "c8test.lc")
+                   c8.MusicMaxVolTb.Value = 50
+                   c8.MusicStVolTb.Value = 7
+                   c8.SaveFileDialog1.FileName = file
+                   Ui.Answer(Sub(d) ClickButton(d, "Save"))
+                   c8.SaveParaToPC.PerformClick()
+                   Assert.Equal(897, IO.File.ReadAllLines(file).Length)
+                   c8.MusicStVolTb.Value = 3
+                   c8.ListView1.Items.Cast(Of ListViewItem).First(Function(it) it.SubItems(2).Text.EndsWith("c8test.lc")).Selected = True
                    c8.RecallPresetFromPc.PerformClick()
                    Assert.Equal(7, c8.MusicStVolTb.Value)
                    c8.DeletePreset.PerformClick()
                    Assert.False(IO.File.Exists(file))
                    Assert.Empty(c8.ListView1.Items)
+                   ' All presets: the named ones, each a number line and its image.
+                   Dim all = IO.Path.ChangeExtension(file, "lcAll")
+                   For Each item As ListViewItem In c8.ListView2.Items
+                       item.SubItems(1).Text = If(item.Index = 0, "Saved", "")
+                   Next
+                   c8.SaveFileDialog1.FileName = all
+                   Ui.Answer(Sub(d) ClickButton(d, "Save"))
+                   c8.SaveAllPresetToPc.PerformClick()
+                   Assert.Equal(1 + 897, IO.File.ReadAllLines(all).Length)
+                   c8.ListView3.Items.Cast(Of ListViewItem).First(Function(it) it.SubItems(2).Text.EndsWith("c8test.lcAll")).Selected = True
+                   c8.RecallAllPreset.PerformClick()
+                   c8.DeleteAllPreset.PerformClick()
+                   Assert.False(IO.File.Exists(all))
                    c8.Close()
                End Sub)
     End Sub
