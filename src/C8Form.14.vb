@@ -5,7 +5,7 @@ Partial Public Class C8Form
         GroupBox6.Enabled = en
         GroupBox7.Enabled = en
 
-        For n = 1 To 4
+        For n As Integer = 1 To 4
             LimiterAttTimeArray(n).Enabled = en
             LimiterDecTimeArray(n).Enabled = en
             LimiterKneeTimeArray(n).Enabled = en
@@ -21,7 +21,7 @@ Partial Public Class C8Form
         MainRevVolTrabar.Enabled = en
         MainRevVolPhase.Enabled = en
 
-        For n = 0 To 5
+        For n As Integer = 0 To 5
             DelayArray(n).Enabled = en
         Next
         MainHpf.Enabled = en
@@ -78,7 +78,7 @@ Partial Public Class C8Form
             WorkMode = MainWorkMode.SelectedIndex
             RxBuf(SysOffset) = WorkMode
             SendEnable = False
-            InitControlData()
+            InitControlData(False, False)
             MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
             SendEnable = True
 
@@ -108,7 +108,7 @@ Partial Public Class C8Form
         Dim File As String
         ListView1.Items.Clear()
         ListView3.Items.Clear()
-        Files = System.IO.Directory.GetFiles(DefaultPath)
+        Files = My.Computer.FileSystem.GetFiles(DefaultPath).ToArray()
 
         For I = 0 To Files.Length - 1
             File = Files(I)
@@ -166,15 +166,15 @@ Partial Public Class C8Form
         Sys2 = RxBuf(SysOffset)
         If (RxBuf(SysOffset) = 1) Then
             RxBuf(SysOffset) = 0
-            InitControlData(True) '两表都清除
+            InitControlData(True, False) '两表都清除
             RxBuf(SysOffset) = Sys2
         Else
             RxBuf(SysOffset) = 1
-            InitControlData(True) '两表都清除
+            InitControlData(True, False) '两表都清除
             RxBuf(SysOffset) = Sys2
         End If
         InitSecond = True
-        InitControlData(True) '两表都清除
+        InitControlData(True, False) '两表都清除
         InitSecond = False
 
         CommandSend(8, 214, RxBuf(SysOffset))
@@ -255,7 +255,7 @@ Partial Public Class C8Form
                 End If
             End If
         End If
-        If ((USB_OK = 0) And (WIFI_OK = 0)) Then adminUserStr = ""
+        If ((USB_OK = 0) And (WIFI_OK = 0) And (Uart_OK = 0)) Then adminUserStr = ""
         MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
         KeySureDialog.PasswordTextBox.Text = ""
         OldKey.Text = ""
@@ -404,7 +404,6 @@ Partial Public Class C8Form
 
     Private Sub WiFiHeartBeatTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'WiFiHeartBeatTimer
-        Static Dim WiFiHeartBeatTimer_Cnt As Object
         WiFiHeartBeatTimer_Cnt = WiFiHeartBeatTimer_Cnt + 1
         If WiFiHeartBeatTimer_Cnt > 3 Then
             WiFiHeartBeatTimer_Cnt = 0
@@ -456,7 +455,6 @@ Partial Public Class C8Form
         Dim IpEP As New System.Net.IPEndPoint(Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
         Dim TextCallback As New SetTextCallback(AddressOf setText)
         Dim InitDataCallback As InitData
-        Static Dim Wifi_Cnt As Object
         Dim canReach As Boolean
 
         InitDataCallback = New InitData(AddressOf InitControlData)
