@@ -5,17 +5,17 @@ Imports TrackBarEx
 Partial Public Class C6Form
     Inherits System.Windows.Forms.Form
 
-    Private FreqArray As ArrayList
-    Private GainArray As ArrayList
-    Private QArray As ArrayList
-    Private TypeArray As ArrayList
-    Dim Rect() As Rectangle
-    Dim EQBypass() As Boolean
+    Private FreqArray As New ArrayList
+    Private GainArray As New ArrayList
+    Private QArray As New ArrayList
+    Private TypeArray As New ArrayList
+    Dim Rect(21) As Rectangle
+    Dim EQBypass(50) As Boolean
     Dim EQno, EQcnt, EQoffset As Byte
-    Dim RxBuf() As Byte
+    Dim RxBuf(2047) As Byte
     Dim SendEnable As Boolean
     Dim SendDelay As Boolean
-    Dim InitControl As Boolean
+    Dim InitControl As Boolean = True
     Dim SysName As String
     Dim MusicEqData
     ''' <summary>
@@ -25,7 +25,7 @@ Partial Public Class C6Form
     Const RxLen = 773
     Dim RxCnt As Integer
     Dim PageIndex As Byte
-    Dim SendBuf() As Byte
+    Dim SendBuf() As Byte = New Byte(7) {252, 253, 0, 0, 0, 0, 254, 255}
 
     ''' <summary>
     ''' Builds one 8-byte frame in SendBuf: FC FD, F, Fn, data high byte, data low byte, FE FF. For
@@ -43,13 +43,13 @@ Partial Public Class C6Form
         SendBuf(7) = &HFF
     End Sub
 
-    Dim tWifiConnect As Thread
+    Dim tWifiConnect As New Thread(AddressOf WifiConnectAgain)
     Dim EnReceive As Boolean
     Dim RxFinish As Boolean
 
     Dim s As Socket
     Dim WIFI_OK As Boolean
-    Dim WiFiHeartBeatTimer_Cnt
+    Dim WiFiHeartBeatTimer_Cnt = 0
     ''' <summary>
     ''' Runs on its own thread. A failed connect is swallowed, so s stays unconnected and the next
     ''' CommandSend starts another attempt.
@@ -126,7 +126,7 @@ Partial Public Class C6Form
         len = SerialPort1.BytesToRead
         Dim fun As New SetTextCallback(AddressOf setText)
 
-        ReDim atr(512)
+        ReDim atr(len)
         If EnReceive Then
             SerialPort1.Read(atr, 0, len)
             For i = 0 To len - 1

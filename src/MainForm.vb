@@ -13,4 +13,8 @@ Public Class MainForm
         ModelForm.Show()
     End Sub
 
+    Private Sub C6效果器_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C6效果器.Click
+        ShowModelForm(C6Form)
+    End Sub
+
 End Class
