@@ -273,6 +273,15 @@ Partial Public Class C6Form
         BypassEQArray.AddRange(New Object() {MusicBypassEQ, MicBypassEQ, EffectBypassEQ, MainBypassEQ, CenBypassEQ, SubBypassEQ, SurBypassEQ})
         ResetEQArray.AddRange(New Object() {MusicResetEQ, MicResetEQ, EffectResetEQ, MainResetEQ, CenResetEQ, SubResetEQ1, SurResetEQ})
         WorkModeArray.AddRange(New Object() {MusicWorkMode, MainWorkMode, CenWorkMode, SubWorkMode, SurWorkMode})
+        For Each cbx As ComboBox In WorkModeArray
+            AddHandler cbx.SelectedIndexChanged, AddressOf WorkMode_SelectedIndexChanged
+        Next
+        For Each tb As TrackBar In New TrackBar() {MusicVolTrack, MicVolTrack, EffectVolTrack, MusicStVolTb, MicStVolTb, EffectStVolTb, MusicMaxVolTb, MicMaxVolTb, EffectMaxVolTb, MicBassTrabar, MicHpfTrabar}
+            TrabarArray.Add(tb)
+        Next
+        For Each tb As TrackBar In TrabarArray
+            AddHandler tb.GotFocus, AddressOf AllTrabar_GetFocus
+        Next
 
         For Each dui In New DomainUpDown() {EchoHpf, EchoLpf, EchoDelayL, EchoDelayR, EchoPreDelayL, EchoPreDelayR, EchoRepeatL, EchoRepeatR, RevHpf, RevLpf, RevPreDelay, RevTime}
             dui.SelectedIndex = dui.Items.Count - 1
@@ -306,6 +315,13 @@ Partial Public Class C6Form
     Private Sub C6Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim i As Integer
         InitControl = True
+        ' The fine-adjust bar's stand-in targets, as the siblings' Sub New sets them up.
+        TraBar.Maximum = 200
+        For i = 0 To 200
+            Combo.Items.Add(i)
+        Next
+        Combo.SelectedIndex = 1
+        UpDown = MusicFreqEQ1
         InitEQArrays()
         InitOtherArrays()
         IO.Directory.CreateDirectory(DefaultPath)

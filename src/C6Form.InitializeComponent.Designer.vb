@@ -877,6 +877,7 @@ Partial Class C6Form
         Me.MusicBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.MusicBypassEQ.TabIndex = 1
         Me.MusicBypassEQ.Text = "bypass all the equalizer"
+        Me.MusicBypassEQ.Tag = "0"
         Me.MusicResetEQ.Location = New System.Drawing.Point(1026, 14)
         Me.MusicResetEQ.Name = "MusicResetEQ"
         Me.MusicResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -1147,6 +1148,7 @@ Partial Class C6Form
         Me.MicBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.MicBypassEQ.TabIndex = 0
         Me.MicBypassEQ.Text = "bypass all the equalizer"
+        Me.MicBypassEQ.Tag = "1"
         Me.MicResetEQ.Location = New System.Drawing.Point(1026, 14)
         Me.MicResetEQ.Name = "MicResetEQ"
         Me.MicResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -1494,6 +1496,7 @@ Partial Class C6Form
         Me.EffectBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.EffectBypassEQ.TabIndex = 0
         Me.EffectBypassEQ.Text = "bypass all the equalizer"
+        Me.EffectBypassEQ.Tag = "2"
         Me.EffectResetEQ.Location = New System.Drawing.Point(1026, 14)
         Me.EffectResetEQ.Name = "EffectResetEQ"
         Me.EffectResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -1844,6 +1847,7 @@ Partial Class C6Form
         Me.MainBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.MainBypassEQ.TabIndex = 1
         Me.MainBypassEQ.Text = "bypass all the equalizer"
+        Me.MainBypassEQ.Tag = "3"
         Me.MainResetEQ.Location = New System.Drawing.Point(1092, 14)
         Me.MainResetEQ.Name = "MainResetEQ"
         Me.MainResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -2302,6 +2306,7 @@ Partial Class C6Form
         Me.CenBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.CenBypassEQ.TabIndex = 1
         Me.CenBypassEQ.Text = "bypass all the equalizer"
+        Me.CenBypassEQ.Tag = "4"
         Me.CenResetEQ.Location = New System.Drawing.Point(1092, 14)
         Me.CenResetEQ.Name = "CenResetEQ"
         Me.CenResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -2754,6 +2759,7 @@ Partial Class C6Form
         Me.SubBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.SubBypassEQ.TabIndex = 0
         Me.SubBypassEQ.Text = "bypass all the equalizer"
+        Me.SubBypassEQ.Tag = "5"
         Me.SubResetEQ1.Location = New System.Drawing.Point(1026, 14)
         Me.SubResetEQ1.Name = "SubResetEQ1"
         Me.SubResetEQ1.Size = New System.Drawing.Size(120, 25)
@@ -3133,6 +3139,7 @@ Partial Class C6Form
         Me.SurBypassEQ.Size = New System.Drawing.Size(120, 25)
         Me.SurBypassEQ.TabIndex = 1
         Me.SurBypassEQ.Text = "bypass all the equalizer"
+        Me.SurBypassEQ.Tag = "6"
         Me.SurResetEQ.Location = New System.Drawing.Point(1092, 14)
         Me.SurResetEQ.Name = "SurResetEQ"
         Me.SurResetEQ.Size = New System.Drawing.Size(120, 25)
@@ -3595,7 +3602,6 @@ Partial Class C6Form
         Me.Label156.Size = New System.Drawing.Size(62, 17)
         Me.Label156.TabIndex = 1
         Me.Label156.Text = "Effect"
-        Me.SerialPort1.BaudRate = 115200
         Me.Panel1.Location = New System.Drawing.Point(4, 40)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(408, 158)
@@ -4618,11 +4624,13 @@ Partial Class C6Form
         Me.MusicInput1.Size = New System.Drawing.Size(105, 20)
         Me.MusicInput1.TabIndex = 4
         Me.MusicInput1.Text = "Input 1"
+        Me.MusicInput1.Tag = "1"
         Me.MusicInput2.Location = New System.Drawing.Point(115, 39)
         Me.MusicInput2.Name = "MusicInput2"
         Me.MusicInput2.Size = New System.Drawing.Size(105, 20)
         Me.MusicInput2.TabIndex = 5
         Me.MusicInput2.Text = "Input 2"
+        Me.MusicInput2.Tag = "2"
         Me.MusicInputGain.Location = New System.Drawing.Point(224, 39)
         Me.MusicInputGain.Name = "MusicInputGain"
         Me.MusicInputGain.Size = New System.Drawing.Size(110, 21)

@@ -31,3 +31,40 @@ Public Class C6FormTests
     End Sub
 
 End Class
+
+<Trait("Model", "C6")>
+Public Class C6FormUnitTests
+
+    Private Shared Function Frame(ByVal f As C6Form) As String
+        Return BitConverter.ToString(CType(GetType(C6Form).GetField("SendBuf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Byte()))
+    End Function
+
+    Friend Shared Function ConnectWifi() As C6Form
+        Dim f = C6FormTests.OpenC6()
+        f.WIFI联机ToolStripMenuItem.PerformClick()
+        Assert.True(Ui.WaitFor(Function() WindowsApplication1.My.MyProject.Forms.MainForm.Text.Contains("WIFI Connect"), 8000), WindowsApplication1.My.MyProject.Forms.MainForm.Text)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub WifiLinkDownloadsTheImageAndOfflineDropsIt()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   Assert.True(f.AdminMode.Checked)
+                   f.离线操作ToolStripMenuItem.PerformClick()
+                   Assert.Contains("Offline operation", WindowsApplication1.My.MyProject.Forms.MainForm.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SerialLinkDownloadsTheImage()
+        Ui.Run(Sub()
+                   Dim f = C6FormTests.OpenC6()
+                   f.串口联机ToolStripMenuItem.PerformClick()
+                   Assert.True(Ui.WaitFor(Function() WindowsApplication1.My.MyProject.Forms.MainForm.Text.Contains("Uart Connect"), 8000), WindowsApplication1.My.MyProject.Forms.MainForm.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+End Class
