@@ -159,6 +159,7 @@ Partial Public Class C6Form
             cb.TabIndex = 5 * i + 4
             cb.Tag = BandTag(i)
             AddHandler cb.CheckedChanged, AddressOf EQBypass_Changed
+            AddHandler cb.KeyPress, AddressOf EQBypass_KeyPress
         Next
         For i = 0 To FreqArray.Count - 1
             dui = FreqArray(i)
@@ -180,6 +181,7 @@ Partial Public Class C6Form
                 dui.SelectedIndex = 350 - dui.Tag * 360 / (If(i < 7, 7, If(i < 22, 15, If(i < 25, 3, 7))))
             End If
             AddHandler dui.SelectedItemChanged, AddressOf EQ_Changed
+            AddHandler dui.KeyPress, AddressOf EQFreq_KeyPress
         Next
         For i = 0 To GainArray.Count - 1
             dui = GainArray(i)
@@ -192,6 +194,7 @@ Partial Public Class C6Form
             dui.TextAlign = HorizontalAlignment.Center
             dui.Tag = BandTag(i)
             AddHandler dui.SelectedItemChanged, AddressOf EQ_Changed
+            AddHandler dui.KeyPress, AddressOf EQGain_KeyPress
         Next
         For i = 0 To QArray.Count - 1
             dui = QArray(i)
@@ -203,6 +206,7 @@ Partial Public Class C6Form
             dui.TextAlign = HorizontalAlignment.Center
             dui.Tag = BandTag(i)
             AddHandler dui.SelectedItemChanged, AddressOf EQ_Changed
+            AddHandler dui.KeyPress, AddressOf EQQ_KeyPress
         Next
         For i = 0 To TypeArray.Count - 1
             dui = TypeArray(i)
@@ -214,6 +218,11 @@ Partial Public Class C6Form
             dui.TextAlign = HorizontalAlignment.Center
             dui.Tag = BandTag(i)
             AddHandler dui.SelectedItemChanged, AddressOf EQ_Changed
+            AddHandler dui.KeyPress, AddressOf EQType_KeyPress
+        Next
+        For Each ctl As Control In BypassArray.ToArray().Concat(FreqArray.ToArray()).Concat(GainArray.ToArray()).Concat(QArray.ToArray()).Concat(TypeArray.ToArray())
+            AddHandler ctl.GotFocus, AddressOf EQ_GetFocus
+            AddHandler ctl.LostFocus, AddressOf EQ_LostFocus
         Next
     End Sub
 

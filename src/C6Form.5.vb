@@ -39,7 +39,7 @@ Partial Public Class C6Form
             Rect(4).X = ((RevLpf.Items.Count - 1 - RevLpf.SelectedIndex) + 333 + 6) * 2 + 20
             Rect(4).Y = 120 + 5
             Dim freq As Double
-            freq = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 332)
+            freq = FreqTable(RevLpf.Items.Count - 1 - RevLpf.SelectedIndex + 333)
             SetCrossOver(1, 1, freq, 1, 1, H, 4)
             EQno = 4
             CommandSend(7, &HBC, RevLpf.Items.Count - 1 - RevLpf.SelectedIndex)
@@ -293,7 +293,7 @@ Partial Public Class C6Form
             CommandSend(8, &HE1, 0)
             HelpTool.SetToolTip(EchoPhaseL, "现在是正相位，跟原信号没有相位差")
         End If
-        If EchoLRLock.Text = "左右解锁" Then
+        If EchoLRLock.Text = "LR Unlock" Then
             EchoPhaseR.Text = EchoPhaseL.Text
             If EchoPhaseR.Text = "-" Then
                 HelpTool.SetToolTip(EchoPhaseR, "现在是负相位，跟原信号有180°相位差")
@@ -315,14 +315,14 @@ Partial Public Class C6Form
             CommandSend(8, &HE2, 0)
             HelpTool.SetToolTip(EchoPhaseR, "现在是正相位，跟原信号没有相位差")
         End If
-        If EchoLRLock.Text = "左右解锁" Then
+        If EchoLRLock.Text = "LR Unlock" Then
             EchoPhaseL.Text = EchoPhaseR.Text
             If EchoPhaseL.Text = "-" Then
                 HelpTool.SetToolTip(EchoPhaseL, "现在是负相位，跟原信号有180°相位差")
             Else
                 HelpTool.SetToolTip(EchoPhaseL, "现在是正相位，跟原信号没有相位差")
             End If
-            CommandSend(8, &HE2, If(EchoPhaseL.Text = "-", 1, 0))
+            CommandSend(8, &HE1, If(EchoPhaseL.Text = "-", 1, 0))
         End If
 
     End Sub

@@ -39,6 +39,13 @@ Public Class C6FormUnitTests
         Return BitConverter.ToString(CType(GetType(C6Form).GetField("SendBuf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Byte()))
     End Function
 
+    '''<summary>Clicks a button as the user does: its page shown first.</summary>
+    Friend Shared Sub Click(ByVal f As C6Form, ByVal page As Integer, ByVal b As Button)
+        f.tabcontol.SelectedIndex = page
+        Application.DoEvents()
+        b.PerformClick()
+    End Sub
+
     Friend Shared Function ConnectWifi() As C6Form
         Dim f = C6FormTests.OpenC6()
         f.WIFI联机ToolStripMenuItem.PerformClick()
@@ -53,6 +60,51 @@ Public Class C6FormUnitTests
                    Assert.True(f.AdminMode.Checked)
                    f.离线操作ToolStripMenuItem.PerformClick()
                    Assert.Contains("Offline operation", WindowsApplication1.My.MyProject.Forms.MainForm.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>Each job of the channel pages, done on the real control, builds its frame in C6's command numbers.</summary>
+    <Fact>
+    Public Sub ChannelSettingsSendTheirFrames()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   Dim jobs As New List(Of Tuple(Of Action, String)) From {
+                       Tuple.Create(Of Action, String)(Sub() f.MainWorkMode.SelectedIndex = 1, "08-D6-00-01"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainMicVolTrabar.Value = 50, "07-E3-00-32"),
+                       Tuple.Create(Of Action, String)(Sub() f.EchoVolTrabar.Value = 40, "07-AD-00-28"),
+                       Tuple.Create(Of Action, String)(Sub() f.RevDirectVolTrabar.Value = 30, "08-E7-00-1E"),
+                       Tuple.Create(Of Action, String)(Sub() Click(f, 4, f.CenEchoVolPhase), "08-32-00-01"),
+                       Tuple.Create(Of Action, String)(Sub() Click(f, 5, f.SubMute), "08-7A-00-01"),
+                       Tuple.Create(Of Action, String)(Sub() Click(f, 0, f.MicVolLbMute), "08-E4-00-01"),
+                       Tuple.Create(Of Action, String)(Sub() f.MusicInputGain.SelectedIndex = 2, "07-47-00-02"),
+                       Tuple.Create(Of Action, String)(Sub() f.FeedBack.SelectedIndex = 3, "07-9D-00-03"),
+                       Tuple.Create(Of Action, String)(Sub() f.SubLpfSlope.SelectedIndex = 3, "08-77-00-03"),
+                       Tuple.Create(Of Action, String)(Sub()
+                                                           f.MicBassLable.Text = "5"
+                                                           GetType(C6Form).GetMethod("MicBassLable_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.MicBassLable, New KeyPressEventArgs(ChrW(13))})
+                                                       End Sub, "08-F4-00-05"),
+                       Tuple.Create(Of Action, String)(Sub()
+                                                           f.tabcontol.SelectedIndex = 3
+                                                           f.MainGainEQ2.SelectedIndex = 50
+                                                       End Sub, "07-C0-00-82"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainBypassEQ3.Checked = True, "07-DD-00-01"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainDelayL.SelectedIndex = 990, "07-F2-00-0A"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainRatio.SelectedIndex = 5, "07-FB-00-23"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainWorkMode.SelectedIndex = 2, "08-D6-00-02"),
+                       Tuple.Create(Of Action, String)(Sub() f.MainMusicVolTrabar.Value = 20, "07-E6-00-14")}
+                   For Each job In jobs
+                       job.Item1.Invoke()
+                       Assert.Equal("FC-FD-" & job.Item2 & "-FE-FF", Frame(f))
+                   Next
+                   ' Surround phase bytes read the other way round: "+" is sent as 1 (bank 2 by now).
+                   Click(f, 6, f.SurMusicVolPhase)
+                   Assert.Equal("FC-FD-08-B6-00-0" & If(f.SurMusicVolPhase.Text = "+", 1, 0) & "-FE-FF", Frame(f))
+                   ' The L/R lock mirrors the L phase to R (the code tested a caption it never sets).
+                   Click(f, 2, f.EchoLRLock)
+                   Click(f, 2, f.EchoPhaseL)
+                   Assert.Equal(f.EchoPhaseL.Text, f.EchoPhaseR.Text)
+                   Assert.Equal("FC-FD-08-E2-00-01-FE-FF", Frame(f))
                    f.Close()
                End Sub)
     End Sub
