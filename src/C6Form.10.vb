@@ -63,7 +63,7 @@ Partial Public Class C6Form
     Public CurXY(839) As Point
     Public lim(50) As Double
     Public Company1 As String = ""
-    Public DefaultPath As String = "d:\" & Company1 & "C6 Parameter"
+    Public DefaultPath As String = IO.Path.Combine(My.Application.Info.DirectoryPath, Company1 & "C6 Parameter")
     Public ButtonDownTimer As New System.Timers.Timer
     Public ButtonDownTimer_Cnt As Object = 0
     Public ButtonAddOrMus As Byte

@@ -12,6 +12,9 @@ Partial Public Class C6Form
         Dim EqAddressTbl() As Integer = {If(WorkMode = 2, 197, 155), 7, 125, 297, 439, 375, 519}
         Dim PageBands() As Integer = {7, 15, 3, 7, 7, 5, 7}
 
+        ' Skipped while the controls are being filled, as in the siblings.
+        If InitControl = True Then Exit Sub
+
         RxBuf(0) = FeedBack.SelectedIndex
         RxBuf(1) = MicHpfTrabar.Value
         For i = 0 To 4

@@ -4179,11 +4179,13 @@ Partial Class C6Form
         Me.AdminMode.Size = New System.Drawing.Size(105, 20)
         Me.AdminMode.TabIndex = 0
         Me.AdminMode.Text = "Admin"
+        Me.AdminMode.Tag = "1"
         Me.UserMode.Location = New System.Drawing.Point(115, 18)
         Me.UserMode.Name = "UserMode"
         Me.UserMode.Size = New System.Drawing.Size(105, 20)
         Me.UserMode.TabIndex = 1
         Me.UserMode.Text = "User"
+        Me.UserMode.Tag = "0"
         Me.Label94.Location = New System.Drawing.Point(58, 47)
         Me.Label94.Name = "Label94"
         Me.Label94.Size = New System.Drawing.Size(62, 17)
@@ -4342,6 +4344,7 @@ Partial Class C6Form
         Me.CustomerMode.Size = New System.Drawing.Size(105, 20)
         Me.CustomerMode.TabIndex = 4
         Me.CustomerMode.Text = "Guest"
+        Me.CustomerMode.Tag = "2"
         Me.EchoVolLable.Location = New System.Drawing.Point(160, 257)
         Me.EchoVolLable.Name = "EchoVolLable"
         Me.EchoVolLable.Size = New System.Drawing.Size(48, 20)

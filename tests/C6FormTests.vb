@@ -30,6 +30,74 @@ Public Class C6FormTests
                End Sub)
     End Sub
 
+    '''<summary>A .lc file in the C6 presets folder is listed and recalled into the controls (byte 98 is the echo volume).</summary>
+    <Fact>
+    Public Sub PcPresetIsListedAndRecalled()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   Dim lines(773) As String
+                   For i = 0 To 773
+                       lines(i) = If(i = 98, "33", "0")
+                   Next
+                   IO.File.WriteAllLines(IO.Path.Combine(f.DefaultPath, "c6test.lc"), lines)
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   f.ListViewShow()
+                   Dim row = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text.EndsWith("c6test.lc"))
+                   row.Selected = True
+                   f.RecallPcPreset.PerformClick()
+                   Assert.Equal(33, f.EchoVolTrabar.Value)
+                   IO.File.Delete(row.SubItems(2).Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>A wrong password leaves the access mode as it was; the right one switches it.</summary>
+    <Fact>
+    Public Sub AccessModeNeedsItsPassword()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   Module1.UserKey = "1234" : Module1.UserLock = 0 : Module1.AdminLock = 0
+                   f.AdminMode.Checked = True
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   For Each typed In {"9999", "1234"}
+                       Ui.Answer(Sub(d)
+                                     CType(d, KeySureDialog).PasswordTextBox.Text = typed
+                                     CType(d, KeySureDialog).OK.PerformClick()
+                                 End Sub)
+                       f.UserMode.PerformClick()
+                       Assert.Equal(typed = "1234", f.UserMode.Checked)
+                       Assert.Equal(typed <> "1234", f.AdminMode.Checked)
+                   Next
+                   Assert.Equal(1, CInt(Module1.UserLock))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MenusSwitchHelpShowAboutAndLanguage()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   f.关闭帮助ToolStripMenuItem.PerformClick()
+                   Assert.False(f.HelpTool.Active)
+                   f.开启帮助ToolStripMenuItem.PerformClick()
+                   Assert.True(f.HelpTool.Active)
+                   Dim shown As Boolean = False
+                   Ui.Answer(Sub(d)
+                                 shown = TypeOf d Is AboutBox1
+                                 d.Close()
+                             End Sub)
+                   f.关于ToolStripMenuItem.PerformClick()
+                   Assert.True(shown)
+                   f.中文ToolStripMenuItem.PerformClick()
+                   Assert.Equal("联机", f.联机ToolStripMenuItem.Text)
+                   f.英文ToolStripMenuItem.PerformClick()
+                   Assert.Equal("Connect", f.联机ToolStripMenuItem.Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
 End Class
 
 <Trait("Model", "C6")>
@@ -105,6 +173,29 @@ Public Class C6FormUnitTests
                    Click(f, 2, f.EchoPhaseL)
                    Assert.Equal(f.EchoPhaseL.Text, f.EchoPhaseR.Text)
                    Assert.Equal("FC-FD-08-E2-00-01-FE-FF", Frame(f))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>Saving names a slot on the unit and makes it the boot preset; boot preset alone moves the mark.</summary>
+    <Fact>
+    Public Sub UnitPresetsSaveAndBoot()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   f.tabcontol.SelectedIndex = 7
+                   f.ListView2.Items(2).Selected = True
+                   f.PresetTextBox.Text = "Party"
+                   f.PresetNoTextBox.Text = "3"
+                   f.SavePreset.PerformClick()
+                   Assert.Equal("FC-FD-08-DC-00-02-FE-FF", Frame(f))
+                   Assert.Equal("Party", f.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("Boot call", f.ListView2.Items(2).SubItems(2).Text)
+                   f.ListView2.Items(2).Selected = False
+                   f.ListView2.Items(4).Selected = True
+                   f.PresetTextBox.Text = "Disco"
+                   f.StartAtPreset.PerformClick()
+                   Assert.Equal("FC-FD-08-E9-00-04-FE-FF", Frame(f))
+                   Assert.Equal("", f.ListView2.Items(2).SubItems(2).Text)
                    f.Close()
                End Sub)
     End Sub
