@@ -333,6 +333,7 @@ Partial Public Class C6Form
                 RxBuf(i) = RxBuf(i + 8)
             Next
             Me.Invoke(d2, New Object() {True, True})
+            RxFinish = True
 
         Else
             ' Dividing by 0.1 multiplies by ten, so count 5 shows 50.0%.

@@ -841,4 +841,75 @@ Partial Public Class C6Form
         LangeugeChange(0)
     End Sub
 
+    ''' <summary>
+    ''' After the siblings' SaveAllPresetToPc_Click: each named slot is recalled on the unit and
+    ''' downloaded again over the link in use (C6 has no USB), then written as the slot number
+    ''' followed by RxBuf(0) to RxBuf(RxLen), one value per line.
+    ''' </summary>
+    Private Sub SaveAllPresetToPc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAllPresetToPc.Click
+        SaveFileDialog_all.Title = "Store all the present to the default computer"
+        SaveFileDialog_all.Filter = "All the present documents(*.lcAll)|*.lcAll;"
+        SaveFileDialog_all.DefaultExt = "lcAll"
+        If SaveFileDialog_all.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim filepath As String = SaveFileDialog_all.FileName
+            Dim filewrite As New StreamWriter(filepath)
+            For k As Integer = 0 To 15
+                If Trim(ListView2.Items(k).SubItems(1).Text).Length <> 0 Then
+                    setText("Saving device present " & k + 1 & " To the machine, please wait...")
+                    CommandSend(8, &HDD, k)
+                    Thread.Sleep(4000)
+                    RxFinish = False
+                    If Uart_OK Then
+                        UartConnectFun()
+                    Else
+                        WifiConnectFun()
+                    End If
+                    ' The image has been loaded once InitControlData has run for it.
+                    Dim until As Date = Now.AddSeconds(10)
+                    Do While Not RxFinish And Now < until
+                        Application.DoEvents()
+                        Thread.Sleep(10)
+                    Loop
+                    filewrite.WriteLine(k)
+                    For h As Integer = 0 To RxLen
+                        filewrite.WriteLine(RxBuf(h))
+                    Next
+                End If
+            Next
+            MainForm.Text = SysName + "All presets have been saved to " + filepath
+            filewrite.Close()
+            ListViewShow()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' After the siblings' RecallAllPreset_Click, through C6's own RecallAll branch of
+    ''' InitControlData: each block of the file is loaded and sent (InitSecond), and that branch
+    ''' names the slot and stores it on the unit.
+    ''' </summary>
+    Private Sub RecallAllPreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecallAllPreset.Click, ListView3.MouseDoubleClick
+        If ListView3.SelectedItems.Count Then
+            Dim Streamre As New StreamReader(ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text)
+            Dim h As String = Streamre.ReadLine
+            Do While h IsNot Nothing AndAlso IsNumeric(h) AndAlso CInt(h) <= 15
+                For q As Integer = 0 To RxLen
+                    RxBuf(q) = Streamre.ReadLine
+                Next
+                RecallAll = True
+                RecallPresetNo = CInt(h)
+                InitSecond = True
+                SendDelay = True
+                InitControlData(True, False)
+                SendDelay = False
+                InitSecond = False
+                RecallAll = False
+                h = Streamre.ReadLine
+            Loop
+            Streamre.Close()
+            MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
+        Else
+            MsgBox("Please select a preset")
+        End If
+    End Sub
+
 End Class

@@ -71,6 +71,11 @@ Public Class C6FormTests
                        Assert.Equal(typed <> "1234", f.AdminMode.Checked)
                    Next
                    Assert.Equal(1, CInt(Module1.UserLock))
+                   ' The new user key goes out one digit a nibble, first digit lowest.
+                   f.OldKey.Text = "1234" : f.NewKey.Text = "4321" : f.NewKeySure.Text = "4321"
+                   f.ModifyKeySure.PerformClick()
+                   Assert.Equal("FC-FD-08-D7-12-34-FE-FF", C6FormUnitTests.Frame(f))
+                   Assert.Equal("4321", Module1.UserKey)
                    f.Close()
                End Sub)
     End Sub
@@ -103,7 +108,7 @@ End Class
 <Trait("Model", "C6")>
 Public Class C6FormUnitTests
 
-    Private Shared Function Frame(ByVal f As C6Form) As String
+    Friend Shared Function Frame(ByVal f As C6Form) As String
         Return BitConverter.ToString(CType(GetType(C6Form).GetField("SendBuf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Byte()))
     End Function
 
@@ -196,6 +201,29 @@ Public Class C6FormUnitTests
                    f.StartAtPreset.PerformClick()
                    Assert.Equal("FC-FD-08-E9-00-04-FE-FF", Frame(f))
                    Assert.Equal("", f.ListView2.Items(2).SubItems(2).Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>An all-presets file is loaded slot by slot into the unit: the slot is named and stored.</summary>
+    <Fact>
+    Public Sub AllPresetsFileIsRecalledIntoTheUnit()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   Dim lines As New List(Of String) From {"2"}
+                   For i = 0 To 773
+                       lines.Add(If(i = 582 + 24, "65", If(i = 582 + 25, "66", "0")))
+                   Next
+                   Dim file = IO.Path.Combine(f.DefaultPath, "c6test.lcAll")
+                   IO.File.WriteAllLines(file, lines)
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   f.ListViewShow()
+                   f.ListView3.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text = file).Selected = True
+                   f.RecallAllPreset.PerformClick()
+                   Assert.Equal("AB", f.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("FC-FD-08-DC-00-02-FE-FF", Frame(f))
+                   IO.File.Delete(file)
                    f.Close()
                End Sub)
     End Sub
