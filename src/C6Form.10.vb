@@ -258,6 +258,11 @@ Partial Public Class C6Form
         LimiterAttTimeArray.AddRange(New Object() {MicAttTime, CenAttTime, MainAttTime, SurAttTime, SubAttTime})
         LimiterDecTimeArray.AddRange(New Object() {MicDecTime, CenDecayTime, MainDecayTIme, SurDecayTime, SubDecayTime})
         LimiterKneeTimeArray.AddRange(New Object() {MicKnee, CenKneeGain, MainKneeGain, SurKneeGain, SubKneeGain})
+        For k = 100 To 2 Step -1
+            For Each dui In LimiterKneeTimeArray
+                dui.Items.Add(String.Format("{0:0.0}", k / 10) & "dB")
+            Next
+        Next
         LimiterRatioTimeArray.AddRange(New Object() {MicRatio, CenRatio, MainRatio, SurRatio, SubRatio})
         LimiterThredholdArray.AddRange(New Object() {MicThreshold, CenThrehold, MainThrehold, SurThrehold, SubThrehold})
         For i = 0 To 4
@@ -292,6 +297,21 @@ Partial Public Class C6Form
             AddHandler tb.GotFocus, AddressOf AllTrabar_GetFocus
         Next
 
+        ' The counted lists run from their largest value down to 0, as the code reads them.
+        For k = 500 To 0 Step -1
+            EchoDelayL.Items.Add(k & "ms")
+            EchoDelayR.Items.Add(k & "ms")
+        Next
+        For k = 100 To 0 Step -1
+            EchoPreDelayL.Items.Add(k & "ms")
+            EchoPreDelayR.Items.Add(k & "ms")
+            RevPreDelay.Items.Add(k & "ms")
+        Next
+        For k = 99 To 0 Step -1
+            EchoRepeatL.Items.Add(k & "%")
+            EchoRepeatR.Items.Add(k & "%")
+            RevTime.Items.Add(String.Format("{0:0.0}", k / 10) & "s")
+        Next
         For Each dui In New DomainUpDown() {EchoHpf, EchoLpf, EchoDelayL, EchoDelayR, EchoPreDelayL, EchoPreDelayR, EchoRepeatL, EchoRepeatR, RevHpf, RevLpf, RevPreDelay, RevTime}
             dui.SelectedIndex = dui.Items.Count - 1
         Next
