@@ -182,7 +182,7 @@ Public Class C6FormUnitTests
                End Sub)
     End Sub
 
-    '''<summary>Saving names a slot on the unit and makes it the boot preset; boot preset alone moves the mark.</summary>
+    '''<summary>Saving names a slot on the unit and makes it the boot preset; boot preset moves the mark; recall reloads from the unit.</summary>
     <Fact>
     Public Sub UnitPresetsSaveAndBoot()
         Ui.Run(Sub()
@@ -201,6 +201,13 @@ Public Class C6FormUnitTests
                    f.StartAtPreset.PerformClick()
                    Assert.Equal("FC-FD-08-E9-00-04-FE-FF", Frame(f))
                    Assert.Equal("", f.ListView2.Items(2).SubItems(2).Text)
+                   ' Recall loads the slot on the unit and downloads again: the names come back from it.
+                   f.ListView2.Items(4).Selected = False
+                   f.ListView2.Items(2).Selected = True
+                   f.PresetTextBox.Text = "Party"
+                   f.ListView2.Items(2).SubItems(1).Text = ""
+                   f.RecallPreset.PerformClick()
+                   Assert.True(Ui.WaitFor(Function() f.ListView2.Items(2).SubItems(1).Text = "Party", 8000))
                    f.Close()
                End Sub)
     End Sub
