@@ -240,6 +240,7 @@ Partial Public Class C6Form
         For i = 0 To AmpArray.Count - 1
             AmpArray(i).Tag = i
             TrabarArray(i).Tag = i
+            AddHandler CType(AmpArray(i), TextBox).KeyPress, AddressOf AmpLable_KeyPress
         Next
         MicHpfTrabar.TabIndex = 30
 

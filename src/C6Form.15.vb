@@ -199,6 +199,32 @@ Partial Public Class C6Form
         sender.forecolor = Color.Red
     End Sub
 
+    Private Sub AmpLable_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If e.KeyChar = Chr(13) Then
+            Dim MaxValue As Integer
+            Dim Lable_Value As Object
+            Lable_Value = LCase(sender.Text)
+            ' LCase has already run, so a trailing "%" is removed and "150" and "150%" are read
+            ' the same way.
+            If Strings.Right(Lable_Value, 1) = "%" Then
+                Lable_Value = Strings.Left(Lable_Value, Lable_Value.Length - 1)
+            End If
+            MaxValue = 0
+            ' The tag both picks the limit and indexes TrabarArray. Tags of 14 and up are capped
+            ' at 100%, lower tags at 200%.
+            If sender.tag >= 14 Then
+                MaxValue = 100
+            Else
+                MaxValue = 200
+            End If
+            If Lable_Value >= MaxValue Then
+                Lable_Value = MaxValue
+                sender.Text = MaxValue & "%"
+            End If
+            TrabarArray(sender.tag).Value = Lable_Value
+        End If
+    End Sub
+
     Private Sub EQ_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
         sender.forecolor = Color.Black
     End Sub

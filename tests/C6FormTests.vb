@@ -108,6 +108,10 @@ End Class
 <Trait("Model", "C6")>
 Public Class C6FormUnitTests
 
+    Private Shared Sub Invoke(ByVal f As C6Form, ByVal handler As String, ByVal sender As Object, ByVal e As EventArgs)
+        GetType(C6Form).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {sender, e})
+    End Sub
+
     Friend Shared Function Frame(ByVal f As C6Form) As String
         Return BitConverter.ToString(CType(GetType(C6Form).GetField("SendBuf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Byte()))
     End Function
@@ -145,6 +149,18 @@ Public Class C6FormUnitTests
                    Dim jobs As New List(Of Tuple(Of Action, String)) From {
                        Tuple.Create(Of Action, String)(Sub() f.MainWorkMode.SelectedIndex = 1, "08-D6-00-01"),
                        Tuple.Create(Of Action, String)(Sub() f.MainMicVolTrabar.Value = 50, "07-E3-00-32"),
+                       Tuple.Create(Of Action, String)(Sub()
+                                                           f.MainMicVolLable.Text = "150%"
+                                                           Invoke(f, "AmpLable_KeyPress", f.MainMicVolLable, New KeyPressEventArgs(ChrW(13)))
+                                                       End Sub, "07-E3-00-96"),
+                       Tuple.Create(Of Action, String)(Sub()
+                                                           f.tabcontol.SelectedIndex = 1
+                                                           Application.DoEvents()
+                                                           f.FeedBack.SelectedIndex = 1
+                                                           f.FeedBack.Focus()
+                                                           Invoke(f, "ButtonAddMus_Click", f.ButtonAdd, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                                                           Invoke(f, "ButtonAddMus_Up", f.ButtonAdd, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                                                       End Sub, "07-9D-00-02"),
                        Tuple.Create(Of Action, String)(Sub() f.EchoVolTrabar.Value = 40, "07-AD-00-28"),
                        Tuple.Create(Of Action, String)(Sub() f.RevDirectVolTrabar.Value = 30, "08-E7-00-1E"),
                        Tuple.Create(Of Action, String)(Sub() Click(f, 4, f.CenEchoVolPhase), "08-32-00-01"),
@@ -155,7 +171,7 @@ Public Class C6FormUnitTests
                        Tuple.Create(Of Action, String)(Sub() f.SubLpfSlope.SelectedIndex = 3, "08-77-00-03"),
                        Tuple.Create(Of Action, String)(Sub()
                                                            f.MicBassLable.Text = "5"
-                                                           GetType(C6Form).GetMethod("MicBassLable_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.MicBassLable, New KeyPressEventArgs(ChrW(13))})
+                                                           Invoke(f, "MicBassLable_KeyPress", f.MicBassLable, New KeyPressEventArgs(ChrW(13)))
                                                        End Sub, "08-F4-00-05"),
                        Tuple.Create(Of Action, String)(Sub()
                                                            f.tabcontol.SelectedIndex = 3
