@@ -49,7 +49,7 @@ Partial Public Class C6Form
 
     Dim s As Socket
     Dim WIFI_OK As Boolean
-    Dim WiFiHeartBeatTimer_Cnt = 0
+    Dim WiFiHeartBeatTimer_Cnt
     ''' <summary>
     ''' Runs on its own thread. A failed connect is swallowed, so s stays unconnected and the next
     ''' CommandSend starts another attempt.
