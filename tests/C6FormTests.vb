@@ -80,6 +80,68 @@ Public Class C6FormTests
                End Sub)
     End Sub
 
+    '''<summary>Answers the next file dialog with this name, as a user types it and presses Save.</summary>
+    Friend Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal name As String)
+        Ui.Answer(Sub(d)
+                      Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = name
+                      CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                  End Sub)
+    End Sub
+
+    '''<summary>The current image is saved through the dialog as a .lc file of RxBuf(0..773) and listed.</summary>
+    <Fact>
+    Public Sub ParametersAreSavedToThePc()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   f.SaveFileDialog1.InitialDirectory = f.DefaultPath
+                   AnswerFile(f.SaveFileDialog1, "c6save.lc")
+                   f.SaveParaToPC.PerformClick()
+                   Dim file = IO.Path.Combine(f.DefaultPath, "c6save.lc")
+                   Assert.Equal(774, IO.File.ReadAllLines(file).Length)
+                   Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem)(), Function(r) r.SubItems(2).Text = file)
+                   IO.File.Delete(file)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>Deleting a listed PC preset (.lc) or all-presets file (.lcAll), once confirmed, removes it and its row.</summary>
+    <Fact>
+    Public Sub PcPresetIsDeleted()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   Dim file = IO.Path.Combine(f.DefaultPath, "c6del.lc")
+                   IO.File.WriteAllLines(file, {"0"})
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   f.ListViewShow()
+                   f.ListView1.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text = file).Selected = True
+                   f.DeletePreset.PerformClick()
+                   Assert.False(IO.File.Exists(file))
+                   Assert.DoesNotContain(f.ListView1.Items.Cast(Of ListViewItem)(), Function(r) r.SubItems(2).Text = file)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AllPresetsFileIsDeleted()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   Dim file = IO.Path.Combine(f.DefaultPath, "c6del.lcAll")
+                   IO.File.WriteAllLines(file, {"0"})
+                   f.tabcontol.SelectedIndex = 7
+                   Application.DoEvents()
+                   f.ListViewShow()
+                   f.ListView3.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text = file).Selected = True
+                   f.DeleteAllPreset.PerformClick()
+                   Assert.False(IO.File.Exists(file))
+                   Assert.DoesNotContain(f.ListView3.Items.Cast(Of ListViewItem)(), Function(r) r.SubItems(2).Text = file)
+                   f.Close()
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub MenusSwitchHelpShowAboutAndLanguage()
         Ui.Run(Sub()
