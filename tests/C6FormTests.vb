@@ -313,6 +313,49 @@ Public Class C6FormUnitTests
                End Sub)
     End Sub
 
+    '''<summary>Deleting a unit preset, once confirmed, blanks its name on the unit and in the list.</summary>
+    <Fact>
+    Public Sub UnitPresetIsDeleted()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   f.tabcontol.SelectedIndex = 7
+                   f.ListView2.Items(5).Selected = True
+                   f.PresetTextBox.Text = "Gone"
+                   f.PresetNoTextBox.Text = "6"
+                   f.SavePreset.PerformClick()
+                   f.Delete_Preset.PerformClick()
+                   ' Saving made it the boot preset, so booting moves to slot 15.
+                   Assert.Equal("FC-FD-08-E9-00-0E-FE-FF", Frame(f))
+                   Assert.Equal("", f.ListView2.Items(5).SubItems(1).Text)
+                   Assert.Equal("Boot call", f.ListView2.Items(14).SubItems(2).Text)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>Save all: each named slot is loaded on the unit, downloaded and written as its number and image.</summary>
+    <Fact>
+    Public Sub AllPresetsAreSavedToThePc()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   f.tabcontol.SelectedIndex = 7
+                   f.ListView2.Items(6).Selected = True
+                   f.PresetTextBox.Text = "Seven"
+                   f.PresetNoTextBox.Text = "7"
+                   f.SavePreset.PerformClick()
+                   f.SaveFileDialog_all.InitialDirectory = f.DefaultPath
+                   C6FormTests.AnswerFile(f.SaveFileDialog_all, "c6save.lcAll")
+                   f.SaveAllPresetToPc.PerformClick()
+                   Dim file = IO.Path.Combine(f.DefaultPath, "c6save.lcAll")
+                   Dim lines = IO.File.ReadAllLines(file)
+                   Assert.Equal(0, lines.Length Mod 775)
+                   Dim at = Enumerable.Range(0, lines.Length \ 775).Select(Function(k) k * 775).First(Function(k) lines(k) = "6")
+                   Assert.Equal(CInt(AscW("S"c)), CInt(lines(at + 1 + 582 + 6 * 12)))
+                   Assert.Contains(f.ListView3.Items.Cast(Of ListViewItem)(), Function(r) r.SubItems(2).Text = file)
+                   IO.File.Delete(file)
+                   f.Close()
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub SerialLinkDownloadsTheImage()
         Ui.Run(Sub()
