@@ -21,7 +21,7 @@ Partial Public Class C8PROForm
     Const SubOffset As Integer = 439
     Const CenOffset As Integer = 505
     Const SurOffset As Integer = 583
-    Const SysOffset As Integer = 678   '工作模式
+    Const SysOffset As Integer = 667   '工作模式
     Const RecOffset As Integer = 680   '录音音量
     Const OtherOffset As Integer = 708 '用户密码
     Const N2 As Integer = &HE8

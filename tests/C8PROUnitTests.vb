@@ -292,7 +292,7 @@ Public Class C8PROUnitTests
                    Dim row = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(2).Text.EndsWith("c8pro test.lc"))
                    row.Selected = True
                    f.RecallPresetFromPc.PerformClick()
-                   Assert.Equal("8 214 " & f.RxBuf(678), Sent(f))
+                   Assert.Equal("8 214 " & f.RxBuf(667), Sent(f))
                    f.DeletePreset.PerformClick()
                    Assert.False(IO.File.Exists(file))
                    Assert.Equal(0, f.ListView1.Items.Count)
