@@ -28,10 +28,46 @@ Public Class C8UnitTests
                    Dim c8 = Open()
                    For attempt = 1 To 2
                        WifiConnect(c8)
+                       ' Each connect waits its ten ticks before it reads the download.
+                       Assert.Equal(11, CInt(c8.Wifi_Cnt))
                        c8.离线操作ToolStripMenuItem.PerformClick()
                        Assert.Contains("Offline operation", Title())
                        WindowsApplication1.My.MyProject.Forms.MainForm.Text = ""
                    Next
+                   c8.Close()
+               End Sub)
+    End Sub
+
+    ''' <summary>What the stand-in serving UNIT_ADDRESS has printed (its output must go to a file).</summary>
+    Private Shared Function UnitLog() As String
+        Dim address = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
+        For Each proc In IO.Directory.GetDirectories("/proc")
+            Try
+                Dim args = IO.File.ReadAllText(proc & "/cmdline").Split(ChrW(0))
+                Dim i = Array.IndexOf(args, "--address")
+                If Not args.Any(Function(a) a.EndsWith("Unit.exe")) OrElse If(i < 0, "127.0.0.1", args(i + 1)) <> address Then Continue For
+                Using out As New IO.FileStream(proc & "/fd/1", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+                    If out.CanSeek Then Return New IO.StreamReader(out).ReadToEnd()
+                End Using
+            Catch ex As IO.IOException
+            Catch ex As UnauthorizedAccessException
+            End Try
+        Next
+        Throw New InvalidOperationException("no stand-in output in a file for " & address)
+    End Function
+
+    <Fact>
+    Public Sub WifiHeartbeatReachesTheUnitUntilOffline()
+        Ui.Run(Sub()
+                   Dim c8 = Open()
+                   Dim beats = Function() UnitLog().Split({"WIFI FC FD 00 00 00 00 FE FF"}, StringSplitOptions.None).Length
+                   WifiConnect(c8)
+                   Dim before = beats()
+                   Assert.True(Ui.WaitFor(Function() beats() > before, 8000), "no heartbeat")
+                   c8.离线操作ToolStripMenuItem.PerformClick()
+                   before = beats()
+                   Ui.WaitFor(Function() False, 6000)
+                   Assert.Equal(before, beats())
                    c8.Close()
                End Sub)
     End Sub
