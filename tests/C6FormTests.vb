@@ -80,15 +80,6 @@ Public Class C6FormTests
                End Sub)
     End Sub
 
-    '''<summary>Answers the next file dialog with this name, as a user types it and presses Save.</summary>
-    Friend Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal name As String)
-        Ui.Answer(Sub(d)
-                      Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = name
-                      CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
-                  End Sub)
-    End Sub
-
     '''<summary>The current image is saved through the dialog as a .lc file of RxBuf(0..773) and listed.</summary>
     <Fact>
     Public Sub ParametersAreSavedToThePc()
@@ -343,7 +334,7 @@ Public Class C6FormUnitTests
                    f.PresetNoTextBox.Text = "7"
                    f.SavePreset.PerformClick()
                    f.SaveFileDialog_all.InitialDirectory = f.DefaultPath
-                   C6FormTests.AnswerFile(f.SaveFileDialog_all, "c6save.lcAll")
+                   AnswerFile(f.SaveFileDialog_all, "c6save.lcAll")
                    f.SaveAllPresetToPc.PerformClick()
                    Dim file = IO.Path.Combine(f.DefaultPath, "c6save.lcAll")
                    Dim lines = IO.File.ReadAllLines(file)

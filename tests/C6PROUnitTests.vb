@@ -15,28 +15,6 @@ Public Class C6PROUnitTests
         Return f.SendBuf(2) & " " & f.SendBuf(3) & " " & (f.SendBuf(4) * 256 + f.SendBuf(5))
     End Function
 
-    ''' <summary>Raises a control's protected On... event, as the user's key or mouse does.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {args.GetType()}, Nothing).Invoke(c, New Object() {args})
-    End Sub
-
-    Private Shared Function Mouse(ByVal p As Drawing.Point) As MouseEventArgs
-        Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
-    End Function
-
-    ''' <summary>Answers the next file dialog with this path, as a user types it and presses Save/Open.</summary>
-    Private Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal path As String)
-        Ui.Answer(Sub(d)
-                      Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                      CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
-                      CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
-                  End Sub)
-    End Sub
-
-    Private Shared Function Title() As String
-        Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
-    End Function
-
     <Fact>
     Public Sub UsbConnectDownloadsTheImageAndOfflineDropsIt()
         Ui.Run(Sub()

@@ -15,23 +15,10 @@ Public Class C8PROUnitTests
         Return f.SendBuf(2) & " " & f.SendBuf(3) & " " & (f.SendBuf(4) * 256 + f.SendBuf(5))
     End Function
 
-    ''' <summary>Raises a control's protected On... event, as the user's key or mouse does.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {args.GetType()}, Nothing).Invoke(c, New Object() {args})
-    End Sub
-
     Private Shared Sub Enter(ByVal c As Control, ByVal text As String)
         c.Text = text
         Raise(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
-
-    Private Shared Function Mouse(ByVal p As Drawing.Point) As MouseEventArgs
-        Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
-    End Function
-
-    Private Shared Function Title() As String
-        Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
-    End Function
 
     <Fact>
     Public Sub UsbConnectDownloadsTheImageAndOfflineDropsIt()
@@ -265,18 +252,6 @@ Public Class C8PROUnitTests
                    f.Close()
                End Sub)
     End Sub
-
-    ''' <summary>Clicks the button with this caption somewhere in a dialog (Mono's file dialogs).</summary>
-    Private Shared Function ClickButton(ByVal d As Control, ByVal text As String) As Boolean
-        For Each c As Control In d.Controls
-            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
-                CType(c, Button).PerformClick()
-                Return True
-            End If
-            If ClickButton(c, text) Then Return True
-        Next
-        Return False
-    End Function
 
     <Fact>
     Public Sub PcPresetsAreSavedListedRecalledAndDeleted()

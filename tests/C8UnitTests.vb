@@ -13,10 +13,6 @@ Public Class C8UnitTests
         Return WindowsApplication1.My.MyProject.Forms.C8Form
     End Function
 
-    Private Shared Function Title() As String
-        Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
-    End Function
-
     Private Shared Sub WifiConnect(ByVal c8 As C8Form)
         c8.WIFI联机.PerformClick()
         Assert.True(Ui.WaitFor(Function() Title().Contains("WIFI Connect"), 15000), Title())
@@ -230,10 +226,6 @@ Public Class C8UnitTests
                End Sub)
     End Sub
 
-    Private Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
-    End Sub
-
     <Fact>
     Public Sub ChannelPagesStoreWhatTheySend()
         Ui.Run(Sub()
@@ -311,17 +303,6 @@ Public Class C8UnitTests
                    c8.Close()
                End Sub)
     End Sub
-
-    Private Shared Function ClickButton(ByVal d As Control, ByVal text As String) As Boolean
-        For Each c As Control In d.Controls
-            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
-                CType(c, Button).PerformClick()
-                Return True
-            End If
-            If ClickButton(c, text) Then Return True
-        Next
-        Return False
-    End Function
 
     <Fact>
     Public Sub PcPresetsSavedListedRecalledAndDeleted()

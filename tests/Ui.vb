@@ -65,6 +65,41 @@ Public Module Ui
         Return True
     End Function
 
+    '''<summary>Raises a control's event through its protected On... method, as the control does.</summary>
+    Public Sub Raise(ByVal c As Control, ByVal name As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {args.GetType()}, Nothing).Invoke(c, New Object() {args})
+    End Sub
+
+    Public Function Mouse(ByVal p As Drawing.Point) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
+    End Function
+
+    '''<summary>MainForm's title, where the forms write their status line.</summary>
+    Public Function Title() As String
+        Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
+    End Function
+
+    '''<summary>Answers the next file dialog with this path, as a user types it and presses Save/Open.</summary>
+    Public Sub AnswerFile(ByVal dialog As FileDialog, ByVal path As String)
+        Answer(Sub(d)
+                   Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = path
+                   CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+               End Sub)
+    End Sub
+
+    '''<summary>Clicks the button with this caption somewhere in a dialog (Mono's file dialogs).</summary>
+    Public Function ClickButton(ByVal d As Control, ByVal text As String) As Boolean
+        For Each c As Control In d.Controls
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
+                CType(c, Button).PerformClick()
+                Return True
+            End If
+            If ClickButton(c, text) Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
