@@ -4,7 +4,7 @@ Public Class C6FormTests
 
     ''' <summary>Opens C6Form as the user does: MainForm's C6效果器 menu item.</summary>
     Friend Shared Function OpenC6() As C6Form
-        WindowsApplication1.My.Settings.UnitAddress = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
+        WindowsApplication1.My.Settings("UnitAddress") = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
         Dim m As MainForm = WindowsApplication1.My.MyProject.Forms.MainForm
         m.Show()
         m.C6效果器.PerformClick()

@@ -4,7 +4,7 @@ Public Class C6PROFormTests
 
     ''' <summary>Opens the C6PRO panel the way a user does: MainForm's 机型选择 → C6PRO效果器.</summary>
     Friend Shared Function OpenC6PRO() As C6PROForm
-        WindowsApplication1.My.MySettings.Default.UnitAddress = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
+        WindowsApplication1.My.Settings("UnitAddress") = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
         ' A panel left open by a failed test goes first.

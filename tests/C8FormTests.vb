@@ -6,8 +6,7 @@ Public Class C8FormTests
     <Fact>
     Public Sub C8MenuItemOpensC8FormWithItsGraphs()
         Ui.Run(Sub()
-                   WindowsApplication1.My.Settings.UnitAddress = Environment.GetEnvironmentVariable("UNIT_ADDRESS")
-                   If WindowsApplication1.My.Settings.UnitAddress Is Nothing Then WindowsApplication1.My.Settings.UnitAddress = "127.0.0.1"
+                   WindowsApplication1.My.Settings("UnitAddress") = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
                    Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
                    main.Show()
                    main.C8效果器.PerformClick()

@@ -11,7 +11,7 @@ Public Class C8PROFormTests
 
     ''' <summary>Opens the form through MainForm's C8PRO效果器 item; the default instance is shown.</summary>
     Friend Shared Function Open() As C8PROForm
-        WindowsApplication1.My.Settings.UnitAddress = UnitAddress
+        WindowsApplication1.My.Settings("UnitAddress") = UnitAddress
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
         ' A panel left open by a failed test goes first.

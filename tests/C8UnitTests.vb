@@ -5,7 +5,7 @@ Imports WindowsApplication1
 Public Class C8UnitTests
 
     Private Shared Function Open() As C8Form
-        WindowsApplication1.My.Settings.UnitAddress = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
+        WindowsApplication1.My.Settings("UnitAddress") = If(Environment.GetEnvironmentVariable("UNIT_ADDRESS"), "127.0.0.1")
         Dim main = WindowsApplication1.My.MyProject.Forms.MainForm
         main.Show()
         main.Text = ""

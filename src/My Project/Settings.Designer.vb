@@ -18,16 +18,13 @@ Namespace My
         End Property
 
         ''' <summary>The unit's address on the WIFI link (TCP port 25000).</summary>
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("192.168.1.120")> _
-        Public Property UnitAddress() As String
+        Public ReadOnly Property UnitAddress() As String
             Get
                 Return CType(Me("UnitAddress"), String)
             End Get
-            Set(value As String)
-                Me("UnitAddress") = value
-            End Set
         End Property
     End Class
 End Namespace
