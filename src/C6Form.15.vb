@@ -104,9 +104,6 @@ Partial Public Class C6Form
             If Microsoft.VisualBasic.Left(inputStr, 1) = " " Then
                 inputStr = Microsoft.VisualBasic.Right(inputStr, inputStr.Length - 1)
             End If
-            ' Selecting the first item before parsing means a bad Q value leaves the box on item
-            ' 0.
-            sender.SelectedIndex = 0
             Dim k As Integer = InStr(inputStr, " ")
             If k <> 0 Then
                 inputStr = Microsoft.VisualBasic.Left(inputStr, k - 1)

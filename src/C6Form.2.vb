@@ -1107,9 +1107,11 @@ Partial Public Class C6Form
         TabControl1_SelectedIndexChanged(Nothing, Nothing)
 
         If WIFI_OK = True Then
-            ' A new timer is built on every load while Wi-Fi is up. A new System.Timers.Timer
-            ' starts disabled, so the start branch always runs and the count restarts at zero.
-            ' Elapsed is raised on a thread-pool thread, not on the form's thread.
+            ' A new timer is built on every load while Wi-Fi is up, and the one before it is
+            ' stopped, so one heartbeat timer runs. A new System.Timers.Timer starts disabled, so
+            ' the start branch always runs and the count restarts at zero. Elapsed is raised on a
+            ' thread-pool thread, not on the form's thread.
+            WiFiHeartBeatTimer.Dispose()
             WiFiHeartBeatTimer = New System.Timers.Timer(1000)
             AddHandler WiFiHeartBeatTimer.Elapsed, AddressOf WiFiHeartBeatTimer_Tick
             If WiFiHeartBeatTimer.Enabled = False Then

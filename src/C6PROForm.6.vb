@@ -969,9 +969,11 @@ Partial Public Class C6PROForm
         If (Recall = False) Then MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
         TabControl1_SelectedIndexChanged(Nothing, e)
         If WIFI_OK = True Then
-            ' A new 1-second System.Timers.Timer is created on every load with WIFI, and its
-            ' Elapsed handler runs on a thread-pool thread. A freshly created timer is not
-            ' enabled, so the Else branch always starts it and resets the counter.
+            ' A new 1-second System.Timers.Timer is created on every load with WIFI, the one
+            ' before it stopped, and its Elapsed handler runs on a thread-pool thread. A freshly
+            ' created timer is not enabled, so the Else branch always starts it and resets the
+            ' counter.
+            WiFiHeartBeatTimer.Dispose()
             WiFiHeartBeatTimer = New Timers.Timer(1000)
             AddHandler WiFiHeartBeatTimer.Elapsed, AddressOf WiFiHeartBeatTimer_Tick
             If WiFiHeartBeatTimer.Enabled Then

@@ -270,9 +270,6 @@ Partial Public Class C8Form
 
             x_str = sender.Text
             If (Microsoft.VisualBasic.Left(x_str, 1) = " ") Then x_str = Microsoft.VisualBasic.Right(x_str, x_str.Length - 1)
-            ' Unlike the other fields, index 0 is selected before parsing, so a rejected entry
-            ' leaves item 0 selected.
-            sender.selectedIndex = 0
             Dim find As Integer
             find = InStr(x_str, " ")
             If (find <> 0) Then

@@ -1046,9 +1046,11 @@ Partial Public Class C8Form
         If (Recall = False) Then MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
         TabControl1_SelectedIndexChanged(Nothing, Nothing)
         If (WIFI_OK) Then
-            ' A new timer is created on every call with WiFi connected, so the Enabled test is
-            ' always true. System.Timers.Timer raises Elapsed on a thread-pool thread unless
-            ' SynchronizingObject is set, so the handler cannot touch controls directly.
+            ' A new timer is created on every call with WiFi connected, the one before it stopped,
+            ' so the Enabled test is always true. System.Timers.Timer raises Elapsed on a
+            ' thread-pool thread unless SynchronizingObject is set, so the handler cannot touch
+            ' controls directly.
+            WiFiHeartBeatTimer.Dispose()
             WiFiHeartBeatTimer = New System.Timers.Timer(1000)
             AddHandler WiFiHeartBeatTimer.Elapsed, AddressOf WiFiHeartBeatTimer_Tick
 

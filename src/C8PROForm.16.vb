@@ -457,11 +457,7 @@ Partial Public Class C8PROForm
         If e.KeyChar = Chr(13) Then  '判断用户是否按下键盘
 
             compare1 = sender.Text
-            ' The text is captured before SelectedIndex is set to 0 below, which replaces the box
-            ' text. With bad input the first item stays selected.
             If Strings.Left(compare1, 1) = " " Then compare1 = Strings.Right(compare1, compare1.Length - 1)
-            '设置为指定的分频
-            sender.SelectedIndex = 0
             '删除多余的空格
             Ret = InStr(compare1, " ")
             If Ret <> 0 Then

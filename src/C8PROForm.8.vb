@@ -1323,10 +1323,11 @@ Partial Public Class C8PROForm
 
         TabControl1_SelectedIndexChanged(Nothing, Nothing)
 
-        ' A new one-second timer is created on each fill while WiFi is connected. A new timer
-        ' starts disabled, so the Enabled test always passes here. Elapsed fires on a thread-pool
-        ' thread because no SynchronizingObject is set.
+        ' A new one-second timer is created on each fill while WiFi is connected, the one before
+        ' it stopped. A new timer starts disabled, so the Enabled test always passes here.
+        ' Elapsed fires on a thread-pool thread because no SynchronizingObject is set.
         If WIFI_OK = True Then
+            WiFiHeartBeatTimer.Dispose()
             WiFiHeartBeatTimer = New System.Timers.Timer(1000)
             AddHandler WiFiHeartBeatTimer.Elapsed, New ElapsedEventHandler(AddressOf Me.WiFiHeartBeatTimer_Tick)
             '开始计时器
