@@ -356,9 +356,15 @@ Partial Public Class C6Form
         InitOtherArrays()
         IO.Directory.CreateDirectory(DefaultPath)
         ListViewShow()
-        ' Alt+1 to Alt+7 focus the sliders WndProc names for ids 0 to 6.
+        ' The drag handles of the graphs are 10 x 10 pixels.
+        For i = 0 To 21
+            Rect(i).Size = New Size(10, 10)
+        Next
+        LimRect(0).Size = New Size(10, 10)
+        LimRect(1).Size = New Size(10, 10)
+        ' F1 to F7 focus the sliders WndProc names for ids 0 to 6.
         For i = 0 To 6
-            RegisterHotKey(Me.Handle, i, 1, Keys.D1 + i)
+            RegisterHotKey(Me.Handle, i, 0, Keys.F1 + i)
         Next
         For i = 6 To 0 Step -1
             tabcontol.SelectedIndex = i

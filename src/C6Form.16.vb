@@ -266,7 +266,7 @@ Partial Public Class C6Form
             ModifyKeySure.Text = "Sure"
             ' SysName is a field, so this line changes no on-screen text by itself. Only the code
             ' that later reads SysName shows the new value.
-            SysName = "C8 Karaoke V1.3---"
+            SysName = "C6 Karaoke---"
             OldKeyLb.Text = "Admin Old Key"
             NewKeyLb.Text = "Admin New Key"
             NewKeySureLb.Text = "Admin New Key Sure"
@@ -286,15 +286,19 @@ Partial Public Class C6Form
             ' Any entries after index 4 keep their old items.
             For i As Integer = 0 To 4
                 mWorkMode = WorkModeArray.Item(i)
-                ' Clearing the items also clears each combo's current selection, so the displayed
-                ' work mode is blank until something sets SelectedIndex again.
+                ' Clearing the items also clears each combo's current selection, so WorkMode is
+                ' selected again below, without sending it.
                 mWorkMode.Items.Clear()
-                ' The add order fixes the indices: Sing is 0, Disco is 1 and Auto is 2. Code that
-                ' maps SelectedIndex to a mode depends on this order.
+                ' The add order fixes the indices, as in C6's own lists and byte 562: Auto is 0,
+                ' Sing is 1 and Disco is 2.
+                mWorkMode.Items.Add("Auto")
                 mWorkMode.Items.Add("Sing")
                 mWorkMode.Items.Add("Disco")
-                mWorkMode.Items.Add("Auto")
             Next
+            Dim InitWas As Boolean = InitControl
+            InitControl = True
+            MainWorkMode.SelectedIndex = WorkMode
+            InitControl = InitWas
 
         End If
 

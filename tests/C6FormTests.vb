@@ -152,7 +152,26 @@ Public Class C6FormTests
                    Assert.Equal("联机", f.联机ToolStripMenuItem.Text)
                    f.英文ToolStripMenuItem.PerformClick()
                    Assert.Equal("Connect", f.联机ToolStripMenuItem.Text)
+                   ' The English work modes keep C6's order (0 Auto, 1 Sing, 2 Disco) and the mode shown.
+                   Assert.Equal("Auto", f.MusicWorkMode.Text)
+                   f.MainWorkMode.SelectedItem = "Disco"
+                   Assert.Equal("FC-FD-08-D6-00-02-FE-FF", C6FormUnitTests.Frame(f))
+                   Assert.StartsWith("C6 Karaoke", Title())
                    f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>C6Form holds F1 to F7 (no modifier) while it is open: no other window gets them.</summary>
+    <Fact>
+    Public Sub HotKeysAreF1ToF7()
+        Ui.Run(Sub()
+                   Dim f = OpenC6()
+                   Dim other = WindowsApplication1.My.MyProject.Forms.MainForm.Handle
+                   Assert.False(RegisterHotKey(other, 100, 0, Keys.F1))
+                   Assert.False(RegisterHotKey(other, 100, 0, Keys.F7))
+                   f.Close()
+                   Assert.True(RegisterHotKey(other, 100, 0, Keys.F7))
+                   UnRegisterHotKey(other, 100)
                End Sub)
     End Sub
 
@@ -188,6 +207,11 @@ Public Class C6FormUnitTests
         Ui.Run(Sub()
                    Dim f = ConnectWifi()
                    Assert.True(f.AdminMode.Checked)
+                   ' A reload (work mode changed) leaves one heartbeat timer running.
+                   Dim first = f.WiFiHeartBeatTimer
+                   f.MainWorkMode.SelectedIndex = (f.MainWorkMode.SelectedIndex + 1) Mod 3
+                   Assert.False(first.Enabled)
+                   Assert.True(f.WiFiHeartBeatTimer.Enabled)
                    f.离线操作ToolStripMenuItem.PerformClick()
                    Assert.Contains("Offline operation", WindowsApplication1.My.MyProject.Forms.MainForm.Text)
                    f.Close()
@@ -247,6 +271,49 @@ Public Class C6FormUnitTests
                    Click(f, 2, f.EchoPhaseL)
                    Assert.Equal(f.EchoPhaseL.Text, f.EchoPhaseR.Text)
                    Assert.Equal("FC-FD-08-E2-00-01-FE-FF", Frame(f))
+                   f.Close()
+               End Sub)
+    End Sub
+
+    '''<summary>An EQ band and a limiter threshold are dragged on their graphs; a typed Q sends its own value only.</summary>
+    <Fact>
+    Public Sub EqAndLimiterAreDraggedAndQIsTyped()
+        Ui.Run(Sub()
+                   Dim f = ConnectWifi()
+                   Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                   f.tabcontol.SelectedIndex = 0
+                   Application.DoEvents()
+                   ' Band 2 (bands spread by Reset EQ) dragged right and 40 pixels up: its frequency rises, its gain 20 steps.
+                   f.MusicResetEQ.PerformClick()
+                   Dim freq = f.MusicFreqEQ2.SelectedIndex, gain = f.MusicGainEQ2.SelectedIndex
+                   Dim p = CType(GetType(C6Form).GetField("Rect", flags).GetValue(f), Drawing.Rectangle())(1).Location + New Drawing.Size(5, 5)
+                   Raise(f.MusicPic, "OnMouseDown", Mouse(p))
+                   Raise(f.MusicPic, "OnMouseMove", Mouse(p + New Drawing.Size(30, -40)))
+                   Raise(f.MusicPic, "OnMouseUp", Mouse(p + New Drawing.Size(30, -40)))
+                   Assert.True(f.MusicFreqEQ2.SelectedIndex < freq)
+                   Assert.Equal(gain - 20, f.MusicGainEQ2.SelectedIndex)
+                   Assert.Equal("FC-FD-07-01-00-8C-FE-FF", Frame(f))
+                   ' The Mic limiter's threshold handle dragged up raises the threshold.
+                   f.tabcontol.SelectedIndex = 1
+                   Application.DoEvents()
+                   Dim t = f.MicThreshold.SelectedIndex
+                   Dim q = CType(GetType(C6Form).GetField("LimRect", flags).GetValue(f), Drawing.Rectangle())(0).Location + New Drawing.Size(5, 5)
+                   Raise(f.MicLimiterPic, "OnMouseDown", Mouse(q))
+                   Raise(f.MicLimiterPic, "OnMouseMove", Mouse(q + New Drawing.Size(0, -22)))
+                   Raise(f.MicLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
+                   Assert.True(f.MicThreshold.SelectedIndex < t)
+                   Assert.Equal("FC-FD-07-97-00-0A-FE-FF", Frame(f))
+                   ' Q "2" is one change; "q1" is refused and changes nothing.
+                   Dim changes As New List(Of Integer)
+                   AddHandler f.MusicQEQ2.SelectedItemChanged, Sub() changes.Add(f.MusicQEQ2.SelectedIndex)
+                   f.tabcontol.SelectedIndex = 0
+                   For Each typed In {"2", "q1"}
+                       f.MusicQEQ2.Text = typed
+                       Raise(f.MusicQEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                   Next
+                   Assert.Equal({f.MusicQEQ2.SelectedIndex}, changes)
+                   Assert.Equal("2", CStr(f.MusicQEQ2.SelectedItem))
+                   Assert.Contains("Q", Ui.Messages.Last())
                    f.Close()
                End Sub)
     End Sub

@@ -1,10 +1,11 @@
 /* Stand-in for user32's hot-key calls, which Mono lacks: RegisterHotKey and UnregisterHotKey.
    Mono delivers no WM_HOTKEY, so there is nothing to register with; both keep a table of the
-   ids registered per window and answer as user32 does (nonzero on success). */
+   hot keys registered (window, id, modifiers, key) and answer as user32 does: nonzero on
+   success, zero for an id the window holds already or a key that another id holds. */
 #include <stdint.h>
 
 #define MAX_KEYS 64
-static struct { intptr_t hwnd; int id; int used; } keys[MAX_KEYS];
+static struct { intptr_t hwnd; int id; int modifiers; int vk; int used; } keys[MAX_KEYS];
 
 static int find(intptr_t hwnd, int id)
 {
@@ -15,10 +16,15 @@ static int find(intptr_t hwnd, int id)
 
 int RegisterHotKey(intptr_t hwnd, int id, int modifiers, int vk)
 {
-    (void)modifiers; (void)vk;
     if (find(hwnd, id) >= 0) return 0;
     for (int i = 0; i < MAX_KEYS; i++)
-        if (!keys[i].used) { keys[i].hwnd = hwnd; keys[i].id = id; keys[i].used = 1; return 1; }
+        if (keys[i].used && keys[i].modifiers == modifiers && keys[i].vk == vk) return 0;
+    for (int i = 0; i < MAX_KEYS; i++)
+        if (!keys[i].used) {
+            keys[i].hwnd = hwnd; keys[i].id = id; keys[i].modifiers = modifiers; keys[i].vk = vk;
+            keys[i].used = 1;
+            return 1;
+        }
     return 0;
 }
 
