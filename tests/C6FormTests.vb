@@ -207,11 +207,7 @@ Public Class C6FormUnitTests
         Ui.Run(Sub()
                    Dim f = ConnectWifi()
                    Assert.True(f.AdminMode.Checked)
-                   ' A reload (work mode changed) leaves one heartbeat timer running.
-                   Dim first = f.WiFiHeartBeatTimer
-                   f.MainWorkMode.SelectedIndex = (f.MainWorkMode.SelectedIndex + 1) Mod 3
-                   Assert.False(first.Enabled)
-                   Assert.True(f.WiFiHeartBeatTimer.Enabled)
+                   ReloadKeepsOneHeartbeat(f.MainWorkMode, Function() f.WiFiHeartBeatTimer)
                    f.离线操作ToolStripMenuItem.PerformClick()
                    Assert.Contains("Offline operation", WindowsApplication1.My.MyProject.Forms.MainForm.Text)
                    f.Close()
@@ -303,16 +299,8 @@ Public Class C6FormUnitTests
                    Raise(f.MicLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
                    Assert.True(f.MicThreshold.SelectedIndex < t)
                    Assert.Equal("FC-FD-07-97-00-0A-FE-FF", Frame(f))
-                   ' Q "2" is one change; "q1" is refused and changes nothing.
-                   Dim changes As New List(Of Integer)
-                   AddHandler f.MusicQEQ2.SelectedItemChanged, Sub() changes.Add(f.MusicQEQ2.SelectedIndex)
                    f.tabcontol.SelectedIndex = 0
-                   For Each typed In {"2", "q1"}
-                       f.MusicQEQ2.Text = typed
-                       Raise(f.MusicQEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-                   Next
-                   Assert.Equal({f.MusicQEQ2.SelectedIndex}, changes)
-                   Assert.Equal("2", CStr(f.MusicQEQ2.SelectedItem))
+                   TypeQ(f.MusicQEQ2)
                    Assert.Contains("Q", Ui.Messages.Last())
                    f.Close()
                End Sub)

@@ -47,11 +47,7 @@ Public Class C6PROUnitTests
                    f.WIFI联机.PerformClick()
                    Assert.True(Ui.WaitFor(Function() Title().Contains("WIFI Connect"), 10000), Title())
                    Assert.True(f.WiFiHeartBeatTimer.Enabled)
-                   ' A reload (work mode changed) leaves one heartbeat timer running.
-                   Dim first = f.WiFiHeartBeatTimer
-                   f.MainWorkMode.SelectedIndex = (f.MainWorkMode.SelectedIndex + 1) Mod 3
-                   Assert.False(first.Enabled)
-                   Assert.True(f.WiFiHeartBeatTimer.Enabled)
+                   ReloadKeepsOneHeartbeat(f.MainWorkMode, Function() f.WiFiHeartBeatTimer)
                    Assert.True(Ui.WaitFor(Function() Sent(f) = "0 0 0", 6000))
                    f.Close()
                    Assert.False(f.WiFiHeartBeatTimer.Enabled)
@@ -120,15 +116,7 @@ Public Class C6PROUnitTests
                    Raise(f.MainFreqEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                    Assert.Equal("1kHz", f.MainFreqEQ2.SelectedItem)
                    Assert.Equal("7 199 204", Sent(f))
-                   ' Q "2" is one change; "q1" is refused and changes nothing.
-                   Dim changes As New List(Of Integer)
-                   AddHandler f.MainQEQ2.SelectedItemChanged, Sub() changes.Add(f.MainQEQ2.SelectedIndex)
-                   For Each typed In {"2", "q1"}
-                       f.MainQEQ2.Text = typed
-                       Raise(f.MainQEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-                   Next
-                   Assert.Equal({f.MainQEQ2.SelectedIndex}, changes)
-                   Assert.Equal("2", CStr(f.MainQEQ2.SelectedItem))
+                   TypeQ(f.MainQEQ2)
                    f.MainBypassEQ3.Checked = True
                    Assert.Equal("7 221 1", Sent(f))
                    Assert.False(f.MainGainEQ3.Enabled)

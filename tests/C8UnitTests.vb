@@ -60,11 +60,7 @@ Public Class C8UnitTests
                    WifiConnect(c8)
                    Dim before = beats()
                    Assert.True(Ui.WaitFor(Function() beats() > before, 8000), "no heartbeat")
-                   ' A reload (work mode changed) leaves one heartbeat timer running.
-                   Dim first = c8.WiFiHeartBeatTimer
-                   c8.MainWorkMode.SelectedIndex = (c8.MainWorkMode.SelectedIndex + 1) Mod 3
-                   Assert.False(first.Enabled)
-                   Assert.True(c8.WiFiHeartBeatTimer.Enabled)
+                   ReloadKeepsOneHeartbeat(c8.MainWorkMode, Function() c8.WiFiHeartBeatTimer)
                    c8.离线操作ToolStripMenuItem.PerformClick()
                    before = beats()
                    Ui.WaitFor(Function() False, 6000)
@@ -266,15 +262,7 @@ Public Class C8UnitTests
                    c8.MusicFreqEQ3.Text = "1k"
                    Raise(c8.MusicFreqEQ3, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                    Assert.Equal("1kHz", c8.MusicFreqEQ3.Text)
-                   ' Q "2" is one change; "q1" is refused and changes nothing.
-                   Dim changes As New List(Of Integer)
-                   AddHandler c8.MusicQEQ3.SelectedItemChanged, Sub() changes.Add(c8.MusicQEQ3.SelectedIndex)
-                   For Each typed In {"2", "q1"}
-                       c8.MusicQEQ3.Text = typed
-                       Raise(c8.MusicQEQ3, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-                   Next
-                   Assert.Equal({c8.MusicQEQ3.SelectedIndex}, changes)
-                   Assert.Equal("2", CStr(c8.MusicQEQ3.SelectedItem))
+                   TypeQ(c8.MusicQEQ3)
                    Dim before = c8.MusicPic.Image
                    Dim gain = c8.MusicGainEQ3.SelectedIndex
                    Dim p = c8.Rect(2).Location + New Drawing.Size(5, 5)

@@ -74,6 +74,26 @@ Public Module Ui
         Return New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
     End Function
 
+    '''<summary>Types Q "2", then "q1", into an EQ band's Q field: "2" is one change; "q1" is refused and changes nothing.</summary>
+    Public Sub TypeQ(ByVal q As DomainUpDown)
+        Dim changes As New List(Of Integer)
+        AddHandler q.SelectedItemChanged, Sub() changes.Add(q.SelectedIndex)
+        For Each typed In {"2", "q1"}
+            q.Text = typed
+            Raise(q, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Next
+        Assert.Equal({q.SelectedIndex}, changes)
+        Assert.Equal("2", CStr(q.SelectedItem))
+    End Sub
+
+    '''<summary>A reload over WIFI (the work mode changed) leaves one heartbeat timer running.</summary>
+    Public Sub ReloadKeepsOneHeartbeat(ByVal workMode As ComboBox, ByVal timer As Func(Of Timers.Timer))
+        Dim first = timer()
+        workMode.SelectedIndex = (workMode.SelectedIndex + 1) Mod 3
+        Assert.False(first.Enabled)
+        Assert.True(timer().Enabled)
+    End Sub
+
     '''<summary>MainForm's title, where the forms write their status line.</summary>
     Public Function Title() As String
         Return WindowsApplication1.My.MyProject.Forms.MainForm.Text
