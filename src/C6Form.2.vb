@@ -539,7 +539,7 @@ Partial Public Class C6Form
         Else
             HelpTool.SetToolTip(CenEchoVolPhase, "现在是正相位，跟原信号没有相位差")
         End If
-        Cmd = If(WorkMode = 2, 54, N4)
+        Cmd = If(WorkMode = 2, 54, 50)
         CommandSend(8, Cmd, RxBuf(Offset + 6))
 
         If RxBuf(Offset + 7) <= CenRevVolTrabar.Maximum Then
