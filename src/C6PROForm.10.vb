@@ -506,5 +506,7 @@ Partial Public Class C6PROForm
         Dim strFormat As StringFormat = New StringFormat()
         strFormat.Alignment = StringAlignment.Center
         e.Graphics.DrawString(Table.TabPages(e.Index).Text, TextboxFont, Brushes.Black, TabRec, strFormat)
+        strFormat.Dispose()
+        TextboxFont.Dispose()
     End Sub
 End Class
