@@ -324,6 +324,7 @@ Partial Public Class C6PROForm
         f = ListView1.Items.Item(ListView1.SelectedItems(0).Index).SubItems(2).Text
 
         Dim sr As New StreamReader(f)
+        Try
 
         MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
 
@@ -357,9 +358,11 @@ Partial Public Class C6PROForm
         ' The device is told the mode taken from the file.
         CommandSend(8, &HD6, RxBuf(SysOffset))
 
-        sr.Close()
-        SendDelay = False
-        Recall = False
+        Finally
+            sr.Close()
+            SendDelay = False
+            Recall = False
+        End Try
 
         MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
     End Sub
