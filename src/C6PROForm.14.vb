@@ -75,6 +75,7 @@ Partial Public Class C6PROForm
         If My.Computer.Network.IsAvailable Then Result = My.Computer.Network.Ping(My.Settings.UnitAddress)
         If Result Then
             Try
+                If s IsNot Nothing Then s.Close()
                 s = New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
                 s.Connect(endPoint)
             Catch
@@ -98,10 +99,17 @@ Partial Public Class C6PROForm
         ' Set only for the handshake and cleared once the download timer is running.
         SendEnable = True
         CommandBytes(6, &HBB, 0)
-        s.Send(SendBuf)              ' 发送命令
-        ' A single Receive is expected to return the whole 8-byte reply. It blocks until data
-        ' arrives.
-        s.Receive(RxBuf)            ' 接收数据
+        Try
+            s.Send(SendBuf)              ' 发送命令
+            ' A single Receive is expected to return the whole 8-byte reply. It blocks until data
+            ' arrives.
+            s.Receive(RxBuf)            ' 接收数据
+        Catch
+            strData = "WIFI online failure, please online again"
+            Me.Invoke(d, New Object() {strData})
+            s.Close()
+            Exit Sub
+        End Try
         ' The expected reply is built only after Receive, because CommandBytes overwrites SendBuf.
         ' The next command must rebuild SendBuf before sending.
         CommandBytes(&HCC, &HDD, &HEEFF)
@@ -227,8 +235,8 @@ Partial Public Class C6PROForm
                     RxBuf(RxCnt) = RxData(k)
                     RxCnt = RxCnt + 1
                 Next
-                ' Each block adds 8 bytes. After 44 blocks RxCnt is 352 and 352 / 8.8 shows 40.0%.
-                MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 8.8) + "%"
+                ' Each block adds 8 bytes. After 54 blocks RxCnt is 432 and 432 / 10.8 shows 40.0%.
+                MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 10.8) + "%"
             End If
         Next
         ' Controls are filled from the downloaded data only when DontInitControl is True.
@@ -289,7 +297,12 @@ Partial Public Class C6PROForm
             For i As Integer = 0 To RxLen
                 RxBuf(i) = 0
             Next
-            s.Receive(RxBuf)                ' 接收数据
+            Dim RxGot As Integer = 0
+            Do While RxGot < RxLen + 9
+                Dim n As Integer = s.Receive(RxBuf, RxGot, RxBuf.Length - RxGot, System.Net.Sockets.SocketFlags.None)                ' 接收数据
+                If n = 0 Then Exit Do
+                RxGot = RxGot + n
+            Loop
             CommandBytes(&H3, &HBB, &HCCDD)
             ACK_OK = True
             ' Only the first 6 bytes of the data reply are checked against the expected header.
@@ -344,11 +357,11 @@ Partial Public Class C6PROForm
                 inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 2)
                 If Microsoft.VisualBasic.Right(inputStr, 1) = "k" Then
                     inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 1)
-                    inputStr = CDbl(inputStr) * 1000
+                    If IsNumeric(inputStr) Then inputStr = CDbl(inputStr) * 1000
                 End If
             ElseIf Microsoft.VisualBasic.Right(inputStr, 1) = "k" Then
                 inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 1)
-                inputStr = CDbl(inputStr) * 1000
+                If IsNumeric(inputStr) Then inputStr = CDbl(inputStr) * 1000
             End If
             For i = 0 To sender.Items.Count - 1
                 ' Each item is expected to end in a two-character unit, so "12kHz" becomes "12k"
