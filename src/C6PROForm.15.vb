@@ -170,7 +170,10 @@ Partial Public Class C6PROForm
                 End If
 
             Catch ex As Exception
-                If WIFI_OK Then Exit Sub
+                If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
+                    Exit Sub
+                End If
             End Try
         End If
 
@@ -296,6 +299,8 @@ Partial Public Class C6PROForm
         draw_curve.Clear(Color.Black)
         '创建线条
         Dim line_pen As New Pen(Color.FromArgb(0, 255, 0), 1)
+        Dim text_font As New Font("aril", 8, FontStyle.Bold)
+        Dim text_brush As New SolidBrush(Color.Gold)
         '画横线
         draw_curve.DrawLine(line_pen, 22, 95, 197, 95)
         '画Y轴量程线
@@ -309,20 +314,23 @@ Partial Public Class C6PROForm
         ' Labels 1.0 to 0.2 sit at y 0, 18 ... 72; 0.0 is drawn separately at y 88 so it stays
         ' inside the bitmap.
         While (i <= 85)
-            draw_curve.DrawString(Text(i / 18), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            draw_curve.DrawString(Text(i / 18), text_font, text_brush, 0, i)
             i = i + 18
         End While
-        draw_curve.DrawString(Text(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 88)
+        draw_curve.DrawString(Text(5), text_font, text_brush, 0, 88)
 
         ' If any of the six echo boxes has no selection the method ends before EchoPic.Image is
         ' set, so the previous picture stays.
         If ((EchoDelayL.SelectedIndex = -1) Or (EchoDelayR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
         If ((EchoPreDelayL.SelectedIndex = -1) Or (EchoPreDelayR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
         If ((EchoRepeatL.SelectedIndex = -1) Or (EchoRepeatR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
 
@@ -330,7 +338,7 @@ Partial Public Class C6PROForm
         draw_curve.DrawLine(line_pen, 160, 30, 177, 30)
         draw_curve.DrawLine(line_pen, 160, 27, 160, 30)
         draw_curve.DrawLine(line_pen, 177, 27, 177, 30)
-        draw_curve.DrawString("250ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        draw_curve.DrawString("250ms", text_font, text_brush, 150, 12)
         For i = 22 To 200 Step 17
             draw_curve.DrawLine(line_pen, i, 92, i, 94)
         Next
@@ -341,7 +349,7 @@ Partial Public Class C6PROForm
         ' baseline. 50% gives y 50.
         direct = 95 - (direct * 90)
         If (direct > 94) Then direct = 94
-        draw_curve.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, direct, 22, 94)
+        draw_curve.DrawLine(line_pen, 22, direct, 22, 94)
         '直达声
 
         Dim Value(10) As Single, Y_Value(10) As Integer          '价格：0-1.0之间，Y方向的像素点值：0-94之间的整数
@@ -424,22 +432,30 @@ Partial Public Class C6PROForm
 
         ' The channel drawn second is on top where lines overlap, so Left chooses whether white or
         ' red is visible.
+        Dim red_pen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim white_pen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If (Left <> 0) Then
             For i = 0 To 9
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), A_X2(i), Y_Value2(i), A_X2(i), 94)
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), A_X(i), Y_Value(i), A_X(i), 94)
+                draw_curve.DrawLine(red_pen, A_X2(i), Y_Value2(i), A_X2(i), 94)
+                draw_curve.DrawLine(white_pen, A_X(i), Y_Value(i), A_X(i), 94)
             Next
         Else
             For i = 0 To 9
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), A_X(i), Y_Value(i), A_X(i), 94)
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), A_X2(i), Y_Value2(i), A_X2(i), 94)
+                draw_curve.DrawLine(white_pen, A_X(i), Y_Value(i), A_X(i), 94)
+                draw_curve.DrawLine(red_pen, A_X2(i), Y_Value2(i), A_X2(i), 94)
             Next
         End If
 
+        red_pen.Dispose()
+        white_pen.Dispose()
+        text_brush.Dispose()
+        text_font.Dispose()
         line_pen.Dispose()
         draw_curve.Dispose()
         '填充图形到EchoPic
+        Dim old_image As System.Drawing.Image = EchoPic.Image
         EchoPic.Image = draw_echo_curve
+        If old_image IsNot Nothing Then old_image.Dispose()
     End Sub
 
     '声粒反馈次数
@@ -494,7 +510,7 @@ Partial Public Class C6PROForm
     Private Sub RecallAllPreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecallAllPreset.Click, ListView3.MouseDoubleClick
         If ListView3.SelectedItems.Count Then
             Dim Cutc As String = ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text
-            Dim Streamre As New StreamReader(Cutc)
+            Using Streamre As New StreamReader(Cutc)
             Dim k As Integer = 0
             Dim h As String = Streamre.ReadLine
             If h = Nothing Then Exit Sub
@@ -535,7 +551,7 @@ Partial Public Class C6PROForm
                 h = Streamre.ReadLine
                 k = k + 1
             End While
-            Streamre.Close()
+            End Using
             MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
         Else
             MsgBox("Please select a preset")
