@@ -88,7 +88,9 @@ Partial Public Class C6PROForm
             ' Nothing as its EventArgs.
             TabControl1_SelectedIndexChanged(Nothing, e)
 
+            InitIng = False
             SendEnable = True
+            InitControl = False
             Exit Sub
         End If
 
@@ -252,9 +254,9 @@ Partial Public Class C6PROForm
             If (InitSecond = True) Then EQBypass_Changed(BypassArray(i), e)
         Next
 
-        ' Buttons 0 to 8 are first put back to the "bypass all EQ" state. The next loop then marks
+        ' Buttons 0 to 9 are first put back to the "bypass all EQ" state. The next loop then marks
         ' only the pages whose bands are all bypassed.
-        For i = 0 To 8
+        For i = 0 To 9
             Dim ResEqBtn As Button = BypassEQArray(i)
             ResEqBtn.Text = "bypass all EQ"
             BypassEQFlag(i) = False
