@@ -63,13 +63,15 @@ Partial Public Class C6PROForm
         ' error and tries again.
         Dim serverPoint As New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
 
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
 
         Try
-            s.Connect(serverPoint)
+            cs.Connect(serverPoint)
 
         Catch
-
+            cs.Close()
         End Try
     End Sub
     Sub CommandSend(ByVal F As Byte, ByVal Fn As Byte, ByVal data As Integer)
@@ -97,6 +99,7 @@ Partial Public Class C6PROForm
                         MainForm.Text = "Current status: offline operation"
                         Exit Sub
                     End If
+                    If dwActual = 8 Then Exit For
                 Next i
             End If
             ' Pauses after each frame while SendDelay is set: 50 ms after USB, 30 ms after serial
