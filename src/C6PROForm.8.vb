@@ -318,24 +318,28 @@ Partial Public Class C6PROForm
         Dim b As New SolidBrush(Color.FromArgb(104, 103, 104))
 
         g.FillClosedCurve(b, CurXY)
+        b.Dispose()
 
         Dim p As New Pen(Color.FromArgb(0, 255, 0), 1)
 
         g.DrawRectangle(p, New Rectangle(40, 360 - 350, 840, 360))
+        p.Dispose()
         p = New Pen(Color.Green, 0.5F)
 
         For y As Integer = 40 To 360 Step 30 'Y灰色線
             g.DrawLine(p, 40, y, 40 + 840, y)
         Next
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         Dim ss() As String = {" +12dB", "  +6dB", "    0dB", "   -6dB", " -12dB", " -18dB", " -24dB"}
         ' y / 60 is a Double, and indexing rounds it: 3 → 0 and 363 → 6.
         For y As Integer = 3 To 363 Step 60
-            g.DrawString(ss((y / 60)), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, y)
+            g.DrawString(ss((y / 60)), lblFont, lblBrush, 0, y)
         Next
         Dim ss1() As String = {"20Hz", " 50Hz", " 100Hz", "200Hz", "500Hz", "1kHz", "2kHz", "5kHz", "10kHz", "20kHz"}
         Dim w() As Integer = {95, 190, 259, 335, 427, 503, 573, 673, 740, 810}
         For y As Integer = 0 To 9
-            g.DrawString(ss1(y), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), w(y), 355)
+            g.DrawString(ss1(y), lblFont, lblBrush, w(y), 355)
         Next
         ff = {20.1, 30.1, 40.1, 50.6, 60.1, 70.2, 80.3, 90.1, 101, 202, _
         303, 405, 500, 606, 707, 809, 908, 1000, 2000, 3000, 4000, _
@@ -351,6 +355,7 @@ Partial Public Class C6PROForm
             Next
         Next
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(0, 255, 0), 1)
         g.DrawLine(p, 40 + 238, 360 - 350, 40 + 238, 360 - 350 + 360)
         g.DrawLine(p, 40 + 476, 360 - 350, 40 + 476, 360 - 350 + 360)
@@ -371,6 +376,7 @@ Partial Public Class C6PROForm
             XY(i).Y = xl
         Next
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(255, 0, 0), 2)
         g.DrawCurve(p, XY, 1)
 
@@ -380,6 +386,7 @@ Partial Public Class C6PROForm
                             Color.Snow, Color.Turquoise, Color.YellowGreen, Color.Yellow}
         For i = 0 To PointCnt - 1
             s = i + 1
+            p.Dispose()
             p = New Pen(c(i), 1)
             g.DrawRectangle(p, Rect(i))
             If Rect(i).Y > 130 Then
@@ -432,16 +439,27 @@ Partial Public Class C6PROForm
                 s = "HPF"
                 z = Rect(i).X - 8
             End If
-            g.DrawString(s, New Font("aril", 8, FontStyle.Bold), br, z, zz)
+            g.DrawString(s, lblFont, br, z, zz)
+            br.Dispose()
         Next
 
-        g.DrawRectangle(New Pen(Color.Red, 1), Rect(20))
-        g.DrawRectangle(New Pen(Color.Red, 1), Rect(21))
+        Using rp As New Pen(Color.Red, 1)
+            g.DrawRectangle(rp, Rect(20))
+            g.DrawRectangle(rp, Rect(21))
+        End Using
 
         p.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         g.Dispose()
         ' Only pages 0 to 9 have a picture box.
-        If PageIndex <= 9 Then PicArray(PageIndex).Image = bmp
+        If PageIndex <= 9 Then
+            Dim oldImg As Image = PicArray(PageIndex).Image
+            PicArray(PageIndex).Image = bmp
+            If oldImg IsNot Nothing Then oldImg.Dispose()
+        Else
+            bmp.Dispose()
+        End If
 
     End Sub
 
@@ -454,14 +472,17 @@ Partial Public Class C6PROForm
         Dim p As New Pen(Color.FromArgb(0, 255, 0), 1)
 
         g.DrawRectangle(p, New Rectangle(25, 5, 110, 110))
+        p.Dispose()
         p = New Pen(Color.Green, 1)
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         For y As Integer = 27 To 110 Step 22 'Y灰色線
             g.DrawLine(p, 25, y, 135, y)
         Next
         Dim ss() As String
         ss = {"+20", "+10", "    0", " -10", " -20", " -30"}
         For y As Integer = 0 To 115 Step 22
-            g.DrawString(ss(y / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, y)
+            g.DrawString(ss(y / 22), lblFont, lblBrush, 0, y)
         Next
         For x As Integer = 47 To 120 Step 22 'X灰色線
             g.DrawLine(p, x, 5, x, 115)
@@ -469,10 +490,10 @@ Partial Public Class C6PROForm
         Dim ss1() As String
         ss1 = {" -20", " -10", "    0", "+10", "+20"}
         For x As Integer = 0 To 100 Step 22
-            g.DrawString(ss1(x / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), x + 28, 115)
+            g.DrawString(ss1(x / 22), lblFont, lblBrush, x + 28, 115)
         Next
-        g.DrawString("Out", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 26, 6)
-        g.DrawString("In", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 108, 100)
+        g.DrawString("Out", lblFont, lblBrush, 26, 6)
+        g.DrawString("In", lblFont, lblBrush, 108, 100)
         ' Uses 2.2 px per dB on both axes, matching the 22 px per 10 dB grid. lim needs N4 + 1 =
         ' 51 entries.
         Dim pts(N4) As Point
@@ -482,16 +503,21 @@ Partial Public Class C6PROForm
             ' y = 5.
             pts(i).Y = -lim(i) * 2.2 + 5 + 11 * 2 * 2
         Next
+        p.Dispose()
         p = New Pen(Color.Red, 1)
         g.DrawRectangle(p, LimRect(0))
 
+        p.Dispose()
         p = New Pen(Color.Yellow, 1)
         g.DrawRectangle(p, LimRect(1))
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(0, 255, 0), 2)
 
         g.DrawCurve(p, pts)
         p.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         g.Dispose()
         MicLimiterPic.Image = bmp
 
