@@ -307,7 +307,7 @@ Partial Public Class C8Form
         MainEchoVolLable.Text = CType(MainEchoVolTrabar.Value, String) + "%"
         Dim comm As Integer
         If WorkMode = 1 Then
-            comm = N2
+            comm = 232
         Else
             comm = 228
         End If
