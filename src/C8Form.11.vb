@@ -569,6 +569,8 @@ Partial Public Class C8Form
         Dim format As StringFormat = New StringFormat()
         format.Alignment = StringAlignment.Center
         e.Graphics.DrawString(drawString, font, System.Drawing.Brushes.Black, TabRect, format)
+        format.Dispose()
+        font.Dispose()
 
     End Sub
 
