@@ -532,6 +532,7 @@ Partial Public Class C8Form
             filename = OpenFileDialog1.FileName
 
             Dim MyFile As New StreamReader(filename)
+            Try
             ' Reads exactly 774 lines, into RxBuf(0) through RxBuf(773), in the order SaveParaToPC
             ' writes them.
             For i = 0 To 773
@@ -544,8 +545,10 @@ Partial Public Class C8Form
             SendDelay = True
             InitControlData(True, False)
             MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
+            Finally
             SendDelay = False
             MyFile.Close()
+            End Try
 
         End If
     End Sub
@@ -650,7 +653,7 @@ Partial Public Class C8Form
 
 
 
-            For j = 0 To PresetChass.Length - 1
+            For j = 0 To Math.Min(PresetChass.Length, PresetCh.Length) - 1
                 PresetCh(j) = PresetChass(j)
             Next
             Dim k As Integer
