@@ -156,9 +156,14 @@ Partial Public Class C8Form
         Dim sr As System.IO.StreamReader = New System.IO.StreamReader(path)
 
         MainForm.Text = SysName & "The default is calling " & path & " ，Please wait a moment..."
-        For i = 0 To RxLen
-            RxBuf(i) = CByte(sr.ReadLine())
-        Next
+        Try
+            For i = 0 To RxLen
+                RxBuf(i) = CByte(sr.ReadLine())
+            Next
+        Catch
+            sr.Close()
+            Throw
+        End Try
 
         Dim Sys2 As Byte
         Recall = True
