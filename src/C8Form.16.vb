@@ -291,6 +291,7 @@ Partial Public Class C8Form
                 If WIFI_OK = False Then
                     Exit Sub
                 End If
+                MsgBox("WIFI send data error: " & ex.Message)
             End Try
         End If
 
