@@ -80,11 +80,20 @@ Partial Public Class C8Form
 
         '以下开始画波形
         If EchoDelayL.SelectedIndex = -1 Or _
-           EchoDelayR.SelectedIndex = -1 Then Exit Sub
+           EchoDelayR.SelectedIndex = -1 Then
+            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
         If EchoPreDelayL.SelectedIndex = -1 Or _
-           EchoPreDelayR.SelectedIndex = -1 Then Exit Sub
+           EchoPreDelayR.SelectedIndex = -1 Then
+            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
         If EchoRepeatL.SelectedIndex = -1 Or _
-           EchoRepeatR.SelectedIndex = -1 Then Exit Sub
+           EchoRepeatR.SelectedIndex = -1 Then
+            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
 
         '数值每个点之间相对值
         '画比例尺
@@ -195,19 +204,23 @@ Partial Public Class C8Form
         Next
 
         '打印曲线
+        Dim redPen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim whitePen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If Left Then
             '接左
             For i = 0 To 9
-                gp.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
-                gp.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
+                gp.DrawLine(redPen, PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
+                gp.DrawLine(whitePen, PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
             Next
         Else
             For i = 0 To 9
-                gp.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
-                gp.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
+                gp.DrawLine(whitePen, PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
+                gp.DrawLine(redPen, PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
             Next
         End If
 
+        redPen.Dispose()
+        whitePen.Dispose()
         mypen.Dispose()
         gp.Dispose()
 
@@ -233,6 +246,7 @@ Partial Public Class C8Form
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then '弹出保存对话框 
             FileName = SaveFileDialog1.FileName '获取保存文件的物理路径 
             objWriter = New StreamWriter(FileName)
+            Try
 
             ' Only list rows 0 to 13 are saved. Rows 14 and 15 hold presets 15 and 16, which
             ' DeleteDevicePreset also protects.
@@ -271,7 +285,9 @@ Partial Public Class C8Form
 
             MainForm.Text = SysName & "All presets have been saved to " & FileName
 
-            objWriter.Close()
+            Finally
+                objWriter.Close()
+            End Try
             ListViewShow()
         End If
 
@@ -291,6 +307,7 @@ Partial Public Class C8Form
         End If
         FileName = ListView3.Items.Item(ListView3.SelectedItems(0).Index).SubItems(2).Text
         objReader = New StreamReader(FileName)
+        Try
 
         StrText = objReader.ReadLine '预置编号
 
@@ -340,7 +357,9 @@ Partial Public Class C8Form
             End If
         Next
 
-        objReader.Close()
+        Finally
+            objReader.Close()
+        End Try
         MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
     End Sub
 
@@ -463,6 +482,9 @@ Partial Public Class C8Form
                 SerialPort1.Open() '打开串口
             Catch ex As Exception
                 MainForm.Text = SysName & portnames(i) & " Failed to open，Please check whether the serial port is occupied"
+                If i = portnames.Length - 1 Then
+                    Exit Sub
+                End If
                 Continue For
             End Try
 
