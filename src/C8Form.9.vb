@@ -429,7 +429,11 @@ Partial Public Class C8Form
         ' A PageIndex above 8 leaves every picture box unchanged.
         If PageIndex <= 8 Then
 
+            Dim oldImage As System.Drawing.Image = PicArray(PageIndex).Image
             PicArray(PageIndex).Image = image
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+        Else
+            image.Dispose()
         End If
 
     End Sub
@@ -481,12 +485,14 @@ Partial Public Class C8Form
         gr.Dispose()
 
         ' One bitmap is shared by all six limiter boxes, so they always show the same curve.
+        Dim oldImage As System.Drawing.Image = MicLimiterPic.Image
         MicLimiterPic.Image = image
         MainLimiterPic.Image = image
         CenLimiterPic.Image = image
         SubLimiterPic.Image = image
         SurLimiterPic.Image = image
         Mic2LimiterPic.Image = image
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
     ''' <summary>
     ''' Builds a soft-knee static curve over inputs of -30 to +20 dB, one point per dB. ratio and
