@@ -303,6 +303,8 @@ Partial Public Class C8PROForm
 
         Dim src() As String
         Dim f() As Single
+        Dim LblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim LblBrush As New SolidBrush(Color.Gold)
         ' CurXY holds the selected band's curve, then 420 points back along the 0 dB line at y 130
         ' to close the filled shape. It needs at least 840 entries, and every entry is part of the
         ' shape.
@@ -319,10 +321,12 @@ Partial Public Class C8PROForm
         Next
         Dim MyBrush As New System.Drawing.SolidBrush(Color.FromArgb(104, 103, 104))
         G.FillClosedCurve(MyBrush, CurXY)
+        MyBrush.Dispose()
 
         GraphPen = New Pen(Color.FromArgb(0, 255, 0), 1)
         G.DrawRectangle(GraphPen, New Rectangle(40, 10, 840, 360))
 
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.Green, 0.5)
         For j = 40 To 360 Step 30
             G.DrawLine(GraphPen, 40, j, 880, j)
@@ -330,14 +334,14 @@ Partial Public Class C8PROForm
         src = {" +12dB", "  +6dB", "    0dB", "   -6dB", " -12dB", " -18dB", " -24dB"}
         For j = 3 To 363 Step 60
             ' j / 60 is floating division; for j = 3 to 363 it rounds to indexes 0 to 6.
-            G.DrawString(src(j / 60), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, j)
+            G.DrawString(src(j / 60), LblFont, LblBrush, 0, j)
         Next
 
         Dim px() As Integer = {95, 190, 259, 335, 427, 503, 573, 673, 740, 810}
         src = {"20Hz", " 50Hz", " 100Hz", "200Hz", "500Hz", "1kHz", "2kHz", "5kHz", "10kHz", "20kHz"}
         Dim shiftmaped As Integer
         For j = 0 To 9
-            G.DrawString(src(j), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), px(j), 355)
+            G.DrawString(src(j), LblFont, LblBrush, px(j), 355)
         Next
 
         f = {20.1, 30.1, 40.1, 50.6, 60.1, 70.2, 80.3, 90.1, 101, 202, 303, 405, 500, 606, _
@@ -355,6 +359,7 @@ Partial Public Class C8PROForm
         Next
 
 
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.FromArgb(0, 255, 0), 1)
         G.DrawLine(GraphPen, 278, 10, 278, 370)
         G.DrawLine(GraphPen, 516, 10, 516, 370)
@@ -374,6 +379,7 @@ Partial Public Class C8PROForm
             XY(i).X = i * 2 + 40
             XY(i).Y = 130 - H(17, i) * 10
         Next
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.FromArgb(255, 0, 0), 2)
         G.DrawCurve(GraphPen, XY, 1)
 
@@ -386,6 +392,7 @@ Partial Public Class C8PROForm
 
         For i = 0 To PointCnt - 1
             str = i + 1
+            GraphPen.Dispose()
             GraphPen = New Pen(rectcolor(i), 1)
             G.DrawRectangle(GraphPen, Rect(i))
             If Rect(i).Y > 130 Then
@@ -438,18 +445,27 @@ Partial Public Class C8PROForm
                 str = "HPF"
                 k = Rect(i).X - 8
             End If
-            G.DrawString(str, New Font("aril", 8, FontStyle.Bold), gc, k, j)
+            G.DrawString(str, LblFont, gc, k, j)
+            gc.Dispose()
         Next
-        G.DrawRectangle(New Pen(Color.Red, 1), Rect(20))
-        G.DrawRectangle(New Pen(Color.Red, 1), Rect(21))
+        GraphPen.Dispose()
+        GraphPen = New Pen(Color.Red, 1)
+        G.DrawRectangle(GraphPen, Rect(20))
+        G.DrawRectangle(GraphPen, Rect(21))
 
 
         GraphPen.Dispose()
+        LblFont.Dispose()
+        LblBrush.Dispose()
         G.Dispose()
 
         ' Pages above 9 get no image.
         If PageIndex <= 9 Then
+            Dim oldImg As Image = PicArray(PageIndex).Image
             PicArray(PageIndex).Image = tx
+            If oldImg IsNot Nothing Then oldImg.Dispose()
+        Else
+            tx.Dispose()
         End If
     End Sub
 
@@ -462,8 +478,11 @@ Partial Public Class C8PROForm
         G.Clear(Color.Black)
 
         Dim GraphPen As Pen
+        Dim LblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim LblBrush As New SolidBrush(Color.Gold)
         GraphPen = New Pen(Color.FromArgb(0, 255, 0), 1)
         G.DrawRectangle(GraphPen, New Rectangle(25, 5, 110, 110))
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.Green, 1)
         For i = 27 To 110 Step 22
             G.DrawLine(GraphPen, 25, i, 135, i)
@@ -471,7 +490,7 @@ Partial Public Class C8PROForm
 
         Dim src() As String = {"+20", "+10", "    0", " -10", " -20", " -30"}
         For i = 0 To 115 Step 22
-            G.DrawString(src(i / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            G.DrawString(src(i / 22), LblFont, LblBrush, 0, i)
         Next
 
 
@@ -481,11 +500,11 @@ Partial Public Class C8PROForm
 
         src = {" -20", " -10", "    0", "+10", "+20"}
         For i = 0 To 100 Step 22
-            G.DrawString(src(i / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), i + 28, 115)
+            G.DrawString(src(i / 22), LblFont, LblBrush, i + 28, 115)
         Next
 
-        G.DrawString("Out", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 26, 6)
-        G.DrawString("In", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 108, 100)
+        G.DrawString("Out", LblFont, LblBrush, 26, 6)
+        G.DrawString("In", LblFont, LblBrush, 108, 100)
 
         ' lim needs N4 + 1 = 51 entries. X spans 110 px at 2.2 px per step. Y puts 0 at 49 with
         ' 2.2 px per dB, so a lim of -10 gives Y 71.
@@ -495,22 +514,29 @@ Partial Public Class C8PROForm
             XY2(i).X = i * 2.2 + 25
             XY2(i).Y = -lim(i) * 2.2 + 5 + 44
         Next
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.Red, 1)
         G.DrawRectangle(GraphPen, LimRect(0))
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.Yellow, 1)
         G.DrawRectangle(GraphPen, LimRect(1))
+        GraphPen.Dispose()
         GraphPen = New Pen(Color.FromArgb(0, 255, 0), 2)
         G.DrawCurve(GraphPen, XY2)
 
         GraphPen.Dispose()
+        LblFont.Dispose()
+        LblBrush.Dispose()
         G.Dispose()
         ' All six boxes show the same Bitmap instance.
+        Dim oldImg As Image = MicLimiterPic.Image
         MicLimiterPic.Image = tx
         MainLimiterPic.Image = tx
         CenLimiterPic.Image = tx
         SubLimiterPic.Image = tx
         SurLimiterPic.Image = tx
         Mic2LimiterPic.Image = tx
+        If oldImg IsNot Nothing Then oldImg.Dispose()
     End Sub
 
 End Class
