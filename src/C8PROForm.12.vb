@@ -443,5 +443,7 @@ Partial Public Class C8PROForm
         Dim sf As StringFormat = New StringFormat()
         sf.Alignment = StringAlignment.Center
         e.Graphics.DrawString(Table.TabPages(e.Index).Text, font, foreBrush, rec, sf)
+        sf.Dispose()
+        font.Dispose()
     End Sub
 End Class
