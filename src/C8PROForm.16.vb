@@ -224,7 +224,7 @@ Partial Public Class C8PROForm
         SendEnable = True
         RxCnt = 0
         ' &H86 is 134, so there are 135 reads of 8 bytes, giving 1080 bytes in RxBuf. Progress is
-        ' RxCnt / 8.8: 8 bytes shows 0.9% and 1080 bytes shows 122.7%.
+        ' RxCnt / 10.8: 8 bytes shows 0.7% and 1080 bytes shows 100.0%.
         For k = 0 To &H86 '采用USB下载RxLen个数据
             ' Resetting the heartbeat counter on every read holds off the heartbeat command, which
             ' is sent only once the counter passes 3. Otherwise it could land between download
@@ -242,7 +242,7 @@ Partial Public Class C8PROForm
                 RxBuf(RxCnt) = recvBuf(j)
                 RxCnt += 1
             Next
-            MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 8.8) + "%"
+            MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 10.8) + "%"
         Next
         If DontInitControl Then '如果用户不想设置硬件的数据到界面上，那么将硬件中的数据更新到硬件上
             ' InitControlData runs with SendEnable cleared, and SendEnable is set again
@@ -368,11 +368,11 @@ Partial Public Class C8PROForm
                 compare1 = Strings.Left(compare1, compare1.Length - 2)
                 If Strings.Right(compare1, 1) = "k" Then
                     compare1 = Strings.Left(compare1, compare1.Length - 1)
-                    compare1 = CDbl(compare1) * 1000
+                    If IsNumeric(compare1) Then compare1 = CDbl(compare1) * 1000
                 End If
             ElseIf Strings.Right(compare1, 1) = "k" Then
                 compare1 = Strings.Left(compare1, compare1.Length - 1)
-                compare1 = CDbl(compare1) * 1000
+                If IsNumeric(compare1) Then compare1 = CDbl(compare1) * 1000
             End If
 
             For i = 0 To sender.Items.Count - 1
