@@ -293,12 +293,15 @@ Partial Public Class C8PROForm
         g.DrawString(temp(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 88)
         '验证是否有有效的回声数据
         If EchoDelayL.SelectedIndex = -1 Or EchoDelayR.SelectedIndex = -1 Then
+            pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoPreDelayL.SelectedIndex = -1 Or EchoPreDelayR.SelectedIndex = -1 Then
+            pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoRepeatL.SelectedIndex = -1 Or EchoRepeatR.SelectedIndex = -1 Then
+            pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         '标注250ms
@@ -477,7 +480,10 @@ Partial Public Class C8PROForm
         TempLine = sr.ReadLine()
         ' In VB an empty string also equals Nothing, so an empty file or an empty first line stops
         ' the recall.
-        If TempLine = Nothing Then Exit Sub
+        If TempLine = Nothing Then
+            sr.Close()
+            Exit Sub
+        End If
         Dim SetTextDelegate As SetTextCallback
         For i As Integer = 0 To 13 '预设总数为14 
             ' The file lists presets in ascending index order, each as an index line followed by a
