@@ -17,8 +17,7 @@ Partial Public Class C6Form
         Dim BypassCnt, Cmd, FreqAddr, QAddr, SlopeAddr As Integer
         Dim Trim1, Trim2, Trim3, Trim4, Trim5, Trim6 As Byte
 
-        ' These flags are raised before any control is changed, and are lowered only at the end of
-        ' a full load.
+        ' These flags are raised before any control is changed, and are lowered when the load ends.
         InitControl = True
         InitIng = True
         If ReadWorkMode = True Then
@@ -33,8 +32,7 @@ Partial Public Class C6Form
 
         AdminLock = RxBuf(577)
         ' Any nonzero admin lock shows guest mode only. The keys are decoded, every control is
-        ' disabled, and the method returns before any parameter is loaded. This return does not
-        ' lower InitControl or InitIng.
+        ' disabled, and the method returns before any parameter is loaded.
         If AdminLock <> 0 Then
             ' Each key byte gives two hex digits, low nibble first. For example, 572 = &H21 and
             ' 573 = &H43 give UserKey "1234". AdminKey takes six digits from three bytes in the
@@ -76,7 +74,9 @@ Partial Public Class C6Form
             MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
 
             TabControl1_SelectedIndexChanged(Nothing, Nothing)
+            InitIng = False
             SendEnable = True
+            InitControl = False
             Exit Sub
         End If
 
@@ -1121,8 +1121,7 @@ Partial Public Class C6Form
 
         End If
 
-        ' The load flags are lowered and sending is re-enabled only here, at the end of a full
-        ' load.
+        ' The load flags are lowered and sending is re-enabled at the end of a full load.
         InitIng = False
         InitControl = False
         SendEnable = True
