@@ -108,7 +108,10 @@ Partial Public Class C6Form
                     End Try
                 End If
             Catch ex As Exception
-                If WIFI_OK = True Then Exit Sub
+                If WIFI_OK = True Then
+                    MsgBox("WIFI send data error: " & ex.Message)
+                    Exit Sub
+                End If
             End Try
         End If
     End Sub
