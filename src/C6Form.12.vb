@@ -237,6 +237,7 @@ Partial Public Class C6Form
         If My.Computer.Network.IsAvailable Then Result = My.Computer.Network.Ping(My.Settings.UnitAddress)
         If Result Then
             Try
+                If s IsNot Nothing Then s.Close()
                 s = New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
                 s.Connect(endPoint)
             Catch
@@ -260,10 +261,17 @@ Partial Public Class C6Form
         ' Set only for the handshake and cleared once the download timer is running.
         SendEnable = True
         CommandBytes(6, &HBB, 0)
-        s.Send(SendBuf)              ' 发送命令
-        ' A single Receive is expected to return the whole 8-byte reply. It blocks until data
-        ' arrives.
-        s.Receive(RxBuf)            ' 接收数据
+        Try
+            s.Send(SendBuf)              ' 发送命令
+            ' A single Receive is expected to return the whole 8-byte reply. It blocks until data
+            ' arrives.
+            s.Receive(RxBuf)            ' 接收数据
+        Catch
+            strData = "WIFI online failure, please online again"
+            Me.Invoke(d, New Object() {strData})
+            s.Close()
+            Exit Sub
+        End Try
         ' The expected reply is built only after Receive, because CommandBytes overwrites SendBuf.
         ' The next command must rebuild SendBuf before sending.
         CommandBytes(&HCC, &HDD, &HEEFF)
