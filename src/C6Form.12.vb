@@ -319,7 +319,12 @@ Partial Public Class C6Form
             For i As Integer = 0 To RxLen
                 RxBuf(i) = 0
             Next
-            s.Receive(RxBuf)                ' 接收数据
+            Dim RxGot As Integer = 0
+            Do While RxGot < RxLen + 9
+                Dim n As Integer = s.Receive(RxBuf, RxGot, RxBuf.Length - RxGot, System.Net.Sockets.SocketFlags.None)                ' 接收数据
+                If n = 0 Then Exit Do
+                RxGot = RxGot + n
+            Loop
             CommandBytes(&H3, &HBB, &HCCDD)
             ACK_OK = True
             ' Only the first 6 bytes of the data reply are checked against the expected header.
