@@ -60,12 +60,15 @@ Partial Public Class C6Form
           Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
 
         ' Create a TCP/IP socket.
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
 
         ' Connect the socket to the remote endpoint. Catch any errors.
         Try
-            s.Connect(ipep)
+            cs.Connect(ipep)
         Catch
+            cs.Close()
         End Try
     End Sub
 
