@@ -65,6 +65,7 @@ Partial Public Class C6Form
                 Exit For
             Else
                 MainForm.Text = SysName + PortList(i) + " connection failed，Please check " + PortList(i) + " Whether online"
+                SerialPort1.Close()
             End If
             If i = PortList.Length - 1 Then
                 Exit Sub
