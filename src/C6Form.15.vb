@@ -22,11 +22,11 @@ Partial Public Class C6Form
                 inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 2)
                 If Microsoft.VisualBasic.Right(inputStr, 1) = "k" Then
                     inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 1)
-                    inputStr = CDbl(inputStr) * 1000
+                    If IsNumeric(inputStr) Then inputStr = CDbl(inputStr) * 1000
                 End If
             ElseIf Microsoft.VisualBasic.Right(inputStr, 1) = "k" Then
                 inputStr = Microsoft.VisualBasic.Left(inputStr, inputStr.Length - 1)
-                inputStr = CDbl(inputStr) * 1000
+                If IsNumeric(inputStr) Then inputStr = CDbl(inputStr) * 1000
             End If
             For i = 0 To sender.Items.Count - 1
                 ' Each item is expected to end in a two-character unit, so "12kHz" becomes "12k"
