@@ -634,6 +634,7 @@ Partial Public Class C6Form
         f = ListView1.Items.Item(ListView1.SelectedItems(0).Index).SubItems(2).Text
 
         Dim sr As New StreamReader(f)
+        Try
 
         MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
 
@@ -667,9 +668,11 @@ Partial Public Class C6Form
         ' The device is told the mode taken from the file.
         CommandSend(8, &HD6, RxBuf(562))
 
-        sr.Close()
-        SendDelay = False
-        Recall = False
+        Finally
+            sr.Close()
+            SendDelay = False
+            Recall = False
+        End Try
 
         MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
     End Sub
@@ -857,6 +860,7 @@ Partial Public Class C6Form
         If SaveFileDialog_all.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim filepath As String = SaveFileDialog_all.FileName
             Dim filewrite As New StreamWriter(filepath)
+            Try
             For k As Integer = 0 To 15
                 If Trim(ListView2.Items(k).SubItems(1).Text).Length <> 0 Then
                     setText("Saving device present " & k + 1 & " To the machine, please wait...")
@@ -881,7 +885,9 @@ Partial Public Class C6Form
                 End If
             Next
             MainForm.Text = SysName + "All presets have been saved to " + filepath
-            filewrite.Close()
+            Finally
+                filewrite.Close()
+            End Try
             ListViewShow()
         End If
     End Sub
@@ -893,7 +899,7 @@ Partial Public Class C6Form
     ''' </summary>
     Private Sub RecallAllPreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecallAllPreset.Click, ListView3.MouseDoubleClick
         If ListView3.SelectedItems.Count Then
-            Dim Streamre As New StreamReader(ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text)
+            Using Streamre As New StreamReader(ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text)
             Dim h As String = Streamre.ReadLine
             Do While h IsNot Nothing AndAlso IsNumeric(h) AndAlso CInt(h) <= 15
                 For q As Integer = 0 To RxLen
@@ -909,7 +915,7 @@ Partial Public Class C6Form
                 RecallAll = False
                 h = Streamre.ReadLine
             Loop
-            Streamre.Close()
+            End Using
             MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
         Else
             MsgBox("Please select a preset")
