@@ -204,24 +204,28 @@ Partial Public Class C6Form
         Dim b As New SolidBrush(Color.FromArgb(104, 103, 104))
 
         g.FillClosedCurve(b, CurXY)
+        b.Dispose()
 
         Dim p As New Pen(Color.FromArgb(0, 255, 0), 1)
 
         g.DrawRectangle(p, New Rectangle(40, 360 - 350, 840, 360))
+        p.Dispose()
         p = New Pen(Color.Green, 0.5F)
 
         For y As Integer = 40 To 360 Step 30 'Y灰色線
             g.DrawLine(p, 40, y, 40 + 840, y)
         Next
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         Dim ss() As String = {" +12dB", "  +6dB", "    0dB", "   -6dB", " -12dB", " -18dB", " -24dB"}
         ' y / 60 is a Double, and indexing rounds it: 3 → 0 and 363 → 6.
         For y As Integer = 3 To 363 Step 60
-            g.DrawString(ss((y / 60)), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, y)
+            g.DrawString(ss((y / 60)), lblFont, lblBrush, 0, y)
         Next
         Dim ss1() As String = {"20Hz", " 50Hz", " 100Hz", "200Hz", "500Hz", "1kHz", "2kHz", "5kHz", "10kHz", "20kHz"}
         Dim w() As Integer = {95, 190, 259, 335, 427, 503, 573, 673, 740, 810}
         For y As Integer = 0 To 9
-            g.DrawString(ss1(y), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), w(y), 355)
+            g.DrawString(ss1(y), lblFont, lblBrush, w(y), 355)
         Next
         ff = {20.1, 30.1, 40.1, 50.6, 60.1, 70.2, 80.3, 90.1, 101, 202, _
         303, 405, 500, 606, 707, 809, 908, 1000, 2000, 3000, 4000, _
@@ -237,6 +241,7 @@ Partial Public Class C6Form
             Next
         Next
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(0, 255, 0), 1)
         g.DrawLine(p, 40 + 238, 360 - 350, 40 + 238, 360 - 350 + 360)
         g.DrawLine(p, 40 + 476, 360 - 350, 40 + 476, 360 - 350 + 360)
@@ -257,6 +262,7 @@ Partial Public Class C6Form
             XY(i).Y = xl
         Next
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(255, 0, 0), 2)
         g.DrawCurve(p, XY, 1)
 
@@ -266,6 +272,7 @@ Partial Public Class C6Form
                             Color.Snow, Color.Turquoise, Color.YellowGreen, Color.Yellow}
         For i = 0 To PointCnt - 1
             s = i + 1
+            p.Dispose()
             p = New Pen(c(i), 1)
             g.DrawRectangle(p, Rect(i))
             If Rect(i).Y > 130 Then
@@ -318,16 +325,27 @@ Partial Public Class C6Form
                 s = "HPF"
                 z = Rect(i).X - 8
             End If
-            g.DrawString(s, New Font("aril", 8, FontStyle.Bold), br, z, zz)
+            g.DrawString(s, lblFont, br, z, zz)
+            br.Dispose()
         Next
 
-        g.DrawRectangle(New Pen(Color.Red, 1), Rect(20))
-        g.DrawRectangle(New Pen(Color.Red, 1), Rect(21))
+        Using rp As New Pen(Color.Red, 1)
+            g.DrawRectangle(rp, Rect(20))
+            g.DrawRectangle(rp, Rect(21))
+        End Using
 
         p.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         g.Dispose()
         ' Only pages 0 to 9 have a picture box.
-        If PageIndex <= 9 Then PicArray(PageIndex).Image = bmp
+        If PageIndex <= 9 Then
+            Dim oldImg As Image = PicArray(PageIndex).Image
+            PicArray(PageIndex).Image = bmp
+            If oldImg IsNot Nothing Then oldImg.Dispose()
+        Else
+            bmp.Dispose()
+        End If
 
     End Sub
 
@@ -340,14 +358,17 @@ Partial Public Class C6Form
         Dim p As New Pen(Color.FromArgb(0, 255, 0), 1)
 
         g.DrawRectangle(p, New Rectangle(25, 5, 110, 110))
+        p.Dispose()
         p = New Pen(Color.Green, 1)
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         For y As Integer = 27 To 110 Step 22 'Y灰色線
             g.DrawLine(p, 25, y, 135, y)
         Next
         Dim ss() As String
         ss = {"+20", "+10", "    0", " -10", " -20", " -30"}
         For y As Integer = 0 To 115 Step 22
-            g.DrawString(ss(y / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, y)
+            g.DrawString(ss(y / 22), lblFont, lblBrush, 0, y)
         Next
         For x As Integer = 47 To 120 Step 22 'X灰色線
             g.DrawLine(p, x, 5, x, 115)
@@ -355,10 +376,10 @@ Partial Public Class C6Form
         Dim ss1() As String
         ss1 = {" -20", " -10", "    0", "+10", "+20"}
         For x As Integer = 0 To 100 Step 22
-            g.DrawString(ss1(x / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), x + 28, 115)
+            g.DrawString(ss1(x / 22), lblFont, lblBrush, x + 28, 115)
         Next
-        g.DrawString("Out", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 26, 6)
-        g.DrawString("In", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 108, 100)
+        g.DrawString("Out", lblFont, lblBrush, 26, 6)
+        g.DrawString("In", lblFont, lblBrush, 108, 100)
         ' Uses 2.2 px per dB on both axes, matching the 22 px per 10 dB grid. lim needs N4 + 1 =
         ' 51 entries.
         Dim pts(N4) As Point
@@ -368,17 +389,23 @@ Partial Public Class C6Form
             ' y = 5.
             pts(i).Y = -lim(i) * 2.2 + 5 + 11 * 2 * 2
         Next
+        p.Dispose()
         p = New Pen(Color.Red, 1)
         g.DrawRectangle(p, LimRect(0))
 
+        p.Dispose()
         p = New Pen(Color.Yellow, 1)
         g.DrawRectangle(p, LimRect(1))
 
+        p.Dispose()
         p = New Pen(Color.FromArgb(0, 255, 0), 2)
 
         g.DrawCurve(p, pts)
         p.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         g.Dispose()
+        Dim oldImg As Image = MicLimiterPic.Image
         MicLimiterPic.Image = bmp
 
         ' All six limiter boxes show this one bitmap, drawn at the size of MicLimiterPic.
@@ -386,6 +413,7 @@ Partial Public Class C6Form
         CenLimiterPic.Image = bmp
         SubLimiterPic.Image = bmp
         SurLimiterPic.Image = bmp
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
     End Sub
 
@@ -863,6 +891,8 @@ Partial Public Class C6Form
         draw_curve.Clear(Color.Black)
         '创建线条
         Dim line_pen As New Pen(Color.FromArgb(0, 255, 0), 1)
+        Dim text_font As New Font("aril", 8, FontStyle.Bold)
+        Dim text_brush As New SolidBrush(Color.Gold)
         '画横线
         draw_curve.DrawLine(line_pen, 22, 95, 197, 95)
         '画Y轴量程线
@@ -876,20 +906,23 @@ Partial Public Class C6Form
         ' Labels 1.0 to 0.2 sit at y 0, 18 ... 72; 0.0 is drawn separately at y 88 so it stays
         ' inside the bitmap.
         While (i <= 85)
-            draw_curve.DrawString(Text(i / 18), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            draw_curve.DrawString(Text(i / 18), text_font, text_brush, 0, i)
             i = i + 18
         End While
-        draw_curve.DrawString(Text(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 88)
+        draw_curve.DrawString(Text(5), text_font, text_brush, 0, 88)
 
         ' If any of the six echo boxes has no selection the method ends before EchoPic.Image is
         ' set, so the previous picture stays.
         If ((EchoDelayL.SelectedIndex = -1) Or (EchoDelayR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
         If ((EchoPreDelayL.SelectedIndex = -1) Or (EchoPreDelayR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
         If ((EchoRepeatL.SelectedIndex = -1) Or (EchoRepeatR.SelectedIndex = -1)) Then
+            text_font.Dispose() : text_brush.Dispose() : line_pen.Dispose() : draw_curve.Dispose() : draw_echo_curve.Dispose()
             Exit Sub
         End If
 
@@ -897,7 +930,7 @@ Partial Public Class C6Form
         draw_curve.DrawLine(line_pen, 160, 30, 177, 30)
         draw_curve.DrawLine(line_pen, 160, 27, 160, 30)
         draw_curve.DrawLine(line_pen, 177, 27, 177, 30)
-        draw_curve.DrawString("250ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        draw_curve.DrawString("250ms", text_font, text_brush, 150, 12)
         For i = 22 To 200 Step 17
             draw_curve.DrawLine(line_pen, i, 92, i, 94)
         Next
@@ -908,7 +941,7 @@ Partial Public Class C6Form
         ' baseline. 50% gives y 50.
         direct = 95 - (direct * 90)
         If (direct > 94) Then direct = 94
-        draw_curve.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, direct, 22, 94)
+        draw_curve.DrawLine(line_pen, 22, direct, 22, 94)
         '直达声
 
         Dim Value(10) As Single, Y_Value(10) As Integer          '价格：0-1.0之间，Y方向的像素点值：0-94之间的整数
@@ -991,22 +1024,30 @@ Partial Public Class C6Form
 
         ' The channel drawn second is on top where lines overlap, so Left chooses whether white or
         ' red is visible.
+        Dim red_pen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim white_pen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If (Left <> 0) Then
             For i = 0 To 9
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), A_X2(i), Y_Value2(i), A_X2(i), 94)
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), A_X(i), Y_Value(i), A_X(i), 94)
+                draw_curve.DrawLine(red_pen, A_X2(i), Y_Value2(i), A_X2(i), 94)
+                draw_curve.DrawLine(white_pen, A_X(i), Y_Value(i), A_X(i), 94)
             Next
         Else
             For i = 0 To 9
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), A_X(i), Y_Value(i), A_X(i), 94)
-                draw_curve.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), A_X2(i), Y_Value2(i), A_X2(i), 94)
+                draw_curve.DrawLine(white_pen, A_X(i), Y_Value(i), A_X(i), 94)
+                draw_curve.DrawLine(red_pen, A_X2(i), Y_Value2(i), A_X2(i), 94)
             Next
         End If
 
+        red_pen.Dispose()
+        white_pen.Dispose()
+        text_brush.Dispose()
+        text_font.Dispose()
         line_pen.Dispose()
         draw_curve.Dispose()
         '填充图形到EchoPic
+        Dim old_image As System.Drawing.Image = EchoPic.Image
         EchoPic.Image = draw_echo_curve
+        If old_image IsNot Nothing Then old_image.Dispose()
     End Sub
 
 End Class
