@@ -70,7 +70,9 @@ Partial Public Class C8Form
 
             MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
             TabControl1_SelectedIndexChanged(Nothing, Nothing)
+            InitIng = False
             SendEnable = True
+            InitControl = False
 
             Exit Sub
         End If
