@@ -123,6 +123,7 @@ Partial Public Class C8Form
                 End If
             Catch ex As Exception
                 If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
                     Return
                 End If
             End Try
