@@ -474,6 +474,7 @@ Partial Public Class C8Form
         End If
         If (canReach) Then
             Try
+                If s IsNot Nothing Then s.Close()
                 s = New Net.Sockets.Socket(Net.Sockets.AddressFamily.InterNetwork, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
                 s.Connect(IpEP)
             Catch
@@ -498,8 +499,15 @@ Partial Public Class C8Form
         SendEnable = True
 
         CommandBytes(6, 187, 0) '上线
-        s.Send(SendBuf)
-        s.Receive(RxBuf)
+        Try
+            s.Send(SendBuf)
+            s.Receive(RxBuf)
+        Catch
+            strText = "WIFI online failure, please online again"
+            Me.Invoke(TextCallback, New Object() {strText})
+            s.Close()
+            Exit Sub
+        End Try
 
         CommandBytes(204, 221, 61183) '厂家模式
         For i = 0 To 7
