@@ -128,7 +128,12 @@ Partial Public Class C8Form
                 RxBuf(ii) = 0
             Next
 
-            s.Receive(RxBuf)
+            Dim RxGot As Integer = 0
+            Do While RxGot < RxLen + 9
+                Dim n As Integer = s.Receive(RxBuf, RxGot, RxBuf.Length - RxGot, System.Net.Sockets.SocketFlags.None)
+                If n = 0 Then Exit Do
+                RxGot = RxGot + n
+            Loop
             ' SendBuf is rebuilt as the expected reply header. The first 6 received bytes must
             ' match it, or the link is dropped.
             CommandBytes(3, &HBB, &HCCDD)
