@@ -59,10 +59,13 @@ Partial Public Class C8Form
     End Sub
     Private Sub WifiConnectAgain()          '重新连接WiFi
         Dim ipe2 As IPEndPoint = New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
         Try
-            s.Connect(ipe2)                                            '连接到服务器
+            cs.Connect(ipe2)                                            '连接到服务器
         Catch
+            cs.Close()
         End Try
     End Sub
     ''' <summary>
