@@ -96,6 +96,7 @@ Partial Public Class C8Form
                         MainForm.Text = "Current status: offline operation"
                         Return
                     End If
+                    If result = 8 Then Exit For
                 Next
             End If
             ' Optional pacing so consecutive frames reach the device separately.
