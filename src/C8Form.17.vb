@@ -505,6 +505,7 @@ Partial Public Class C8Form
                 Exit For
             Else
                 MainForm.Text = SysName & portnames(i) & " connection failed，Please check " & portnames(i) & " Whether online"
+                SerialPort1.Close()
             End If
 
             ' When the last port fails, the method leaves with Uart_OK False and the failure text
