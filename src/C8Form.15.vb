@@ -192,12 +192,12 @@ Partial Public Class C8Form
                 x_str = Microsoft.VisualBasic.Left(x_str, x_str.Length - 2)
                 If Microsoft.VisualBasic.Right(x_str, 1) = "k" Then
                     x_str = Microsoft.VisualBasic.Left(x_str, x_str.Length - 1)
-                    x_str = CDbl(x_str) * 1000
+                    If IsNumeric(x_str) Then x_str = CDbl(x_str) * 1000
                 End If
             Else
                 If Microsoft.VisualBasic.Right(x_str, 1) = "k" Then
                     x_str = Microsoft.VisualBasic.Left(x_str, x_str.Length - 1)
-                    x_str = CDbl(x_str) * 1000
+                    If IsNumeric(x_str) Then x_str = CDbl(x_str) * 1000
                 End If
             End If
             For i = 0 To sender.Items.Count - 1
