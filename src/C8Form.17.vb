@@ -60,6 +60,8 @@ Partial Public Class C8Form
         Const InterLineXRadix = 17 '平均分10个大格时每格间距
         Dim EchoStr As String() = New String() {"1.0", "0.8", "0.6", "0.4", "0.2", "0.0"}
 
+        Dim textFont As New Font("aril", 8, FontStyle.Bold)
+        Dim textBrush As New SolidBrush(Color.Gold)
         Dim mypen As New Pen(Color.FromArgb(0, 255, 0), 1) 'COLOR.RED 红颜色, 宽1
         Dim db As Integer = 0
 
@@ -74,24 +76,24 @@ Partial Public Class C8Form
         For db = 0 To 85 Step InterLineYRadix
             ' db / 18 is exact for 0 to 72, which picks labels 0 to 4. Label 5 is drawn separately
             ' at y = 88.
-            gp.DrawString(EchoStr(db / InterLineYRadix), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, db)
+            gp.DrawString(EchoStr(db / InterLineYRadix), textFont, textBrush, 0, db)
         Next db
-        gp.DrawString(EchoStr(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 220 * 0.4)
+        gp.DrawString(EchoStr(5), textFont, textBrush, 0, 220 * 0.4)
 
         '以下开始画波形
         If EchoDelayL.SelectedIndex = -1 Or _
            EchoDelayR.SelectedIndex = -1 Then
-            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
             Exit Sub
         End If
         If EchoPreDelayL.SelectedIndex = -1 Or _
            EchoPreDelayR.SelectedIndex = -1 Then
-            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
             Exit Sub
         End If
         If EchoRepeatL.SelectedIndex = -1 Or _
            EchoRepeatR.SelectedIndex = -1 Then
-            mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
             Exit Sub
         End If
 
@@ -102,7 +104,7 @@ Partial Public Class C8Form
         gp.DrawLine(mypen, 160, 27, 160, 30)
         gp.DrawLine(mypen, 177, 27, 177, 30)
 
-        gp.DrawString(250 & "ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        gp.DrawString(250 & "ms", textFont, textBrush, 150, 12)
 
         Dim i2 As Integer = 22
         For i2 = 22 To 200 Step InterLineXRadix
@@ -114,7 +116,7 @@ Partial Public Class C8Form
         ' The direct volume is a percentage mapped to the same y scale as the taps.
         SgValue = 95 - SgValue * 90
         If SgValue > 94 Then SgValue = 94
-        gp.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, SgValue, 22, 94)
+        gp.DrawLine(mypen, 22, SgValue, 22, 94)
         Dim DataArr1 As Single() = New Single(10) {}
         Dim DataArr2 As Integer() = New Integer(10) {}
         Dim DataArr3 As Integer() = New Integer(10) {}
@@ -221,10 +223,14 @@ Partial Public Class C8Form
 
         redPen.Dispose()
         whitePen.Dispose()
+        textBrush.Dispose()
+        textFont.Dispose()
         mypen.Dispose()
         gp.Dispose()
 
+        Dim oldImage As System.Drawing.Image = EchoPic.Image
         EchoPic.Image = bt
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub FeedBack2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FeedBack2.SelectedIndexChanged

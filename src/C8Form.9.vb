@@ -300,24 +300,28 @@ Partial Public Class C8Form
         Next
         Dim brush As New SolidBrush(Color.FromArgb(104, 103, 104))
         gr.FillClosedCurve(brush, CurXY)
+        brush.Dispose()
 
         pen = New Pen(Color.FromArgb(0, 255, 0), 1)
         gr.DrawRectangle(pen, New Rectangle(40, 10, 840, 360))
+        pen.Dispose()
         pen = New Pen(Color.Green, 0.5)
 
         For i = 40 To 360 Step 30
             gr.DrawLine(pen, 40, i, 40 + 840, i)
         Next i
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         Dim hor() As String = {" +12dB", "  +6dB", "    0dB", "   -6dB", " -12dB", " -18dB", " -24dB"}
         ' i = 3, 63, ..., 363 gives label indexes 0..6 after i/60 is rounded.
         For i = 3 To 363 Step 360 / 6
-            gr.DrawString(hor(i / 60), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            gr.DrawString(hor(i / 60), lblFont, lblBrush, 0, i)
         Next
         Dim freqN() As String = {"20Hz", " 50Hz", " 100Hz", "200Hz", "500Hz", _
                                  "1kHz", "2kHz", "5kHz", "10kHz", "20kHz"}
         Dim freqNP() As Integer = {95, 190, 259, 335, 427, 503, 573, 673, 740, 810}
         For i = 0 To 9
-            gr.DrawString(freqN(i), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), freqNP(i), 360 - 5)
+            gr.DrawString(freqN(i), lblFont, lblBrush, freqNP(i), 360 - 5)
         Next
 
         Dim freq2() As Single = {20.1, 30.1, 40.1, 50.6, 60.1, 70.2, 80.3, 90.1, 101, _
@@ -336,6 +340,7 @@ Partial Public Class C8Form
             Next
         Next
 
+        pen.Dispose()
         pen = New Pen(Color.FromArgb(0, 255, 0), 1)
 
         gr.DrawLine(pen, 278, 10, 278, 370)
@@ -355,6 +360,7 @@ Partial Public Class C8Form
             XY(ii).X = ii * 2 + 40
             XY(ii).Y = yp2
         Next
+        pen.Dispose()
         pen = New Pen(Color.FromArgb(255, 0, 0), 2)
         gr.DrawCurve(pen, XY, 1)
 
@@ -364,6 +370,7 @@ Partial Public Class C8Form
         For i = 0 To PointCnt - 1
             Dim str As String = i + 1
 
+            pen.Dispose()
             pen = New Pen(colors(i), 1)
             gr.DrawRectangle(pen, Rect(i))
             If Rect(i).Y > 130 Then
@@ -419,12 +426,17 @@ Partial Public Class C8Form
                 xp = Rect(i).X - 8
             End If
 
-            gr.DrawString(str, New Font("aril", 8, FontStyle.Bold), brush1, xp, offset)
+            gr.DrawString(str, lblFont, brush1, xp, offset)
+            brush1.Dispose()
 
         Next
-        gr.DrawRectangle(New Pen(Color.Red, 1), Rect(20))
-        gr.DrawRectangle(New Pen(Color.Red, 1), Rect(21))
+        Using rp As New Pen(Color.Red, 1)
+            gr.DrawRectangle(rp, Rect(20))
+            gr.DrawRectangle(rp, Rect(21))
+        End Using
         pen.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         gr.Dispose()
         ' A PageIndex above 8 leaves every picture box unchanged.
         If PageIndex <= 8 Then
@@ -444,14 +456,17 @@ Partial Public Class C8Form
         gr.Clear(Color.Black)
         Dim pen As New Pen(Color.FromArgb(0, 255, 0), 1)
         gr.DrawRectangle(pen, New Rectangle(25, 5, 110, 110))
+        pen.Dispose()
         pen = New Pen(Color.Green, 1)
+        Dim lblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim lblBrush As New SolidBrush(Color.Gold)
         Dim i As Integer
         For i = 27 To 110 Step 110 \ 5
             gr.DrawLine(pen, 25, i, 135, i)
         Next i
         Dim diviation() As String = {"+20", "+10", "    0", " -10", " -20", " -30"}
         For i = 0 To 115 Step 110 \ 5
-            gr.DrawString(diviation(i / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            gr.DrawString(diviation(i / 22), lblFont, lblBrush, 0, i)
         Next
         For i = 47 To 120 Step 110 \ 5
             gr.DrawLine(pen, i, 5, i, 115)
@@ -459,11 +474,11 @@ Partial Public Class C8Form
 
         Dim amplitude() As String = {" -20", " -10", "    0", "+10", "+20"}
         For i = 0 To 100 Step 110 \ 5
-            gr.DrawString(amplitude(i / 22), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), i + 28, 115)
+            gr.DrawString(amplitude(i / 22), lblFont, lblBrush, i + 28, 115)
         Next
 
-        gr.DrawString("Out", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 26, 6)
-        gr.DrawString("In", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 108, 100)
+        gr.DrawString("Out", lblFont, lblBrush, 26, 6)
+        gr.DrawString("In", lblFont, lblBrush, 108, 100)
         Dim p() As Point
         ReDim p(N4)
         For i = 0 To 50
@@ -473,15 +488,20 @@ Partial Public Class C8Form
             p(i).Y = -lim(i) * 2.2 + 5 + 44
         Next
 
+        pen.Dispose()
         pen = New Pen(Color.Red, 1)
         gr.DrawRectangle(pen, LimRect(0))
+        pen.Dispose()
         pen = New Pen(Color.Yellow, 1)
         gr.DrawRectangle(pen, LimRect(1))
 
 
+        pen.Dispose()
         pen = New Pen(Color.FromArgb(0, 255, 0), 2)
         gr.DrawCurve(pen, p)
         pen.Dispose()
+        lblFont.Dispose()
+        lblBrush.Dispose()
         gr.Dispose()
 
         ' One bitmap is shared by all six limiter boxes, so they always show the same curve.
