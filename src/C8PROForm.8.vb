@@ -53,7 +53,9 @@ Partial Public Class C8PROForm
             TabControl1_SelectedIndexChanged(Nothing, Nothing)
             ' SendEnable is restored before the early return. That return also skips everything
             ' from the work mode read onward.
+            InitIng = False
             SendEnable = True
+            InitControl = False
             Exit Sub
         End If
 
