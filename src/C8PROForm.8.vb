@@ -289,9 +289,9 @@ Partial Public Class C8PROForm
             End If
 
         Next
-        ' Bypass buttons for pages 0 to 8 are reset to their default text, flag and enabled reset
+        ' Bypass buttons for pages 0 to 9 are reset to their default text, flag and enabled reset
         ' button before the count below.
-        For index = 0 To 8
+        For index = 0 To 9
             Dim btn As Button = BypassEQArray(index)
             btn.Text = "bypass all EQ"
             BypassEQFlag(index) = False
