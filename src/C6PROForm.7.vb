@@ -136,8 +136,10 @@ Partial Public Class C6PROForm
                 End If
 
             Catch ex As Exception
-                ' A Wi-Fi send exception is swallowed, and the method returns either way.
+                ' A Wi-Fi send exception is shown while WIFI_OK is set, and the method returns
+                ' either way.
                 If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
                     Exit Sub
                 End If
             End Try

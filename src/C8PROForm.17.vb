@@ -160,7 +160,10 @@ Partial Public Class C8PROForm
                     End Try
                 End If
             Catch ex As Exception
-                If WIFI_OK Then Exit Sub
+                If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
+                    Exit Sub
+                End If
             End Try
         End If
 

@@ -108,8 +108,9 @@ Partial Public Class C8PROForm
                     End Try
                 End If
             Catch ex As Exception
-                ' Send errors are swallowed and the command is lost.
+                ' A send error is shown while WIFI_OK is set, and the command is lost.
                 If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
                     Exit Sub
                 End If
             End Try
