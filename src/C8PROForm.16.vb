@@ -88,6 +88,7 @@ Partial Public Class C8PROForm
         End If
         If Success Then
             Try ' 开始建立TCP连接
+                If s IsNot Nothing Then s.Close()
                 s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp) '创建连接的socket
                 s.Connect(Conn) '建立TCP连接
             Catch
@@ -110,10 +111,17 @@ Partial Public Class C8PROForm
         '开始联机操作，借鉴USB发送命令的方式
         SendEnable = True
         CommandBytes(6, 187, 0) '第二个参数:读数据
-        '发送字节给设备
-        s.Send(SendBuf)
-        '接收返回的设备反馈信息
-        s.Receive(RxBuf) '接收命令的第一个字节
+        Try
+            '发送字节给设备
+            s.Send(SendBuf)
+            '接收返回的设备反馈信息
+            s.Receive(RxBuf) '接收命令的第一个字节
+        Catch
+            Msg = "WIFI online failure, please online again"
+            Me.Invoke(updateData, Msg)
+            s.Close()
+            Return
+        End Try
         '将返回的字节与发送的8个字节比较，从中得到设备连接情况
         CommandBytes(204, 221, 61183)
         ' SendBuf now holds the expected reply from CommandBytes(204, 221, 61183), not the frame
