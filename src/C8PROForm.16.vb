@@ -315,7 +315,12 @@ Partial Public Class C8PROForm
             Next
             '开始联机操作，借鉴USB发送命令的方式
             '接收返回的设备反馈信息
-            s.Receive(RxBuf) '接收命令的第一个字节
+            Dim RxGot As Integer = 0
+            Do While RxGot < RxLen + 9
+                Dim n As Integer = s.Receive(RxBuf, RxGot, RxBuf.Length - RxGot, SocketFlags.None) '接收命令的第一个字节
+                If n = 0 Then Exit Do
+                RxGot = RxGot + n
+            Loop
             '将返回的字节与发送的8个字节比较，从中得到设备连接情况
             'end 1
             CommandBytes(3, 187, &HCCDD)
