@@ -47,10 +47,13 @@ Partial Public Class C8PROForm
 
     Private Sub WifiConnectAgain()
         Dim ipep As New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
         Try
-            s.Connect(ipep)
+            cs.Connect(ipep)
         Catch
+            cs.Close()
         End Try
     End Sub
 
