@@ -81,6 +81,7 @@ Partial Public Class C8PROForm
                         MainForm.Text = "Current status: offline operation"
                         Exit Sub
                     End If
+                    If RX = 8 Then Exit For
                 Next
             End If
             ' The sleeps run on the calling thread, so with SendDelay set the UI pauses after each
