@@ -175,6 +175,7 @@ Public Structure complex
                 Exit For
             Else
                 MainForm.Text = SysName & PortName(i) & " connection failed，Please check " & PortName(i) & " Whether online"
+                SerialPort1.Close()
                 ' When the last port fails the handshake, the method returns before the state
                 ' update below.
                 If i = PortName.Length - 1 Then
