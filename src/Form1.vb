@@ -154,6 +154,9 @@ Public Structure complex
             Catch ex As Exception
                 MainForm.Text = SysName & PortName(i) & " Failed to open，Please check whether the serial port is occupied"
                 ' A port that cannot be opened is skipped, and the loop moves on to the next name.
+                If i = PortName.Length - 1 Then
+                    Exit Sub
+                End If
                 Continue For
             End Try
 
