@@ -52,7 +52,7 @@ Partial Public Class C6PROForm
                 Dim addr As UShort
                 SaveIndex = PresetNoTextBox.Text '序号
                 NameTemp = System.Text.Encoding.ASCII.GetBytes(PresetTextBox.Text)
-                For index = 0 To NameTemp.Length - 1
+                For index = 0 To Math.Min(NameTemp.Length, NameTemp16.Length) - 1
                     NameTemp16(index) = NameTemp(index)
                 Next
                 ' The buffer is 13 bytes and zero bytes become spaces, so a short name is space
