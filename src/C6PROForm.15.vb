@@ -475,6 +475,7 @@ Partial Public Class C6PROForm
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim filepath As String = SaveFileDialog1.FileName
             Dim filewrite As New StreamWriter(filepath)
+            Try
             Dim dSetText As SetTextCallback
             ' Only slots 0 to 13 with a non-blank name are written, so the file may skip slot
             ' numbers.
@@ -501,7 +502,9 @@ Partial Public Class C6PROForm
                 End If
             Next
             MainForm.Text = SysName + "All presets have been saved to " + filepath
-            filewrite.Close()
+            Finally
+                filewrite.Close()
+            End Try
             ListViewShow()
         End If
     End Sub

@@ -323,6 +323,7 @@ Partial Public Class C8PROForm
         Dim PresetFile As String = ListView1.Items(ListView1.SelectedItems(0).Index).SubItems(2).Text
         Dim OffsetTemp As Byte
         read = New StreamReader(PresetFile)
+        Try
         MainForm.Text = SysName + "The default is calling " & PresetFile & " ，Please wait a moment..."
 
 
@@ -357,9 +358,11 @@ Partial Public Class C8PROForm
         InitSecond = 0
         '运行中控主机最新的工作模式
         CommandSend(&H8, &HD6, RxBuf(SysOffset))
-        read.Close()
-        SendDelay = 0
-        Recall = 0
+        Finally
+            read.Close()
+            SendDelay = 0
+            Recall = 0
+        End Try
         MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
     End Sub
 

@@ -443,6 +443,7 @@ Partial Public Class C8PROForm
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Dim TempStrFilePath As String = SaveFileDialog1.FileName
         Dim sw As New System.IO.StreamWriter(TempStrFilePath)
+        Try
         Dim SetTextDelegate As SetTextCallback
         For i As Integer = 0 To 13
             Dim TempStr As String = ListView2.Items(i).SubItems(1).Text
@@ -467,7 +468,9 @@ Partial Public Class C8PROForm
             Next
         Next
         MainForm.Text = SysName & "All presets have been saved to " + TempStrFilePath
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         ListViewShow()
     End Sub
 
@@ -487,6 +490,7 @@ Partial Public Class C8PROForm
             sr.Close()
             Exit Sub
         End If
+        Try
         Dim SetTextDelegate As SetTextCallback
         For i As Integer = 0 To 13 '预设总数为14 
             ' The file lists presets in ascending index order, each as an index line followed by a
@@ -519,7 +523,9 @@ Partial Public Class C8PROForm
             Thread.Sleep(2000)
             TempLine = sr.ReadLine
         Next
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
         MainForm.Text = SysName & "Current State：" + uartWifiStr + adminUserStr
     End Sub
 End Class
