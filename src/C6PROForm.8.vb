@@ -519,6 +519,7 @@ Partial Public Class C6PROForm
         lblFont.Dispose()
         lblBrush.Dispose()
         g.Dispose()
+        Dim oldImg As Image = MicLimiterPic.Image
         MicLimiterPic.Image = bmp
 
         ' All six limiter boxes show this one bitmap, drawn at the size of MicLimiterPic.
@@ -527,6 +528,7 @@ Partial Public Class C6PROForm
         SubLimiterPic.Image = bmp
         SurLimiterPic.Image = bmp
         Mic2LimiterPic.Image = bmp
+        If oldImg IsNot Nothing Then oldImg.Dispose()
 
     End Sub
 

@@ -277,6 +277,8 @@ Partial Public Class C8PROForm
         g.Clear(Color.Black)
         Dim pen95 As Pen
         pen95 = New Pen(Color.FromArgb(0, 255, 0), 1)
+        Dim LblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim LblBrush As New SolidBrush(Color.Gold)
         g.DrawLine(pen95, 22, 95, 197, 95)
         '画刻度
         For i As Integer = 5 To 95 Step 18
@@ -291,27 +293,27 @@ Partial Public Class C8PROForm
         temp(4) = "0.2"
         temp(5) = "0.0"
         For i As Integer = 0 To 85 Step 18
-            g.DrawString(temp(i / 18), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            g.DrawString(temp(i / 18), LblFont, LblBrush, 0, i)
         Next
-        g.DrawString(temp(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 88)
+        g.DrawString(temp(5), LblFont, LblBrush, 0, 88)
         '验证是否有有效的回声数据
         If EchoDelayL.SelectedIndex = -1 Or EchoDelayR.SelectedIndex = -1 Then
-            pen95.Dispose() : g.Dispose() : pic.Dispose()
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoPreDelayL.SelectedIndex = -1 Or EchoPreDelayR.SelectedIndex = -1 Then
-            pen95.Dispose() : g.Dispose() : pic.Dispose()
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoRepeatL.SelectedIndex = -1 Or EchoRepeatR.SelectedIndex = -1 Then
-            pen95.Dispose() : g.Dispose() : pic.Dispose()
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         '标注250ms
         g.DrawLine(pen95, 160, 30, 177, 30)
         g.DrawLine(pen95, 160, 27, 160, 30)
         g.DrawLine(pen95, 177, 27, 177, 30)
-        g.DrawString("250ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        g.DrawString("250ms", LblFont, LblBrush, 150, 12)
 
         For i As Integer = 22 To 200 Step 17
             g.DrawLine(pen95, i, 92, i, 94)
@@ -322,7 +324,7 @@ Partial Public Class C8PROForm
         EchoDirectVol = 95 - EchoDirectVol * 90
         If EchoDirectVol > 94 Then EchoDirectVol = 94
         '画直达音
-        g.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, EchoDirectVol, 22, 94)
+        g.DrawLine(pen95, 22, EchoDirectVol, 22, 94)
         '幅度
         Dim TempR(10) As Single
         Dim TempY(10) As Single
@@ -413,21 +415,29 @@ Partial Public Class C8PROForm
         Next
         ' The channel drawn second lies on top where lines overlap; Left = 0 puts the red right
         ' channel on top.
+        Dim redPen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim whitePen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If Left = 0 Then
             ' Eleven points are computed but only the first ten echoes are drawn.
             For i As Integer = 0 To 9
-                g.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
-                g.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
+                g.DrawLine(whitePen, xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
+                g.DrawLine(redPen, xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
             Next
         Else
             For i As Integer = 0 To 9
-                g.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
-                g.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
+                g.DrawLine(redPen, xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
+                g.DrawLine(whitePen, xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
             Next
         End If
+        redPen.Dispose()
+        whitePen.Dispose()
+        LblFont.Dispose()
+        LblBrush.Dispose()
         pen95.Dispose()
         g.Dispose()
+        Dim oldImg As Image = EchoPic.Image
         EchoPic.Image = pic
+        If oldImg IsNot Nothing Then oldImg.Dispose()
     End Sub
 
 
