@@ -636,37 +636,37 @@ Partial Public Class C6Form
         Dim sr As New StreamReader(f)
         Try
 
-        MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
+            MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
 
-        ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
-        ' index 0.
-        For index As Integer = 0 To RxLen
-            RxBuf(index) = sr.ReadLine()
-        Next
+            ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
+            ' index 0.
+            For index As Integer = 0 To RxLen
+                RxBuf(index) = sr.ReadLine()
+            Next
 
-        Recall = True
-        SendDelay = True
+            Recall = True
+            SendDelay = True
 
-        ' The controls are first loaded with the mode byte set to the other mode, then the file's
-        ' own mode byte is restored. The second load below then runs with InitSecond set.
-        temp = RxBuf(562)
+            ' The controls are first loaded with the mode byte set to the other mode, then the file's
+            ' own mode byte is restored. The second load below then runs with InitSecond set.
+            temp = RxBuf(562)
 
-        If (RxBuf(562) = 2) Then
-            RxBuf(562) = 0
+            If (RxBuf(562) = 2) Then
+                RxBuf(562) = 0
+                InitControlData(1, 0)
+                RxBuf(562) = temp
+            Else
+                RxBuf(562) = 2
+                InitControlData(1, 0)
+                RxBuf(562) = temp
+            End If
+
+            InitSecond = True
             InitControlData(1, 0)
-            RxBuf(562) = temp
-        Else
-            RxBuf(562) = 2
-            InitControlData(1, 0)
-            RxBuf(562) = temp
-        End If
+            InitSecond = False
 
-        InitSecond = True
-        InitControlData(1, 0)
-        InitSecond = False
-
-        ' The device is told the mode taken from the file.
-        CommandSend(8, &HD6, RxBuf(562))
+            ' The device is told the mode taken from the file.
+            CommandSend(8, &HD6, RxBuf(562))
 
         Finally
             sr.Close()
@@ -861,30 +861,30 @@ Partial Public Class C6Form
             Dim filepath As String = SaveFileDialog_all.FileName
             Dim filewrite As New StreamWriter(filepath)
             Try
-            For k As Integer = 0 To 15
-                If Trim(ListView2.Items(k).SubItems(1).Text).Length <> 0 Then
-                    setText("Saving device present " & k + 1 & " To the machine, please wait...")
-                    CommandSend(8, &HDD, k)
-                    Thread.Sleep(4000)
-                    RxFinish = False
-                    If Uart_OK Then
-                        UartConnectFun()
-                    Else
-                        WifiConnectFun()
+                For k As Integer = 0 To 15
+                    If Trim(ListView2.Items(k).SubItems(1).Text).Length <> 0 Then
+                        setText("Saving device present " & k + 1 & " To the machine, please wait...")
+                        CommandSend(8, &HDD, k)
+                        Thread.Sleep(4000)
+                        RxFinish = False
+                        If Uart_OK Then
+                            UartConnectFun()
+                        Else
+                            WifiConnectFun()
+                        End If
+                        ' The image has been loaded once InitControlData has run for it.
+                        Dim until As Date = Now.AddSeconds(10)
+                        Do While Not RxFinish And Now < until
+                            Application.DoEvents()
+                            Thread.Sleep(10)
+                        Loop
+                        filewrite.WriteLine(k)
+                        For h As Integer = 0 To RxLen
+                            filewrite.WriteLine(RxBuf(h))
+                        Next
                     End If
-                    ' The image has been loaded once InitControlData has run for it.
-                    Dim until As Date = Now.AddSeconds(10)
-                    Do While Not RxFinish And Now < until
-                        Application.DoEvents()
-                        Thread.Sleep(10)
-                    Loop
-                    filewrite.WriteLine(k)
-                    For h As Integer = 0 To RxLen
-                        filewrite.WriteLine(RxBuf(h))
-                    Next
-                End If
-            Next
-            MainForm.Text = SysName + "All presets have been saved to " + filepath
+                Next
+                MainForm.Text = SysName + "All presets have been saved to " + filepath
             Finally
                 filewrite.Close()
             End Try
@@ -900,21 +900,21 @@ Partial Public Class C6Form
     Private Sub RecallAllPreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecallAllPreset.Click, ListView3.MouseDoubleClick
         If ListView3.SelectedItems.Count Then
             Using Streamre As New StreamReader(ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text)
-            Dim h As String = Streamre.ReadLine
-            Do While h IsNot Nothing AndAlso IsNumeric(h) AndAlso CInt(h) <= 15
-                For q As Integer = 0 To RxLen
-                    RxBuf(q) = Streamre.ReadLine
-                Next
-                RecallAll = True
-                RecallPresetNo = CInt(h)
-                InitSecond = True
-                SendDelay = True
-                InitControlData(True, False)
-                SendDelay = False
-                InitSecond = False
-                RecallAll = False
-                h = Streamre.ReadLine
-            Loop
+                Dim h As String = Streamre.ReadLine
+                Do While h IsNot Nothing AndAlso IsNumeric(h) AndAlso CInt(h) <= 15
+                    For q As Integer = 0 To RxLen
+                        RxBuf(q) = Streamre.ReadLine
+                    Next
+                    RecallAll = True
+                    RecallPresetNo = CInt(h)
+                    InitSecond = True
+                    SendDelay = True
+                    InitControlData(True, False)
+                    SendDelay = False
+                    InitSecond = False
+                    RecallAll = False
+                    h = Streamre.ReadLine
+                Loop
             End Using
             MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
         Else

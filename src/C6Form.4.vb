@@ -596,13 +596,13 @@ Partial Public Class C6Form
 
     Private Sub tabcontol_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles tabcontol.DrawItem
         Using font11 As New Font("微软雅黑", 11, FontStyle.Regular)
-        Dim rect2 As Rectangle = tabcontol.GetTabRect(e.Index)
-        rect2.Y -= 2
-        e.Graphics.FillRectangle(Brushes.LightGray, tabcontol.GetTabRect(tabcontol.SelectedIndex))
-        Using format As New StringFormat
-        format.Alignment = StringAlignment.Center
-        e.Graphics.DrawString(tabcontol.TabPages(e.Index).Text, font11, Brushes.Black, rect2, format)
-        End Using
+            Dim rect2 As Rectangle = tabcontol.GetTabRect(e.Index)
+            rect2.Y -= 2
+            e.Graphics.FillRectangle(Brushes.LightGray, tabcontol.GetTabRect(tabcontol.SelectedIndex))
+            Using format As New StringFormat
+                format.Alignment = StringAlignment.Center
+                e.Graphics.DrawString(tabcontol.TabPages(e.Index).Text, font11, Brushes.Black, rect2, format)
+            End Using
         End Using
     End Sub
 

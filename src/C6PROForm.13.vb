@@ -326,37 +326,37 @@ Partial Public Class C6PROForm
         Dim sr As New StreamReader(f)
         Try
 
-        MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
+            MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
 
-        ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
-        ' index 0.
-        For index As Integer = 0 To RxLen
-            RxBuf(index) = sr.ReadLine()
-        Next
+            ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
+            ' index 0.
+            For index As Integer = 0 To RxLen
+                RxBuf(index) = sr.ReadLine()
+            Next
 
-        Recall = True
-        SendDelay = True
+            Recall = True
+            SendDelay = True
 
-        ' The controls are first loaded with the mode byte set to the other mode, then the file's
-        ' own mode byte is restored. The second load below then runs with InitSecond set.
-        temp = RxBuf(SysOffset)
+            ' The controls are first loaded with the mode byte set to the other mode, then the file's
+            ' own mode byte is restored. The second load below then runs with InitSecond set.
+            temp = RxBuf(SysOffset)
 
-        If (RxBuf(SysOffset) = 1) Then
-            RxBuf(SysOffset) = 0
+            If (RxBuf(SysOffset) = 1) Then
+                RxBuf(SysOffset) = 0
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = temp
+            Else
+                RxBuf(SysOffset) = 1
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = temp
+            End If
+
+            InitSecond = True
             InitControlData(1, 0)
-            RxBuf(SysOffset) = temp
-        Else
-            RxBuf(SysOffset) = 1
-            InitControlData(1, 0)
-            RxBuf(SysOffset) = temp
-        End If
+            InitSecond = False
 
-        InitSecond = True
-        InitControlData(1, 0)
-        InitSecond = False
-
-        ' The device is told the mode taken from the file.
-        CommandSend(8, &HD6, RxBuf(SysOffset))
+            ' The device is told the mode taken from the file.
+            CommandSend(8, &HD6, RxBuf(SysOffset))
 
         Finally
             sr.Close()

@@ -476,32 +476,32 @@ Partial Public Class C6PROForm
             Dim filepath As String = SaveFileDialog1.FileName
             Dim filewrite As New StreamWriter(filepath)
             Try
-            Dim dSetText As SetTextCallback
-            ' Only slots 0 to 13 with a non-blank name are written, so the file may skip slot
-            ' numbers.
-            For k As Integer = 0 To 13                          '保存全部的预设到硬盘
-                Dim str As String = ListView2.Items(k).SubItems(1).Text
-                If (Trim(str).Length <> 0) Then
-                    dSetText = New SetTextCallback(AddressOf setText)               'setText Delegate 
-                    Dim ArrText As String = "Saving device present " & k + 1 & " To the machine, please wait..."  '通过threadsafecall方法调用
-                    Invoke(dSetText, New Object() {ArrText})
-                    ' The device recalls the slot, then after a 4 s wait UsbOpen reads its
-                    ' parameters into RxBuf. This blocks the form for about 4 s for each named
-                    ' preset.
-                    CommandSend(8, &HDD, k)                                        '调用预设
-                    Sleep(4000)
-                    DontInitControl = False
-                    UsbOpen()                                                      '重新读取参数
-                    DontInitControl = True
-                    ' File format: one line with the slot number, then RxBuf(0) to RxBuf(RxLen),
-                    ' one value per line. The recall reads blocks in this same layout.
-                    filewrite.WriteLine(k)
-                    For h As Integer = 0 To RxLen
-                        filewrite.WriteLine(RxBuf(h))
-                    Next
-                End If
-            Next
-            MainForm.Text = SysName + "All presets have been saved to " + filepath
+                Dim dSetText As SetTextCallback
+                ' Only slots 0 to 13 with a non-blank name are written, so the file may skip slot
+                ' numbers.
+                For k As Integer = 0 To 13                          '保存全部的预设到硬盘
+                    Dim str As String = ListView2.Items(k).SubItems(1).Text
+                    If (Trim(str).Length <> 0) Then
+                        dSetText = New SetTextCallback(AddressOf setText)               'setText Delegate 
+                        Dim ArrText As String = "Saving device present " & k + 1 & " To the machine, please wait..."  '通过threadsafecall方法调用
+                        Invoke(dSetText, New Object() {ArrText})
+                        ' The device recalls the slot, then after a 4 s wait UsbOpen reads its
+                        ' parameters into RxBuf. This blocks the form for about 4 s for each named
+                        ' preset.
+                        CommandSend(8, &HDD, k)                                        '调用预设
+                        Sleep(4000)
+                        DontInitControl = False
+                        UsbOpen()                                                      '重新读取参数
+                        DontInitControl = True
+                        ' File format: one line with the slot number, then RxBuf(0) to RxBuf(RxLen),
+                        ' one value per line. The recall reads blocks in this same layout.
+                        filewrite.WriteLine(k)
+                        For h As Integer = 0 To RxLen
+                            filewrite.WriteLine(RxBuf(h))
+                        Next
+                    End If
+                Next
+                MainForm.Text = SysName + "All presets have been saved to " + filepath
             Finally
                 filewrite.Close()
             End Try
@@ -514,46 +514,46 @@ Partial Public Class C6PROForm
         If ListView3.SelectedItems.Count Then
             Dim Cutc As String = ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text
             Using Streamre As New StreamReader(Cutc)
-            Dim k As Integer = 0
-            Dim h As String = Streamre.ReadLine
-            If h = Nothing Then Exit Sub
-            Dim dSetText As SetTextCallback
-            ' Slot numbers in the file must rise: k only moves forward until it equals the number
-            ' just read, so a number lower than k, or above 13, is never matched and the rest of
-            ' the file is skipped.
-            While (k <= 13)
-                If k <> h Then
+                Dim k As Integer = 0
+                Dim h As String = Streamre.ReadLine
+                If h = Nothing Then Exit Sub
+                Dim dSetText As SetTextCallback
+                ' Slot numbers in the file must rise: k only moves forward until it equals the number
+                ' just read, so a number lower than k, or above 13, is never matched and the rest of
+                ' the file is skipped.
+                While (k <= 13)
+                    If k <> h Then
+                        k = k + 1
+                        Continue While
+                    End If
+                    dSetText = New SetTextCallback(AddressOf setText)
+                    Dim ArrText As String = "Calling present " & k + 1 & " ，Please wait a moment..."  '通过threadsafecall方法调用
+                    Invoke(dSetText, New Object() {ArrText})
+                    CommandSend(8, &HDD, k)                                        '调用预设
+                    Sleep(4000)
+                    UsbOpen()
+                    ArrText = "Call the default " & k + 1 & " complete"
+                    Invoke(dSetText, New Object() {ArrText})
+                    ' This must come after UsbOpen, which refills RxBuf from the device; the file
+                    ' values then overwrite it. Each block must hold exactly RxLen + 1 lines, as
+                    ' written by the save, or the next slot number is read from the wrong line.
+                    For q As Integer = 0 To RxLen
+                        RxBuf(q) = Streamre.ReadLine
+                    Next
+                    Recall = True
+                    ' With SendDelay set, the sends made by InitControlData that check it pause 30 ms
+                    ' each, so the device gets every parameter before the save command follows.
+                    SendDelay = True
+                    InitControlData(True, False)
+                    SendDelay = False
+                    Recall = False
+                    CommandSend(8, &HDC, k)        '保存预设
+                    ArrText = "Saving preset " & k + 1 & " ..."
+                    Invoke(dSetText, New Object() {ArrText})
+                    Sleep(2000)
+                    h = Streamre.ReadLine
                     k = k + 1
-                    Continue While
-                End If
-                dSetText = New SetTextCallback(AddressOf setText)
-                Dim ArrText As String = "Calling present " & k + 1 & " ，Please wait a moment..."  '通过threadsafecall方法调用
-                Invoke(dSetText, New Object() {ArrText})
-                CommandSend(8, &HDD, k)                                        '调用预设
-                Sleep(4000)
-                UsbOpen()
-                ArrText = "Call the default " & k + 1 & " complete"
-                Invoke(dSetText, New Object() {ArrText})
-                ' This must come after UsbOpen, which refills RxBuf from the device; the file
-                ' values then overwrite it. Each block must hold exactly RxLen + 1 lines, as
-                ' written by the save, or the next slot number is read from the wrong line.
-                For q As Integer = 0 To RxLen
-                    RxBuf(q) = Streamre.ReadLine
-                Next
-                Recall = True
-                ' With SendDelay set, the sends made by InitControlData that check it pause 30 ms
-                ' each, so the device gets every parameter before the save command follows.
-                SendDelay = True
-                InitControlData(True, False)
-                SendDelay = False
-                Recall = False
-                CommandSend(8, &HDC, k)        '保存预设
-                ArrText = "Saving preset " & k + 1 & " ..."
-                Invoke(dSetText, New Object() {ArrText})
-                Sleep(2000)
-                h = Streamre.ReadLine
-                k = k + 1
-            End While
+                End While
             End Using
             MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
         Else

@@ -533,21 +533,21 @@ Partial Public Class C8Form
 
             Dim MyFile As New StreamReader(filename)
             Try
-            ' Reads exactly 774 lines, into RxBuf(0) through RxBuf(773), in the order SaveParaToPC
-            ' writes them.
-            For i = 0 To 773
-                RxBuf(i) = MyFile.ReadLine()
-            Next
+                ' Reads exactly 774 lines, into RxBuf(0) through RxBuf(773), in the order SaveParaToPC
+                ' writes them.
+                For i = 0 To 773
+                    RxBuf(i) = MyFile.ReadLine()
+                Next
 
-            SendEnable = True
-            ' SendDelay stays True only while InitControlData rebuilds the controls from the
-            ' loaded RxBuf.
-            SendDelay = True
-            InitControlData(True, False)
-            MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
+                SendEnable = True
+                ' SendDelay stays True only while InitControlData rebuilds the controls from the
+                ' loaded RxBuf.
+                SendDelay = True
+                InitControlData(True, False)
+                MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
             Finally
-            SendDelay = False
-            MyFile.Close()
+                SendDelay = False
+                MyFile.Close()
             End Try
 
         End If

@@ -254,42 +254,42 @@ Partial Public Class C8Form
             objWriter = New StreamWriter(FileName)
             Try
 
-            ' Only list rows 0 to 13 are saved. Rows 14 and 15 hold presets 15 and 16, which
-            ' DeleteDevicePreset also protects.
-            For i = 0 To 15 - 2
-                PresetNoDescription = ListView2.Items.Item(i).SubItems(1).Text
-                ' Presets with a blank name are treated as empty and are not written, so the file
-                ' can have gaps.
-                If Len(Trim(PresetNoDescription)) = 0 Then
-                    Continue For
-                End If
+                ' Only list rows 0 to 13 are saved. Rows 14 and 15 hold presets 15 and 16, which
+                ' DeleteDevicePreset also protects.
+                For i = 0 To 15 - 2
+                    PresetNoDescription = ListView2.Items.Item(i).SubItems(1).Text
+                    ' Presets with a blank name are treated as empty and are not written, so the file
+                    ' can have gaps.
+                    If Len(Trim(PresetNoDescription)) = 0 Then
+                        Continue For
+                    End If
 
-                hmy = AddressOf setText
-                Dim arr(0) As String
-                arr(0) = "Saving device present " & (i + 1) & " To the machine, please wait..."
+                    hmy = AddressOf setText
+                    Dim arr(0) As String
+                    arr(0) = "Saving device present " & (i + 1) & " To the machine, please wait..."
 
-                Me.Invoke(hmy, New Object() {arr(0)})
+                    Me.Invoke(hmy, New Object() {arr(0)})
 
-                ' Command 221 loads preset i on the device. The 4 s sleep blocks the UI while the
-                ' device answers before UsbOpen reads it into RxBuf.
-                CommandSend(8, 221, i)
-                Thread.Sleep(4000)
-                DontInitControl = False
-                UsbOpen()
-                DontInitControl = True
+                    ' Command 221 loads preset i on the device. The 4 s sleep blocks the UI while the
+                    ' device answers before UsbOpen reads it into RxBuf.
+                    CommandSend(8, 221, i)
+                    Thread.Sleep(4000)
+                    DontInitControl = False
+                    UsbOpen()
+                    DontInitControl = True
 
 
-                '开始写文件
-                objWriter.WriteLine(i)
+                    '开始写文件
+                    objWriter.WriteLine(i)
 
-                ' RxBuf indices run 0 to RxLen inclusive, so each record has RxLen + 1 byte lines.
-                ' RecallAllPreset reads the same count.
-                For j = 0 To RxLen
-                    objWriter.WriteLine(RxBuf(j))
+                    ' RxBuf indices run 0 to RxLen inclusive, so each record has RxLen + 1 byte lines.
+                    ' RecallAllPreset reads the same count.
+                    For j = 0 To RxLen
+                        objWriter.WriteLine(RxBuf(j))
+                    Next
                 Next
-            Next
 
-            MainForm.Text = SysName & "All presets have been saved to " & FileName
+                MainForm.Text = SysName & "All presets have been saved to " & FileName
 
             Finally
                 objWriter.Close()
@@ -315,53 +315,53 @@ Partial Public Class C8Form
         objReader = New StreamReader(FileName)
         Try
 
-        StrText = objReader.ReadLine '预置编号
+            StrText = objReader.ReadLine '预置编号
 
 
-        ' A blank first line also compares equal to Nothing in VB, so an empty file recalls
-        ' nothing.
-        If StrText = Nothing Then Exit Sub
+            ' A blank first line also compares equal to Nothing in VB, so an empty file recalls
+            ' nothing.
+            If StrText = Nothing Then Exit Sub
 
-        ' The file is a series of records, each one preset-number line followed by RxLen + 1 byte
-        ' lines. The loop walks j upward and only acts when j equals the number just read, so
-        ' records must appear in ascending order. A record that is out of order or outside 0 to 13
-        ' stops every record after it from being applied.
-        For j = 0 To 15 - 2
-            If j <> CDbl(StrText) Then
-                Continue For
-            Else
-                hmy = AddressOf setText
-                Dim arr As String = "Calling present " & (j + 1) & " ，Please wait a moment..."
-                Me.Invoke(hmy, New Object() {arr})
+            ' The file is a series of records, each one preset-number line followed by RxLen + 1 byte
+            ' lines. The loop walks j upward and only acts when j equals the number just read, so
+            ' records must appear in ascending order. A record that is out of order or outside 0 to 13
+            ' stops every record after it from being applied.
+            For j = 0 To 15 - 2
+                If j <> CDbl(StrText) Then
+                    Continue For
+                Else
+                    hmy = AddressOf setText
+                    Dim arr As String = "Calling present " & (j + 1) & " ，Please wait a moment..."
+                    Me.Invoke(hmy, New Object() {arr})
 
-                CommandSend(8, 221, j)
-                Thread.Sleep(4000)
-                UsbOpen()
+                    CommandSend(8, 221, j)
+                    Thread.Sleep(4000)
+                    UsbOpen()
 
-                arr = "Call the default " & (j + 1) & " complete"
-                Me.Invoke(hmy, New Object() {arr})
+                    arr = "Call the default " & (j + 1) & " complete"
+                    Me.Invoke(hmy, New Object() {arr})
 
-                ' The file bytes overwrite what UsbOpen just read. InitControlData then sends
-                ' them, and command 220 makes the device store them under preset j.
-                For CurPresent = 0 To RxLen
-                    RxBuf(CurPresent) = CByte(objReader.ReadLine)
-                Next
+                    ' The file bytes overwrite what UsbOpen just read. InitControlData then sends
+                    ' them, and command 220 makes the device store them under preset j.
+                    For CurPresent = 0 To RxLen
+                        RxBuf(CurPresent) = CByte(objReader.ReadLine)
+                    Next
 
-                ' Recall and SendDelay are raised only around this one InitControlData call, so no
-                ' other path sees them set.
-                Recall = True
-                SendDelay = True
-                InitControlData(True, False)
-                SendDelay = False
-                Recall = False
+                    ' Recall and SendDelay are raised only around this one InitControlData call, so no
+                    ' other path sees them set.
+                    Recall = True
+                    SendDelay = True
+                    InitControlData(True, False)
+                    SendDelay = False
+                    Recall = False
 
-                CommandSend(8, 220, j)
-                arr = "Saving preset " & (j + 1) & " ..."
-                Me.Invoke(hmy, New Object() {arr})
-                Thread.Sleep(2000)
-                StrText = objReader.ReadLine
-            End If
-        Next
+                    CommandSend(8, 220, j)
+                    arr = "Saving preset " & (j + 1) & " ..."
+                    Me.Invoke(hmy, New Object() {arr})
+                    Thread.Sleep(2000)
+                    StrText = objReader.ReadLine
+                End If
+            Next
 
         Finally
             objReader.Close()

@@ -324,40 +324,40 @@ Partial Public Class C8PROForm
         Dim OffsetTemp As Byte
         read = New StreamReader(PresetFile)
         Try
-        MainForm.Text = SysName + "The default is calling " & PresetFile & " ，Please wait a moment..."
+            MainForm.Text = SysName + "The default is calling " & PresetFile & " ，Please wait a moment..."
 
 
-        ' The file must hold RxLen+1 lines, one per buffer entry, each converted to the buffer's
-        ' element type.
-        For page As Integer = 0 To RxLen
-            RxBuf(page) = read.ReadLine
-        Next
-        ' Recall and SendDelay stay set for the whole import and are cleared only after the final
-        ' mode command.
-        Recall = 1
-        ' 调用缓冲标志位，实时发送LCD显示和中控主机存储
-        SendDelay = 1
+            ' The file must hold RxLen+1 lines, one per buffer entry, each converted to the buffer's
+            ' element type.
+            For page As Integer = 0 To RxLen
+                RxBuf(page) = read.ReadLine
+            Next
+            ' Recall and SendDelay stay set for the whole import and are cleared only after the final
+            ' mode command.
+            Recall = 1
+            ' 调用缓冲标志位，实时发送LCD显示和中控主机存储
+            SendDelay = 1
 
 
-        '将工作模式的动作导入到LCD显示，然后再导入到控件上
-        OffsetTemp = RxBuf(SysOffset)
-        '为了增加动作缓冲，所以导入到LCD完成后再导入到中控主机
-        If RxBuf(SysOffset) = 1 Then
-            RxBuf(SysOffset) = 0
-            InitControlData(1, 0)
-            RxBuf(SysOffset) = OffsetTemp
+            '将工作模式的动作导入到LCD显示，然后再导入到控件上
+            OffsetTemp = RxBuf(SysOffset)
+            '为了增加动作缓冲，所以导入到LCD完成后再导入到中控主机
+            If RxBuf(SysOffset) = 1 Then
+                RxBuf(SysOffset) = 0
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = OffsetTemp
 
-        Else
-            RxBuf(SysOffset) = 1
-            InitControlData(1, 0)
-            RxBuf(SysOffset) = OffsetTemp
-        End If
-        '将所有的LCD显示数据全部更新到控件显示上
-        InitSecond = 1
-        InitControlData(True, False)
-        InitSecond = 0
-        '运行中控主机最新的工作模式
-        CommandSend(&H8, &HD6, RxBuf(SysOffset))
+            Else
+                RxBuf(SysOffset) = 1
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = OffsetTemp
+            End If
+            '将所有的LCD显示数据全部更新到控件显示上
+            InitSecond = 1
+            InitControlData(True, False)
+            InitSecond = 0
+            '运行中控主机最新的工作模式
+            CommandSend(&H8, &HD6, RxBuf(SysOffset))
         Finally
             read.Close()
             SendDelay = 0

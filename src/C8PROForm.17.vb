@@ -454,30 +454,30 @@ Partial Public Class C8PROForm
         Dim TempStrFilePath As String = SaveFileDialog1.FileName
         Dim sw As New System.IO.StreamWriter(TempStrFilePath)
         Try
-        Dim SetTextDelegate As SetTextCallback
-        For i As Integer = 0 To 13
-            Dim TempStr As String = ListView2.Items(i).SubItems(1).Text
-            ' Presets with a blank name are left out of the file.
-            If Trim(TempStr).Length = 0 Then Continue For
-            SetTextDelegate = New SetTextCallback(AddressOf setText)
-            Dim textstr As String
-            textstr = "Saving device present " & i + 1 & " To the machine, please wait..."
-            Me.Invoke(SetTextDelegate, New Object() {textstr})
-            Call CommandSend(&H8, &HDD, i) '调用出场预设
-            ' Each non-empty preset blocks the form for at least 4s while the device switches to
-            ' it.
-            Thread.Sleep(4000)
-            DontInitControl = False
-            UsbOpen()
-            DontInitControl = True
-            sw.WriteLine(i) '每个preset name不一样，前面的i用于区分不同的预设，不然下面的回读数据会有重复的
-            ' Writes RxLen + 1 lines after the index line; RecallAllPreset_Click reads back the
-            ' same count, so both must use the same RxLen.
-            For k As Integer = 0 To RxLen
-                sw.WriteLine(RxBuf(k))
+            Dim SetTextDelegate As SetTextCallback
+            For i As Integer = 0 To 13
+                Dim TempStr As String = ListView2.Items(i).SubItems(1).Text
+                ' Presets with a blank name are left out of the file.
+                If Trim(TempStr).Length = 0 Then Continue For
+                SetTextDelegate = New SetTextCallback(AddressOf setText)
+                Dim textstr As String
+                textstr = "Saving device present " & i + 1 & " To the machine, please wait..."
+                Me.Invoke(SetTextDelegate, New Object() {textstr})
+                Call CommandSend(&H8, &HDD, i) '调用出场预设
+                ' Each non-empty preset blocks the form for at least 4s while the device switches to
+                ' it.
+                Thread.Sleep(4000)
+                DontInitControl = False
+                UsbOpen()
+                DontInitControl = True
+                sw.WriteLine(i) '每个preset name不一样，前面的i用于区分不同的预设，不然下面的回读数据会有重复的
+                ' Writes RxLen + 1 lines after the index line; RecallAllPreset_Click reads back the
+                ' same count, so both must use the same RxLen.
+                For k As Integer = 0 To RxLen
+                    sw.WriteLine(RxBuf(k))
+                Next
             Next
-        Next
-        MainForm.Text = SysName & "All presets have been saved to " + TempStrFilePath
+            MainForm.Text = SysName & "All presets have been saved to " + TempStrFilePath
         Finally
             sw.Close()
         End Try
@@ -501,38 +501,38 @@ Partial Public Class C8PROForm
             Exit Sub
         End If
         Try
-        Dim SetTextDelegate As SetTextCallback
-        For i As Integer = 0 To 13 '预设总数为14 
-            ' The file lists presets in ascending index order, each as an index line followed by a
-            ' block of data lines, so one pass over 0 to 13 finds them in order; an index line
-            ' that is out of order or not numeric is never matched, and every later preset is
-            ' skipped.
-            If i <> TempLine Then Continue For
-            SetTextDelegate = New SetTextCallback(AddressOf setText)
-            Dim textstr As String = "Calling present " & i + 1 & " ，Please wait a moment..."
-            Me.Invoke(SetTextDelegate, textstr)
-            CommandSend(&H8, &HDD, i)
-            Thread.Sleep(4000)
-            UsbOpen()
-            textstr = "Call the default " & i + 1 & " complete"
-            Me.Invoke(SetTextDelegate, textstr)
-            ' Reads exactly RxLen + 1 lines, the count written per preset on save; if RxLen
-            ' differs from when the file was written, every later block is misaligned.
-            For k As Integer = 0 To RxLen
-                RxBuf(k) = sr.ReadLine
+            Dim SetTextDelegate As SetTextCallback
+            For i As Integer = 0 To 13 '预设总数为14 
+                ' The file lists presets in ascending index order, each as an index line followed by a
+                ' block of data lines, so one pass over 0 to 13 finds them in order; an index line
+                ' that is out of order or not numeric is never matched, and every later preset is
+                ' skipped.
+                If i <> TempLine Then Continue For
+                SetTextDelegate = New SetTextCallback(AddressOf setText)
+                Dim textstr As String = "Calling present " & i + 1 & " ，Please wait a moment..."
+                Me.Invoke(SetTextDelegate, textstr)
+                CommandSend(&H8, &HDD, i)
+                Thread.Sleep(4000)
+                UsbOpen()
+                textstr = "Call the default " & i + 1 & " complete"
+                Me.Invoke(SetTextDelegate, textstr)
+                ' Reads exactly RxLen + 1 lines, the count written per preset on save; if RxLen
+                ' differs from when the file was written, every later block is misaligned.
+                For k As Integer = 0 To RxLen
+                    RxBuf(k) = sr.ReadLine
+                Next
+                ' SendDelay adds a 30ms pause after each frame while all controls are resent.
+                Recall = True
+                SendDelay = True
+                InitControlData(True, False)
+                SendDelay = False
+                Recall = False
+                CommandSend(&H8, &HDC, i)
+                textstr = "Saving preset " & i + 1 & " ..."
+                Me.Invoke(SetTextDelegate, textstr)
+                Thread.Sleep(2000)
+                TempLine = sr.ReadLine
             Next
-            ' SendDelay adds a 30ms pause after each frame while all controls are resent.
-            Recall = True
-            SendDelay = True
-            InitControlData(True, False)
-            SendDelay = False
-            Recall = False
-            CommandSend(&H8, &HDC, i)
-            textstr = "Saving preset " & i + 1 & " ..."
-            Me.Invoke(SetTextDelegate, textstr)
-            Thread.Sleep(2000)
-            TempLine = sr.ReadLine
-        Next
         Finally
             sr.Close()
         End Try
