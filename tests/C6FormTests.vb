@@ -302,6 +302,7 @@ Public Class C6FormUnitTests
                    f.tabcontol.SelectedIndex = 0
                    TypeQ(f.MusicQEQ2)
                    Assert.Contains("Q", Ui.Messages.Last())
+                   TypeBadFreq(f.MusicFreqEQ2)
                    f.Close()
                End Sub)
     End Sub
@@ -366,7 +367,7 @@ Public Class C6FormUnitTests
                    Dim f = ConnectWifi()
                    f.tabcontol.SelectedIndex = 7
                    f.ListView2.Items(5).Selected = True
-                   f.PresetTextBox.Text = "Gone"
+                   f.PresetTextBox.Text = "A long party name"
                    f.PresetNoTextBox.Text = "6"
                    f.SavePreset.PerformClick()
                    f.Delete_Preset.PerformClick()

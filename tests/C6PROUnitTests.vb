@@ -116,6 +116,7 @@ Public Class C6PROUnitTests
                    Raise(f.MainFreqEQ2, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                    Assert.Equal("1kHz", f.MainFreqEQ2.SelectedItem)
                    Assert.Equal("7 199 204", Sent(f))
+                   TypeBadFreq(f.MainFreqEQ2)
                    TypeQ(f.MainQEQ2)
                    f.MainBypassEQ3.Checked = True
                    Assert.Equal("7 221 1", Sent(f))
@@ -143,6 +144,12 @@ Public Class C6PROUnitTests
                    Raise(f.MainLimiterPic, "OnMouseMove", Mouse(q + New Drawing.Size(0, -22)))
                    Raise(f.MainLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
                    Assert.True(f.MainThrehold.SelectedIndex < t)
+                   ' The last page bypassed whole, then reloaded from the unit, where it is not: its button goes back.
+                   f.Table.SelectedTab = f.TabPage1
+                   f.RecBypassEQ.PerformClick()
+                   Assert.Equal("Open all EQ", f.RecBypassEQ.Text)
+                   f.USB联机.PerformClick()
+                   Assert.Equal("bypass all EQ", f.RecBypassEQ.Text)
                    f.Close()
                End Sub)
     End Sub
@@ -216,12 +223,12 @@ Public Class C6PROUnitTests
                    Dim f = Usb()
                    f.Table.SelectedTab = f.SysControl
                    f.ListView2.Items(2).Selected = True
-                   f.PresetNoTextBox.Text = "3" : f.PresetTextBox.Text = "Party"
+                   f.PresetNoTextBox.Text = "3" : f.PresetTextBox.Text = "A long party name"
                    f.SavePreset.PerformClick()
                    Assert.Equal("8 220 2", Sent(f))
                    f.RecallPreset.PerformClick()
                    ' Recall reloads the unit's image over USB: the name came back from the unit.
-                   Assert.Equal("Party", f.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("A long party", f.ListView2.Items(2).SubItems(1).Text)
                    Assert.Equal("Boot call", f.ListView2.Items(2).SubItems(2).Text)
                    f.ListView2.Items(2).Selected = True
                    f.StartAtPreset.PerformClick()

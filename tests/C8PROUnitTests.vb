@@ -134,6 +134,7 @@ Public Class C8PROUnitTests
                    Enter(f.MainFreqEQ2, "1k")
                    Assert.Equal("1kHz", f.MainFreqEQ2.SelectedItem)
                    Assert.Equal("7 199 204", Sent(f))
+                   TypeBadFreq(f.MainFreqEQ2)
                    TypeQ(f.MainQEQ2)
                    f.MainBypassEQ3.Checked = True
                    Assert.Equal("7 221 1", Sent(f))
@@ -161,6 +162,12 @@ Public Class C8PROUnitTests
                    Raise(f.MainLimiterPic, "OnMouseMove", Mouse(q + New Drawing.Size(0, -22)))
                    Raise(f.MainLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
                    Assert.True(f.MainThrehold.SelectedIndex < t)
+                   ' The last page bypassed whole, then reloaded from the unit, where it is not: its button goes back.
+                   f.Table.SelectedTab = f.TabPage1
+                   f.RecBypassEQ.PerformClick()
+                   Assert.Equal("Open all EQ", f.RecBypassEQ.Text)
+                   f.USB联机.PerformClick()
+                   Assert.Equal("bypass all EQ", f.RecBypassEQ.Text)
                    f.Close()
                End Sub)
     End Sub

@@ -148,14 +148,14 @@ Public Class C8UnitTests
                    c8.Table.SelectedIndex = 10
                    c8.ListView2.Items(2).Selected = True
                    c8.PresetNoTextBox.Text = "3"
-                   c8.PresetTextBox.Text = "Song"
+                   c8.PresetTextBox.Text = "A long party name"
                    c8.SavePreset.PerformClick()
                    Assert.True("Boot call" = c8.ListView2.Items(2).SubItems(2).Text, String.Join("|", Ui.Messages))
                    c8.离线操作ToolStripMenuItem.PerformClick()
                    WindowsApplication1.My.MyProject.Forms.MainForm.Text = ""
                    c8.ListView2.Items(2).SubItems(1).Text = ""
                    WifiConnect(c8)
-                   Assert.Equal("Song", c8.ListView2.Items(2).SubItems(1).Text)
+                   Assert.Equal("A long party", c8.ListView2.Items(2).SubItems(1).Text)
                    c8.Table.SelectedIndex = 10
                    c8.ListView2.Items(2).Selected = True
                    c8.PresetTextBox.Text = "Song"
@@ -262,6 +262,7 @@ Public Class C8UnitTests
                    c8.MusicFreqEQ3.Text = "1k"
                    Raise(c8.MusicFreqEQ3, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                    Assert.Equal("1kHz", c8.MusicFreqEQ3.Text)
+                   TypeBadFreq(c8.MusicFreqEQ3)
                    TypeQ(c8.MusicQEQ3)
                    Dim before = c8.MusicPic.Image
                    Dim gain = c8.MusicGainEQ3.SelectedIndex

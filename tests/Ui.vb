@@ -86,6 +86,16 @@ Public Module Ui
         Assert.Equal("2", CStr(q.SelectedItem))
     End Sub
 
+    '''<summary>Types the frequency "ak", which is no number: the format message shows and the band keeps its frequency.</summary>
+    Public Sub TypeBadFreq(ByVal freq As DomainUpDown)
+        Dim was = freq.SelectedIndex
+        Messages.Clear()
+        freq.Text = "ak"
+        Raise(freq, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.Equal({"请输入正确的频率格式，如：120或120hz或12khz"}, Messages)
+        Assert.Equal(was, freq.SelectedIndex)
+    End Sub
+
     '''<summary>A reload over WIFI (the work mode changed) leaves one heartbeat timer running.</summary>
     Public Sub ReloadKeepsOneHeartbeat(ByVal workMode As ComboBox, ByVal timer As Func(Of Timers.Timer))
         Dim first = timer()
