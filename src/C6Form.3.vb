@@ -60,12 +60,15 @@ Partial Public Class C6Form
           Net.IPAddress.Parse(My.Settings.UnitAddress), 25000)
 
         ' Create a TCP/IP socket.
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
 
         ' Connect the socket to the remote endpoint. Catch any errors.
         Try
-            s.Connect(ipep)
+            cs.Connect(ipep)
         Catch
+            cs.Close()
         End Try
     End Sub
 
@@ -108,7 +111,10 @@ Partial Public Class C6Form
                     End Try
                 End If
             Catch ex As Exception
-                If WIFI_OK = True Then Exit Sub
+                If WIFI_OK = True Then
+                    MsgBox("WIFI send data error: " & ex.Message)
+                    Exit Sub
+                End If
             End Try
         End If
     End Sub

@@ -52,7 +52,7 @@ Partial Public Class C6PROForm
                 Dim addr As UShort
                 SaveIndex = PresetNoTextBox.Text '序号
                 NameTemp = System.Text.Encoding.ASCII.GetBytes(PresetTextBox.Text)
-                For index = 0 To NameTemp.Length - 1
+                For index = 0 To Math.Min(NameTemp.Length, NameTemp16.Length) - 1
                     NameTemp16(index) = NameTemp(index)
                 Next
                 ' The buffer is 13 bytes and zero bytes become spaces, so a short name is space
@@ -324,42 +324,45 @@ Partial Public Class C6PROForm
         f = ListView1.Items.Item(ListView1.SelectedItems(0).Index).SubItems(2).Text
 
         Dim sr As New StreamReader(f)
+        Try
 
-        MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
+            MainForm.Text = SysName & "The default is calling " + f + " ，Please wait a moment..."
 
-        ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
-        ' index 0.
-        For index As Integer = 0 To RxLen
-            RxBuf(index) = sr.ReadLine()
-        Next
+            ' The file holds one byte value per line, RxLen + 1 lines in all, read into RxBuf from
+            ' index 0.
+            For index As Integer = 0 To RxLen
+                RxBuf(index) = sr.ReadLine()
+            Next
 
-        Recall = True
-        SendDelay = True
+            Recall = True
+            SendDelay = True
 
-        ' The controls are first loaded with the mode byte set to the other mode, then the file's
-        ' own mode byte is restored. The second load below then runs with InitSecond set.
-        temp = RxBuf(SysOffset)
+            ' The controls are first loaded with the mode byte set to the other mode, then the file's
+            ' own mode byte is restored. The second load below then runs with InitSecond set.
+            temp = RxBuf(SysOffset)
 
-        If (RxBuf(SysOffset) = 1) Then
-            RxBuf(SysOffset) = 0
+            If (RxBuf(SysOffset) = 1) Then
+                RxBuf(SysOffset) = 0
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = temp
+            Else
+                RxBuf(SysOffset) = 1
+                InitControlData(1, 0)
+                RxBuf(SysOffset) = temp
+            End If
+
+            InitSecond = True
             InitControlData(1, 0)
-            RxBuf(SysOffset) = temp
-        Else
-            RxBuf(SysOffset) = 1
-            InitControlData(1, 0)
-            RxBuf(SysOffset) = temp
-        End If
+            InitSecond = False
 
-        InitSecond = True
-        InitControlData(1, 0)
-        InitSecond = False
+            ' The device is told the mode taken from the file.
+            CommandSend(8, &HD6, RxBuf(SysOffset))
 
-        ' The device is told the mode taken from the file.
-        CommandSend(8, &HD6, RxBuf(SysOffset))
-
-        sr.Close()
-        SendDelay = False
-        Recall = False
+        Finally
+            sr.Close()
+            SendDelay = False
+            Recall = False
+        End Try
 
         MainForm.Text = SysName + "Current State：" + uartWifiStr + adminUserStr
     End Sub

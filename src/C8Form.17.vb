@@ -60,6 +60,8 @@ Partial Public Class C8Form
         Const InterLineXRadix = 17 '平均分10个大格时每格间距
         Dim EchoStr As String() = New String() {"1.0", "0.8", "0.6", "0.4", "0.2", "0.0"}
 
+        Dim textFont As New Font("aril", 8, FontStyle.Bold)
+        Dim textBrush As New SolidBrush(Color.Gold)
         Dim mypen As New Pen(Color.FromArgb(0, 255, 0), 1) 'COLOR.RED 红颜色, 宽1
         Dim db As Integer = 0
 
@@ -74,17 +76,26 @@ Partial Public Class C8Form
         For db = 0 To 85 Step InterLineYRadix
             ' db / 18 is exact for 0 to 72, which picks labels 0 to 4. Label 5 is drawn separately
             ' at y = 88.
-            gp.DrawString(EchoStr(db / InterLineYRadix), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, db)
+            gp.DrawString(EchoStr(db / InterLineYRadix), textFont, textBrush, 0, db)
         Next db
-        gp.DrawString(EchoStr(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 220 * 0.4)
+        gp.DrawString(EchoStr(5), textFont, textBrush, 0, 220 * 0.4)
 
         '以下开始画波形
         If EchoDelayL.SelectedIndex = -1 Or _
-           EchoDelayR.SelectedIndex = -1 Then Exit Sub
+           EchoDelayR.SelectedIndex = -1 Then
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
         If EchoPreDelayL.SelectedIndex = -1 Or _
-           EchoPreDelayR.SelectedIndex = -1 Then Exit Sub
+           EchoPreDelayR.SelectedIndex = -1 Then
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
         If EchoRepeatL.SelectedIndex = -1 Or _
-           EchoRepeatR.SelectedIndex = -1 Then Exit Sub
+           EchoRepeatR.SelectedIndex = -1 Then
+            textFont.Dispose() : textBrush.Dispose() : mypen.Dispose() : gp.Dispose() : bt.Dispose()
+            Exit Sub
+        End If
 
         '数值每个点之间相对值
         '画比例尺
@@ -93,7 +104,7 @@ Partial Public Class C8Form
         gp.DrawLine(mypen, 160, 27, 160, 30)
         gp.DrawLine(mypen, 177, 27, 177, 30)
 
-        gp.DrawString(250 & "ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        gp.DrawString(250 & "ms", textFont, textBrush, 150, 12)
 
         Dim i2 As Integer = 22
         For i2 = 22 To 200 Step InterLineXRadix
@@ -105,7 +116,7 @@ Partial Public Class C8Form
         ' The direct volume is a percentage mapped to the same y scale as the taps.
         SgValue = 95 - SgValue * 90
         If SgValue > 94 Then SgValue = 94
-        gp.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, SgValue, 22, 94)
+        gp.DrawLine(mypen, 22, SgValue, 22, 94)
         Dim DataArr1 As Single() = New Single(10) {}
         Dim DataArr2 As Integer() = New Integer(10) {}
         Dim DataArr3 As Integer() = New Integer(10) {}
@@ -195,23 +206,31 @@ Partial Public Class C8Form
         Next
 
         '打印曲线
+        Dim redPen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim whitePen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If Left Then
             '接左
             For i = 0 To 9
-                gp.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
-                gp.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
+                gp.DrawLine(redPen, PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
+                gp.DrawLine(whitePen, PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
             Next
         Else
             For i = 0 To 9
-                gp.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
-                gp.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
+                gp.DrawLine(whitePen, PreDelayNx(i), DataArr2(i), PreDelayNx(i), 94)
+                gp.DrawLine(redPen, PreDelayNy(i), DataArr3(i), PreDelayNy(i), 94)
             Next
         End If
 
+        redPen.Dispose()
+        whitePen.Dispose()
+        textBrush.Dispose()
+        textFont.Dispose()
         mypen.Dispose()
         gp.Dispose()
 
+        Dim oldImage As System.Drawing.Image = EchoPic.Image
         EchoPic.Image = bt
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub FeedBack2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FeedBack2.SelectedIndexChanged
@@ -233,45 +252,48 @@ Partial Public Class C8Form
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then '弹出保存对话框 
             FileName = SaveFileDialog1.FileName '获取保存文件的物理路径 
             objWriter = New StreamWriter(FileName)
+            Try
 
-            ' Only list rows 0 to 13 are saved. Rows 14 and 15 hold presets 15 and 16, which
-            ' DeleteDevicePreset also protects.
-            For i = 0 To 15 - 2
-                PresetNoDescription = ListView2.Items.Item(i).SubItems(1).Text
-                ' Presets with a blank name are treated as empty and are not written, so the file
-                ' can have gaps.
-                If Len(Trim(PresetNoDescription)) = 0 Then
-                    Continue For
-                End If
+                ' Only list rows 0 to 13 are saved. Rows 14 and 15 hold presets 15 and 16, which
+                ' DeleteDevicePreset also protects.
+                For i = 0 To 15 - 2
+                    PresetNoDescription = ListView2.Items.Item(i).SubItems(1).Text
+                    ' Presets with a blank name are treated as empty and are not written, so the file
+                    ' can have gaps.
+                    If Len(Trim(PresetNoDescription)) = 0 Then
+                        Continue For
+                    End If
 
-                hmy = AddressOf setText
-                Dim arr(0) As String
-                arr(0) = "Saving device present " & (i + 1) & " To the machine, please wait..."
+                    hmy = AddressOf setText
+                    Dim arr(0) As String
+                    arr(0) = "Saving device present " & (i + 1) & " To the machine, please wait..."
 
-                Me.Invoke(hmy, New Object() {arr(0)})
+                    Me.Invoke(hmy, New Object() {arr(0)})
 
-                ' Command 221 loads preset i on the device. The 4 s sleep blocks the UI while the
-                ' device answers before UsbOpen reads it into RxBuf.
-                CommandSend(8, 221, i)
-                Thread.Sleep(4000)
-                DontInitControl = False
-                UsbOpen()
-                DontInitControl = True
+                    ' Command 221 loads preset i on the device. The 4 s sleep blocks the UI while the
+                    ' device answers before UsbOpen reads it into RxBuf.
+                    CommandSend(8, 221, i)
+                    Thread.Sleep(4000)
+                    DontInitControl = False
+                    UsbOpen()
+                    DontInitControl = True
 
 
-                '开始写文件
-                objWriter.WriteLine(i)
+                    '开始写文件
+                    objWriter.WriteLine(i)
 
-                ' RxBuf indices run 0 to RxLen inclusive, so each record has RxLen + 1 byte lines.
-                ' RecallAllPreset reads the same count.
-                For j = 0 To RxLen
-                    objWriter.WriteLine(RxBuf(j))
+                    ' RxBuf indices run 0 to RxLen inclusive, so each record has RxLen + 1 byte lines.
+                    ' RecallAllPreset reads the same count.
+                    For j = 0 To RxLen
+                        objWriter.WriteLine(RxBuf(j))
+                    Next
                 Next
-            Next
 
-            MainForm.Text = SysName & "All presets have been saved to " & FileName
+                MainForm.Text = SysName & "All presets have been saved to " & FileName
 
-            objWriter.Close()
+            Finally
+                objWriter.Close()
+            End Try
             ListViewShow()
         End If
 
@@ -291,56 +313,59 @@ Partial Public Class C8Form
         End If
         FileName = ListView3.Items.Item(ListView3.SelectedItems(0).Index).SubItems(2).Text
         objReader = New StreamReader(FileName)
+        Try
 
-        StrText = objReader.ReadLine '预置编号
+            StrText = objReader.ReadLine '预置编号
 
 
-        ' A blank first line also compares equal to Nothing in VB, so an empty file recalls
-        ' nothing.
-        If StrText = Nothing Then Exit Sub
+            ' A blank first line also compares equal to Nothing in VB, so an empty file recalls
+            ' nothing.
+            If StrText = Nothing Then Exit Sub
 
-        ' The file is a series of records, each one preset-number line followed by RxLen + 1 byte
-        ' lines. The loop walks j upward and only acts when j equals the number just read, so
-        ' records must appear in ascending order. A record that is out of order or outside 0 to 13
-        ' stops every record after it from being applied.
-        For j = 0 To 15 - 2
-            If j <> CDbl(StrText) Then
-                Continue For
-            Else
-                hmy = AddressOf setText
-                Dim arr As String = "Calling present " & (j + 1) & " ，Please wait a moment..."
-                Me.Invoke(hmy, New Object() {arr})
+            ' The file is a series of records, each one preset-number line followed by RxLen + 1 byte
+            ' lines. The loop walks j upward and only acts when j equals the number just read, so
+            ' records must appear in ascending order. A record that is out of order or outside 0 to 13
+            ' stops every record after it from being applied.
+            For j = 0 To 15 - 2
+                If j <> CDbl(StrText) Then
+                    Continue For
+                Else
+                    hmy = AddressOf setText
+                    Dim arr As String = "Calling present " & (j + 1) & " ，Please wait a moment..."
+                    Me.Invoke(hmy, New Object() {arr})
 
-                CommandSend(8, 221, j)
-                Thread.Sleep(4000)
-                UsbOpen()
+                    CommandSend(8, 221, j)
+                    Thread.Sleep(4000)
+                    UsbOpen()
 
-                arr = "Call the default " & (j + 1) & " complete"
-                Me.Invoke(hmy, New Object() {arr})
+                    arr = "Call the default " & (j + 1) & " complete"
+                    Me.Invoke(hmy, New Object() {arr})
 
-                ' The file bytes overwrite what UsbOpen just read. InitControlData then sends
-                ' them, and command 220 makes the device store them under preset j.
-                For CurPresent = 0 To RxLen
-                    RxBuf(CurPresent) = CByte(objReader.ReadLine)
-                Next
+                    ' The file bytes overwrite what UsbOpen just read. InitControlData then sends
+                    ' them, and command 220 makes the device store them under preset j.
+                    For CurPresent = 0 To RxLen
+                        RxBuf(CurPresent) = CByte(objReader.ReadLine)
+                    Next
 
-                ' Recall and SendDelay are raised only around this one InitControlData call, so no
-                ' other path sees them set.
-                Recall = True
-                SendDelay = True
-                InitControlData(True, False)
-                SendDelay = False
-                Recall = False
+                    ' Recall and SendDelay are raised only around this one InitControlData call, so no
+                    ' other path sees them set.
+                    Recall = True
+                    SendDelay = True
+                    InitControlData(True, False)
+                    SendDelay = False
+                    Recall = False
 
-                CommandSend(8, 220, j)
-                arr = "Saving preset " & (j + 1) & " ..."
-                Me.Invoke(hmy, New Object() {arr})
-                Thread.Sleep(2000)
-                StrText = objReader.ReadLine
-            End If
-        Next
+                    CommandSend(8, 220, j)
+                    arr = "Saving preset " & (j + 1) & " ..."
+                    Me.Invoke(hmy, New Object() {arr})
+                    Thread.Sleep(2000)
+                    StrText = objReader.ReadLine
+                End If
+            Next
 
-        objReader.Close()
+        Finally
+            objReader.Close()
+        End Try
         MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
     End Sub
 
@@ -463,6 +488,9 @@ Partial Public Class C8Form
                 SerialPort1.Open() '打开串口
             Catch ex As Exception
                 MainForm.Text = SysName & portnames(i) & " Failed to open，Please check whether the serial port is occupied"
+                If i = portnames.Length - 1 Then
+                    Exit Sub
+                End If
                 Continue For
             End Try
 
@@ -483,6 +511,7 @@ Partial Public Class C8Form
                 Exit For
             Else
                 MainForm.Text = SysName & portnames(i) & " connection failed，Please check " & portnames(i) & " Whether online"
+                SerialPort1.Close()
             End If
 
             ' When the last port fails, the method leaves with Uart_OK False and the failure text

@@ -59,10 +59,13 @@ Partial Public Class C8Form
     End Sub
     Private Sub WifiConnectAgain()          '重新连接WiFi
         Dim ipe2 As IPEndPoint = New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
         Try
-            s.Connect(ipe2)                                            '连接到服务器
+            cs.Connect(ipe2)                                            '连接到服务器
         Catch
+            cs.Close()
         End Try
     End Sub
     ''' <summary>
@@ -93,6 +96,7 @@ Partial Public Class C8Form
                         MainForm.Text = "Current status: offline operation"
                         Return
                     End If
+                    If result = 8 Then Exit For
                 Next
             End If
             ' Optional pacing so consecutive frames reach the device separately.
@@ -123,6 +127,7 @@ Partial Public Class C8Form
                 End If
             Catch ex As Exception
                 If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
                     Return
                 End If
             End Try

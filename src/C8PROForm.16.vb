@@ -88,6 +88,7 @@ Partial Public Class C8PROForm
         End If
         If Success Then
             Try ' 开始建立TCP连接
+                If s IsNot Nothing Then s.Close()
                 s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp) '创建连接的socket
                 s.Connect(Conn) '建立TCP连接
             Catch
@@ -110,10 +111,17 @@ Partial Public Class C8PROForm
         '开始联机操作，借鉴USB发送命令的方式
         SendEnable = True
         CommandBytes(6, 187, 0) '第二个参数:读数据
-        '发送字节给设备
-        s.Send(SendBuf)
-        '接收返回的设备反馈信息
-        s.Receive(RxBuf) '接收命令的第一个字节
+        Try
+            '发送字节给设备
+            s.Send(SendBuf)
+            '接收返回的设备反馈信息
+            s.Receive(RxBuf) '接收命令的第一个字节
+        Catch
+            Msg = "WIFI online failure, please online again"
+            Me.Invoke(updateData, Msg)
+            s.Close()
+            Return
+        End Try
         '将返回的字节与发送的8个字节比较，从中得到设备连接情况
         CommandBytes(204, 221, 61183)
         ' SendBuf now holds the expected reply from CommandBytes(204, 221, 61183), not the frame
@@ -224,7 +232,7 @@ Partial Public Class C8PROForm
         SendEnable = True
         RxCnt = 0
         ' &H86 is 134, so there are 135 reads of 8 bytes, giving 1080 bytes in RxBuf. Progress is
-        ' RxCnt / 8.8: 8 bytes shows 0.9% and 1080 bytes shows 122.7%.
+        ' RxCnt / 10.8: 8 bytes shows 0.7% and 1080 bytes shows 100.0%.
         For k = 0 To &H86 '采用USB下载RxLen个数据
             ' Resetting the heartbeat counter on every read holds off the heartbeat command, which
             ' is sent only once the counter passes 3. Otherwise it could land between download
@@ -242,7 +250,7 @@ Partial Public Class C8PROForm
                 RxBuf(RxCnt) = recvBuf(j)
                 RxCnt += 1
             Next
-            MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 8.8) + "%"
+            MainForm.Text = SysName + "The USB data are trying to download, please wait..." + String.Format("{0:0.0}", RxCnt / 10.8) + "%"
         Next
         If DontInitControl Then '如果用户不想设置硬件的数据到界面上，那么将硬件中的数据更新到硬件上
             ' InitControlData runs with SendEnable cleared, and SendEnable is set again
@@ -307,7 +315,12 @@ Partial Public Class C8PROForm
             Next
             '开始联机操作，借鉴USB发送命令的方式
             '接收返回的设备反馈信息
-            s.Receive(RxBuf) '接收命令的第一个字节
+            Dim RxGot As Integer = 0
+            Do While RxGot < RxLen + 9
+                Dim n As Integer = s.Receive(RxBuf, RxGot, RxBuf.Length - RxGot, SocketFlags.None) '接收命令的第一个字节
+                If n = 0 Then Exit Do
+                RxGot = RxGot + n
+            Loop
             '将返回的字节与发送的8个字节比较，从中得到设备连接情况
             'end 1
             CommandBytes(3, 187, &HCCDD)
@@ -368,11 +381,11 @@ Partial Public Class C8PROForm
                 compare1 = Strings.Left(compare1, compare1.Length - 2)
                 If Strings.Right(compare1, 1) = "k" Then
                     compare1 = Strings.Left(compare1, compare1.Length - 1)
-                    compare1 = CDbl(compare1) * 1000
+                    If IsNumeric(compare1) Then compare1 = CDbl(compare1) * 1000
                 End If
             ElseIf Strings.Right(compare1, 1) = "k" Then
                 compare1 = Strings.Left(compare1, compare1.Length - 1)
-                compare1 = CDbl(compare1) * 1000
+                If IsNumeric(compare1) Then compare1 = CDbl(compare1) * 1000
             End If
 
             For i = 0 To sender.Items.Count - 1

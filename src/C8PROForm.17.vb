@@ -160,7 +160,10 @@ Partial Public Class C8PROForm
                     End Try
                 End If
             Catch ex As Exception
-                If WIFI_OK Then Exit Sub
+                If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
+                    Exit Sub
+                End If
             End Try
         End If
 
@@ -274,6 +277,8 @@ Partial Public Class C8PROForm
         g.Clear(Color.Black)
         Dim pen95 As Pen
         pen95 = New Pen(Color.FromArgb(0, 255, 0), 1)
+        Dim LblFont As New Font("aril", 8, FontStyle.Bold)
+        Dim LblBrush As New SolidBrush(Color.Gold)
         g.DrawLine(pen95, 22, 95, 197, 95)
         '画刻度
         For i As Integer = 5 To 95 Step 18
@@ -288,24 +293,27 @@ Partial Public Class C8PROForm
         temp(4) = "0.2"
         temp(5) = "0.0"
         For i As Integer = 0 To 85 Step 18
-            g.DrawString(temp(i / 18), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, i)
+            g.DrawString(temp(i / 18), LblFont, LblBrush, 0, i)
         Next
-        g.DrawString(temp(5), New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 0, 88)
+        g.DrawString(temp(5), LblFont, LblBrush, 0, 88)
         '验证是否有有效的回声数据
         If EchoDelayL.SelectedIndex = -1 Or EchoDelayR.SelectedIndex = -1 Then
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoPreDelayL.SelectedIndex = -1 Or EchoPreDelayR.SelectedIndex = -1 Then
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         If EchoRepeatL.SelectedIndex = -1 Or EchoRepeatR.SelectedIndex = -1 Then
+            LblFont.Dispose() : LblBrush.Dispose() : pen95.Dispose() : g.Dispose() : pic.Dispose()
             Exit Sub '当数据无效时，不画回声
         End If
         '标注250ms
         g.DrawLine(pen95, 160, 30, 177, 30)
         g.DrawLine(pen95, 160, 27, 160, 30)
         g.DrawLine(pen95, 177, 27, 177, 30)
-        g.DrawString("250ms", New Font("aril", 8, FontStyle.Bold), New SolidBrush(Color.Gold), 150, 12)
+        g.DrawString("250ms", LblFont, LblBrush, 150, 12)
 
         For i As Integer = 22 To 200 Step 17
             g.DrawLine(pen95, i, 92, i, 94)
@@ -316,7 +324,7 @@ Partial Public Class C8PROForm
         EchoDirectVol = 95 - EchoDirectVol * 90
         If EchoDirectVol > 94 Then EchoDirectVol = 94
         '画直达音
-        g.DrawLine(New Pen(Color.FromArgb(0, 255, 0), 1), 22, EchoDirectVol, 22, 94)
+        g.DrawLine(pen95, 22, EchoDirectVol, 22, 94)
         '幅度
         Dim TempR(10) As Single
         Dim TempY(10) As Single
@@ -407,21 +415,29 @@ Partial Public Class C8PROForm
         Next
         ' The channel drawn second lies on top where lines overlap; Left = 0 puts the red right
         ' channel on top.
+        Dim redPen As New Pen(Color.FromArgb(255, 0, 0), 1)
+        Dim whitePen As New Pen(Color.FromArgb(255, 255, 255), 1)
         If Left = 0 Then
             ' Eleven points are computed but only the first ten echoes are drawn.
             For i As Integer = 0 To 9
-                g.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
-                g.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
+                g.DrawLine(whitePen, xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
+                g.DrawLine(redPen, xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
             Next
         Else
             For i As Integer = 0 To 9
-                g.DrawLine(New Pen(Color.FromArgb(255, 0, 0), 1), xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
-                g.DrawLine(New Pen(Color.FromArgb(255, 255, 255), 1), xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
+                g.DrawLine(redPen, xzRight(i), TempYTmp(i), xzRight(i), 94) '画右边的回声
+                g.DrawLine(whitePen, xzLeft(i), TempXTmp(i), xzLeft(i), 94) '画左边的回声
             Next
         End If
+        redPen.Dispose()
+        whitePen.Dispose()
+        LblFont.Dispose()
+        LblBrush.Dispose()
         pen95.Dispose()
         g.Dispose()
+        Dim oldImg As Image = EchoPic.Image
         EchoPic.Image = pic
+        If oldImg IsNot Nothing Then oldImg.Dispose()
     End Sub
 
 
@@ -437,31 +453,34 @@ Partial Public Class C8PROForm
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Dim TempStrFilePath As String = SaveFileDialog1.FileName
         Dim sw As New System.IO.StreamWriter(TempStrFilePath)
-        Dim SetTextDelegate As SetTextCallback
-        For i As Integer = 0 To 13
-            Dim TempStr As String = ListView2.Items(i).SubItems(1).Text
-            ' Presets with a blank name are left out of the file.
-            If Trim(TempStr).Length = 0 Then Continue For
-            SetTextDelegate = New SetTextCallback(AddressOf setText)
-            Dim textstr As String
-            textstr = "Saving device present " & i + 1 & " To the machine, please wait..."
-            Me.Invoke(SetTextDelegate, New Object() {textstr})
-            Call CommandSend(&H8, &HDD, i) '调用出场预设
-            ' Each non-empty preset blocks the form for at least 4s while the device switches to
-            ' it.
-            Thread.Sleep(4000)
-            DontInitControl = False
-            UsbOpen()
-            DontInitControl = True
-            sw.WriteLine(i) '每个preset name不一样，前面的i用于区分不同的预设，不然下面的回读数据会有重复的
-            ' Writes RxLen + 1 lines after the index line; RecallAllPreset_Click reads back the
-            ' same count, so both must use the same RxLen.
-            For k As Integer = 0 To RxLen
-                sw.WriteLine(RxBuf(k))
+        Try
+            Dim SetTextDelegate As SetTextCallback
+            For i As Integer = 0 To 13
+                Dim TempStr As String = ListView2.Items(i).SubItems(1).Text
+                ' Presets with a blank name are left out of the file.
+                If Trim(TempStr).Length = 0 Then Continue For
+                SetTextDelegate = New SetTextCallback(AddressOf setText)
+                Dim textstr As String
+                textstr = "Saving device present " & i + 1 & " To the machine, please wait..."
+                Me.Invoke(SetTextDelegate, New Object() {textstr})
+                Call CommandSend(&H8, &HDD, i) '调用出场预设
+                ' Each non-empty preset blocks the form for at least 4s while the device switches to
+                ' it.
+                Thread.Sleep(4000)
+                DontInitControl = False
+                UsbOpen()
+                DontInitControl = True
+                sw.WriteLine(i) '每个preset name不一样，前面的i用于区分不同的预设，不然下面的回读数据会有重复的
+                ' Writes RxLen + 1 lines after the index line; RecallAllPreset_Click reads back the
+                ' same count, so both must use the same RxLen.
+                For k As Integer = 0 To RxLen
+                    sw.WriteLine(RxBuf(k))
+                Next
             Next
-        Next
-        MainForm.Text = SysName & "All presets have been saved to " + TempStrFilePath
-        sw.Close()
+            MainForm.Text = SysName & "All presets have been saved to " + TempStrFilePath
+        Finally
+            sw.Close()
+        End Try
         ListViewShow()
     End Sub
 
@@ -477,40 +496,46 @@ Partial Public Class C8PROForm
         TempLine = sr.ReadLine()
         ' In VB an empty string also equals Nothing, so an empty file or an empty first line stops
         ' the recall.
-        If TempLine = Nothing Then Exit Sub
-        Dim SetTextDelegate As SetTextCallback
-        For i As Integer = 0 To 13 '预设总数为14 
-            ' The file lists presets in ascending index order, each as an index line followed by a
-            ' block of data lines, so one pass over 0 to 13 finds them in order; an index line
-            ' that is out of order or not numeric is never matched, and every later preset is
-            ' skipped.
-            If i <> TempLine Then Continue For
-            SetTextDelegate = New SetTextCallback(AddressOf setText)
-            Dim textstr As String = "Calling present " & i + 1 & " ，Please wait a moment..."
-            Me.Invoke(SetTextDelegate, textstr)
-            CommandSend(&H8, &HDD, i)
-            Thread.Sleep(4000)
-            UsbOpen()
-            textstr = "Call the default " & i + 1 & " complete"
-            Me.Invoke(SetTextDelegate, textstr)
-            ' Reads exactly RxLen + 1 lines, the count written per preset on save; if RxLen
-            ' differs from when the file was written, every later block is misaligned.
-            For k As Integer = 0 To RxLen
-                RxBuf(k) = sr.ReadLine
+        If TempLine = Nothing Then
+            sr.Close()
+            Exit Sub
+        End If
+        Try
+            Dim SetTextDelegate As SetTextCallback
+            For i As Integer = 0 To 13 '预设总数为14 
+                ' The file lists presets in ascending index order, each as an index line followed by a
+                ' block of data lines, so one pass over 0 to 13 finds them in order; an index line
+                ' that is out of order or not numeric is never matched, and every later preset is
+                ' skipped.
+                If i <> TempLine Then Continue For
+                SetTextDelegate = New SetTextCallback(AddressOf setText)
+                Dim textstr As String = "Calling present " & i + 1 & " ，Please wait a moment..."
+                Me.Invoke(SetTextDelegate, textstr)
+                CommandSend(&H8, &HDD, i)
+                Thread.Sleep(4000)
+                UsbOpen()
+                textstr = "Call the default " & i + 1 & " complete"
+                Me.Invoke(SetTextDelegate, textstr)
+                ' Reads exactly RxLen + 1 lines, the count written per preset on save; if RxLen
+                ' differs from when the file was written, every later block is misaligned.
+                For k As Integer = 0 To RxLen
+                    RxBuf(k) = sr.ReadLine
+                Next
+                ' SendDelay adds a 30ms pause after each frame while all controls are resent.
+                Recall = True
+                SendDelay = True
+                InitControlData(True, False)
+                SendDelay = False
+                Recall = False
+                CommandSend(&H8, &HDC, i)
+                textstr = "Saving preset " & i + 1 & " ..."
+                Me.Invoke(SetTextDelegate, textstr)
+                Thread.Sleep(2000)
+                TempLine = sr.ReadLine
             Next
-            ' SendDelay adds a 30ms pause after each frame while all controls are resent.
-            Recall = True
-            SendDelay = True
-            InitControlData(True, False)
-            SendDelay = False
-            Recall = False
-            CommandSend(&H8, &HDC, i)
-            textstr = "Saving preset " & i + 1 & " ..."
-            Me.Invoke(SetTextDelegate, textstr)
-            Thread.Sleep(2000)
-            TempLine = sr.ReadLine
-        Next
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
         MainForm.Text = SysName & "Current State：" + uartWifiStr + adminUserStr
     End Sub
 End Class

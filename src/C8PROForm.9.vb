@@ -47,10 +47,13 @@ Partial Public Class C8PROForm
 
     Private Sub WifiConnectAgain()
         Dim ipep As New IPEndPoint(IPAddress.Parse(My.Settings.UnitAddress), 25000)
-        s = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        If s IsNot Nothing Then s.Close()
+        Dim cs As Socket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        s = cs
         Try
-            s.Connect(ipep)
+            cs.Connect(ipep)
         Catch
+            cs.Close()
         End Try
     End Sub
 
@@ -78,6 +81,7 @@ Partial Public Class C8PROForm
                         MainForm.Text = "Current status: offline operation"
                         Exit Sub
                     End If
+                    If RX = 8 Then Exit For
                 Next
             End If
             ' The sleeps run on the calling thread, so with SendDelay set the UI pauses after each
@@ -108,8 +112,9 @@ Partial Public Class C8PROForm
                     End Try
                 End If
             Catch ex As Exception
-                ' Send errors are swallowed and the command is lost.
+                ' A send error is shown while WIFI_OK is set, and the command is lost.
                 If WIFI_OK Then
+                    MsgBox("WIFI send data error: " & ex.Message)
                     Exit Sub
                 End If
             End Try

@@ -154,6 +154,9 @@ Public Structure complex
             Catch ex As Exception
                 MainForm.Text = SysName & PortName(i) & " Failed to open，Please check whether the serial port is occupied"
                 ' A port that cannot be opened is skipped, and the loop moves on to the next name.
+                If i = PortName.Length - 1 Then
+                    Exit Sub
+                End If
                 Continue For
             End Try
 
@@ -175,6 +178,7 @@ Public Structure complex
                 Exit For
             Else
                 MainForm.Text = SysName & PortName(i) & " connection failed，Please check " & PortName(i) & " Whether online"
+                SerialPort1.Close()
                 ' When the last port fails the handshake, the method returns before the state
                 ' update below.
                 If i = PortName.Length - 1 Then
