@@ -155,39 +155,35 @@ Partial Public Class C8Form
         Dim path As String = ListView1.Items(ListView1.SelectedItems(0).Index).SubItems(2).Text
         Dim sr As System.IO.StreamReader = New System.IO.StreamReader(path)
 
-        MainForm.Text = SysName & "The default is calling " & path & " ，Please wait a moment..."
         Try
+            MainForm.Text = SysName & "The default is calling " & path & " ，Please wait a moment..."
             For i = 0 To RxLen
                 RxBuf(i) = CByte(sr.ReadLine())
             Next
-        Catch
+
+            Dim Sys2 As Byte
+            Recall = True
+            SendDelay = True '延时来一次全体数据发送
+            Sys2 = RxBuf(SysOffset)
+            If (RxBuf(SysOffset) = 1) Then
+                RxBuf(SysOffset) = 0
+                InitControlData(True, False) '两表都清除
+                RxBuf(SysOffset) = Sys2
+            Else
+                RxBuf(SysOffset) = 1
+                InitControlData(True, False) '两表都清除
+                RxBuf(SysOffset) = Sys2
+            End If
+            InitSecond = True
+            InitControlData(True, False) '两表都清除
+            InitSecond = False
+
+            CommandSend(8, 214, RxBuf(SysOffset))
+        Finally
             sr.Close()
-            Throw
+            SendDelay = False
+            Recall = False
         End Try
-
-        Dim Sys2 As Byte
-        Recall = True
-        SendDelay = True '延时来一次全体数据发送
-        Sys2 = RxBuf(SysOffset)
-        If (RxBuf(SysOffset) = 1) Then
-            RxBuf(SysOffset) = 0
-            InitControlData(True, False) '两表都清除
-            RxBuf(SysOffset) = Sys2
-        Else
-            RxBuf(SysOffset) = 1
-            InitControlData(True, False) '两表都清除
-            RxBuf(SysOffset) = Sys2
-        End If
-        InitSecond = True
-        InitControlData(True, False) '两表都清除
-        InitSecond = False
-
-        CommandSend(8, 214, RxBuf(SysOffset))
-
-        sr.Close()
-        SendDelay = False
-
-        Recall = False
 
         MainForm.Text = SysName & "Current State：" & uartWifiStr & adminUserStr
     End Sub

@@ -493,14 +493,11 @@ Partial Public Class C8PROForm
         Dim TempLine As String
         TempStr = ListView3.Items(ListView3.SelectedItems(0).Index).SubItems(2).Text
         Dim sr As StreamReader = New StreamReader(TempStr)
-        TempLine = sr.ReadLine()
-        ' In VB an empty string also equals Nothing, so an empty file or an empty first line stops
-        ' the recall.
-        If TempLine = Nothing Then
-            sr.Close()
-            Exit Sub
-        End If
         Try
+            TempLine = sr.ReadLine()
+            ' In VB an empty string also equals Nothing, so an empty file or an empty first line
+            ' stops the recall.
+            If TempLine = Nothing Then Exit Sub
             Dim SetTextDelegate As SetTextCallback
             For i As Integer = 0 To 13 '预设总数为14 
                 ' The file lists presets in ascending index order, each as an index line followed by a
