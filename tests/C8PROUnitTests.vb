@@ -162,12 +162,7 @@ Public Class C8PROUnitTests
                    Raise(f.MainLimiterPic, "OnMouseMove", Mouse(q + New Drawing.Size(0, -22)))
                    Raise(f.MainLimiterPic, "OnMouseUp", Mouse(q + New Drawing.Size(0, -22)))
                    Assert.True(f.MainThrehold.SelectedIndex < t)
-                   ' The last page bypassed whole, then reloaded from the unit, where it is not: its button goes back.
-                   f.Table.SelectedTab = f.TabPage1
-                   f.RecBypassEQ.PerformClick()
-                   Assert.Equal("Open all EQ", f.RecBypassEQ.Text)
-                   f.USB联机.PerformClick()
-                   Assert.Equal("bypass all EQ", f.RecBypassEQ.Text)
+                   LastPageBypassGoesBackOnReload(f.Table, f.TabPage1, f.RecBypassEQ, f.USB联机)
                    f.Close()
                End Sub)
     End Sub

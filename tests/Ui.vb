@@ -96,6 +96,15 @@ Public Module Ui
         Assert.Equal(was, freq.SelectedIndex)
     End Sub
 
+    '''<summary>The last EQ page bypassed whole, then reloaded from the unit, where it is not: its button goes back.</summary>
+    Public Sub LastPageBypassGoesBackOnReload(ByVal table As TabControl, ByVal page As TabPage, ByVal bypass As Button, ByVal reload As ToolStripMenuItem)
+        table.SelectedTab = page
+        bypass.PerformClick()
+        Assert.Equal("Open all EQ", bypass.Text)
+        reload.PerformClick()
+        Assert.Equal("bypass all EQ", bypass.Text)
+    End Sub
+
     '''<summary>A reload over WIFI (the work mode changed) leaves one heartbeat timer running.</summary>
     Public Sub ReloadKeepsOneHeartbeat(ByVal workMode As ComboBox, ByVal timer As Func(Of Timers.Timer))
         Dim first = timer()
