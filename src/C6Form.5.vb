@@ -370,10 +370,11 @@ Partial Public Class C6Form
             CommandSend(8, &HE0, 1)
             EchoLRLock.Tag = 1
             ' Changing the R indexes raises the R change handlers, which send the R values to the
-            ' device and redraw the curve.
+            ' device and redraw the curve. Setting the phase text raises nothing, so it is sent here.
             EchoDelayR.SelectedIndex = EchoDelayL.SelectedIndex
             EchoRepeatR.SelectedIndex = EchoRepeatL.SelectedIndex
             EchoPhaseR.Text = EchoPhaseL.Text
+            CommandSend(8, &HE2, If(EchoPhaseR.Text = "-", 1, 0))
             EchoPreDelayR.SelectedIndex = EchoPreDelayL.SelectedIndex
             HelpTool.SetToolTip(EchoLRLock, "现在是左右锁定状态，回声左右声道的参数被锁定在一起，调一个，另外一个也跟着动")
 

@@ -41,9 +41,9 @@ Partial Public Class C6PROForm
             Thread.Sleep(10)
             EchoRepeatR.SelectedIndex = EchoRepeatL.SelectedIndex
             Thread.Sleep(10)
-            ' Setting Text does not raise Click, so this copies only the shown phase and sends
-            ' nothing.
+            ' Setting Text does not raise Click, so the copied phase is sent here.
             EchoPhaseR.Text = EchoPhaseL.Text
+            Call CommandSend(&H8, &HE2, If(EchoPhaseR.Text = "-", 1, 0))
             Thread.Sleep(10)
             EchoPreDelayR.SelectedIndex = EchoPreDelayL.SelectedIndex
             HelpTool.SetToolTip(EchoLRLock, "现在是左右锁定状态，回声左右声道的参数被锁定在一起，调一个，另外一个也跟着动")

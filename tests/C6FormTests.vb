@@ -267,6 +267,12 @@ Public Class C6FormUnitTests
                    Click(f, 2, f.EchoPhaseL)
                    Assert.Equal(f.EchoPhaseL.Text, f.EchoPhaseR.Text)
                    Assert.Equal("FC-FD-08-E2-00-01-FE-FF", Frame(f))
+                   ' Locking again with the phases apart sends the phase R takes from L.
+                   Click(f, 2, f.EchoLRLock)
+                   Click(f, 2, f.EchoPhaseR)
+                   Click(f, 2, f.EchoLRLock)
+                   Assert.Equal("-", f.EchoPhaseR.Text)
+                   Assert.Equal("FC-FD-08-E2-00-01-FE-FF", Frame(f))
                    f.Close()
                End Sub)
     End Sub

@@ -92,6 +92,12 @@ Public Class C6PROUnitTests
                    Assert.Equal("8 223 40", Sent(f))
                    f.EchoVolTrabar.Value = 55
                    Assert.Equal("7 173 55", Sent(f))
+                   ' Locking the echo channels with the phases apart sends the phase R takes from L.
+                   f.Table.SelectedTab = f.Echo
+                   f.EchoPhaseR.PerformClick()
+                   f.EchoLRLock.PerformClick()
+                   Assert.Equal("+", f.EchoPhaseR.Text)
+                   Assert.Equal("8 226 0", Sent(f))
                    f.Table.SelectedTab = f.Rev
                    f.RevDirectVolPhase.PerformClick()
                    Assert.Equal("8 232 " & If(f.RevDirectVolPhase.Text = "-", 1, 0), Sent(f))
