@@ -192,7 +192,7 @@ Partial Public Class C8Form
         UserAdminMode = sender.tag
         KeyStr = If(UserAdminMode <> 0, " Admin ", " User ")
         key = If(UserAdminMode <> 0, AdminKey, UserKey)
-        SuperKey = If(UserAdminMode <> 0, 121018, 1210)
+        SuperKey = If(UserAdminMode <> 0, My.Settings.AdminSuperKey, My.Settings.UserSuperKey)
 
         If (UserAdminMode = 0) Then
             OldKeyLb.Text = "Old user key"

@@ -373,8 +373,8 @@ Partial Public Class C8PROForm
 
         KeyStr = If(UserAdminMode, " Admin ", " User ")
         key = If(UserAdminMode, AdminKey, UserKey)
-        ' SuperKey is accepted in place of the current key when changing a key.
-        SuperKey = If(UserAdminMode, 121018, 1210)
+        ' SuperKey, from the settings, is accepted in place of the current key when changing a key.
+        SuperKey = If(UserAdminMode, My.Settings.AdminSuperKey, My.Settings.UserSuperKey)
 
         If UserAdminMode = 0 Then
             OldKeyLb.Text = "Old user key"

@@ -192,8 +192,10 @@ Public Class C8UnitTests
         Ui.Run(Sub()
                    Dim c8 = Open()
                    WifiConnect(c8)
+                   ' The super key comes from the settings.
+                   WindowsApplication1.My.Settings("AdminSuperKey") = "654321"
                    Ui.Answer(Sub(f)
-                                 CType(f, KeySureDialog).PasswordTextBox.Text = "121018"
+                                 CType(f, KeySureDialog).PasswordTextBox.Text = "654321"
                                  CType(f, KeySureDialog).OK.PerformClick()
                              End Sub)
                    c8.AdminMode.PerformClick()
@@ -201,10 +203,11 @@ Public Class C8UnitTests
                    c8.CustomerMode.PerformClick()
                    Assert.Contains("Guest", Title())
                    Ui.Answer(Sub(f)
-                                 CType(f, KeySureDialog).PasswordTextBox.Text = "121018"
+                                 CType(f, KeySureDialog).PasswordTextBox.Text = "654321"
                                  CType(f, KeySureDialog).OK.PerformClick()
                              End Sub)
                    c8.AdminMode.PerformClick()
+                   WindowsApplication1.My.Settings("AdminSuperKey") = "121018"
                    c8.Close()
                End Sub)
     End Sub

@@ -26,6 +26,26 @@ Namespace My
                 Return CType(Me("UnitAddress"), String)
             End Get
         End Property
+
+        ''' <summary>The key accepted in place of the user key when a mode is chosen or a key is changed.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("1210")> _
+        Public ReadOnly Property UserSuperKey() As String
+            Get
+                Return CType(Me("UserSuperKey"), String)
+            End Get
+        End Property
+
+        ''' <summary>The key accepted in place of the admin key when a mode is chosen or a key is changed.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("121018")> _
+        Public ReadOnly Property AdminSuperKey() As String
+            Get
+                Return CType(Me("AdminSuperKey"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
