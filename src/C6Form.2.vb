@@ -985,14 +985,14 @@ Partial Public Class C6Form
             AdminMode.ForeColor = Color.Gray
             CustomerMode.ForeColor = Color.Black
         End If
-        ' Byte 578 is used directly as the ListView2 row index. All 16 rows are cleared first so
-        ' that only one row shows "Boot call".
+        ' Byte 578 is used directly as the ListView2 row index; a byte past the 16 rows marks none.
+        ' All 16 rows are cleared first so that only one row shows "Boot call".
         StartPreset = RxBuf(578)
 
         For k = 0 To 15
             ListView2.Items(k).SubItems(2).Text = ""
         Next
-        ListView2.Items(StartPreset).SubItems(2).Text = "Boot call"
+        If StartPreset <= 15 Then ListView2.Items(StartPreset).SubItems(2).Text = "Boot call"
 
         ' Each preset name is 12 bytes at 582 + 12 * i, so the 16 names span 582 to 773. Zero
         ' bytes become spaces, so the ASCII decode leaves only trailing spaces for Trim to remove.

@@ -912,13 +912,13 @@ Partial Public Class C6PROForm
             CustomerMode.ForeColor = Color.Black
         End If
 
-        ' StartPreset is used directly as an item index, so the stored byte must name one of the
-        ' list's rows. All 15 labels are cleared before the boot preset is marked.
+        ' StartPreset is used directly as an item index; a stored byte past the list's rows marks
+        ' none. All 15 labels are cleared before the boot preset is marked.
         StartPreset = RxBuf(714)
         For i1 = 0 To 14
             ListView2.Items.Item(i1).SubItems(2).Text = ""
         Next
-        ListView2.Items.Item(StartPreset).SubItems(2).Text = "Boot call"
+        If StartPreset <= 14 Then ListView2.Items.Item(StartPreset).SubItems(2).Text = "Boot call"
 
         ' From here to the end, SendEnable follows Recall. It is set back to True at the end.
         SendEnable = Recall

@@ -971,14 +971,14 @@ Partial Public Class C8Form
             AdminMode.ForeColor = Color.Gray : CustomerMode.ForeColor = Color.Black
         End If
 
-        ' RxBuf(688) is used directly as a ListView2 index, so it must be below the list's item
-        ' count.
+        ' RxBuf(688) is used directly as a ListView2 index; a byte past the list's 16 rows marks
+        ' none.
         StartPreset = RxBuf(688)
 
         For i = 0 To 15
             ListView2.Items(i).SubItems(2).Text = ""
         Next
-        ListView2.Items(StartPreset).SubItems(2).Text = "Boot call"
+        If StartPreset <= 15 Then ListView2.Items(StartPreset).SubItems(2).Text = "Boot call"
 
 
         ' Sending follows Recall while presets and volumes load and is switched on at the end.

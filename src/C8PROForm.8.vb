@@ -1251,14 +1251,14 @@ Partial Public Class C8PROForm
             CustomerMode.ForeColor = Color.Black
         End If
 
-        ' Byte 714 is used as a row index without a range check, so it must be 0 to 14. The
+        ' Byte 714 is the boot preset's row, 0 to 14; a byte past the list marks no row. The
         ' column-2 marker is cleared on all 15 rows first, so only the boot preset shows it.
         StartPreset = RxBuf(714)
 
         For i = 0 To 14
             ListView2.Items(i).SubItems.Item(2).Text = ""
         Next
-        ListView2.Items(StartPreset).SubItems.Item(2).Text = "Boot call"
+        If StartPreset <= 14 Then ListView2.Items(StartPreset).SubItems.Item(2).Text = "Boot call"
 
         ' SendEnable follows Recall while preset names and startup volumes load, and is forced
         ' back to True at the end.

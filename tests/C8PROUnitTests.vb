@@ -268,10 +268,17 @@ Public Class C8PROUnitTests
                    Ui.Answer(Sub(d) ClickButton(d, "Save"))
                    f.SaveParaToPC.PerformClick()
                    Assert.Equal(921, IO.File.ReadAllLines(file).Length)
+                   ' A boot preset byte past the 15 rows marks no row, and the recall still ends.
+                   Dim lines = IO.File.ReadAllLines(file) : lines(714) = "20" : IO.File.WriteAllLines(file, lines)
                    Dim row = f.ListView1.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(2).Text.EndsWith("c8pro test.lc"))
                    row.Selected = True
                    f.RecallPresetFromPc.PerformClick()
                    Assert.Equal("8 214 " & f.RxBuf(667), Sent(f))
+                   Assert.All(f.ListView2.Items.Cast(Of ListViewItem)(), Sub(i) Assert.Equal("", i.SubItems(2).Text))
+                   ' The unit took boot preset 20 from the file: a recall of preset 1 puts it back.
+                   lines(714) = "0" : IO.File.WriteAllLines(file, lines)
+                   f.RecallPresetFromPc.PerformClick()
+                   Assert.Equal("Boot call", f.ListView2.Items(0).SubItems(2).Text)
                    f.DeletePreset.PerformClick()
                    Assert.False(IO.File.Exists(file))
                    Assert.Equal(0, f.ListView1.Items.Count)
