@@ -516,7 +516,7 @@ Partial Public Class C6PROForm
         alpha = Math.Sin(w0) / (2 * Q)
         ' A is the square root of the linear gain: +6 dB gives A ≈ 1.413.
         A = 10 ^ (dBgain / 40)
-        ' Types 0–5 are all-pass, low-pass, high-pass, peaking, low-shelf and high-shelf. Any
+        ' Types 0–5 are all-pass, high-pass, low-pass, peaking, low-shelf and high-shelf. Any
         ' other value leaves every coefficient 0, so the divisions by a0 below give NaN.
         Select Case type
             Case 0
